@@ -306,8 +306,8 @@ Public Class Comunica2
         WSock.Close()
         WSock.Protocol = MSWinsockLib.ProtocolConstants.sckUDPProtocol
         ' DHCP units are addressed by the host name "MNETSN_" plus the serial.
-        WSock.RemoteHost = IIf(Equipo(IdEqu).IsDHCP = "1", "MNETSN_" & NroSerie, Equipo_IPAddr)
-        WSock.RemotePort = Equipo_IPPort
+        WSock.RemoteHost = IIf(Equipo(IdEqu).IsDHCP = "1", "MNETSN_" & NroSerie, AddressIP)
+        WSock.RemotePort = PuertoIP
 
     End Sub
 

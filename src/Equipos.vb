@@ -230,8 +230,8 @@ Public Class Equipos
         ' ZK devices are set through Enviar_Comando_ZK with their own user and password. All other
         ' types go through Comunica2.
         If Strings.Left(Equipo(IdEqu).TipoEqu, 2) <> "ZK" Then
-            Equipo_IPAddr = Equipo(IdEqu).IPAddr
-            Equipo_IPPort = Equipo(IdEqu).IPPort
+            AddressIP = Equipo(IdEqu).IPAddr
+            PuertoIP = Equipo(IdEqu).IPPort
             Comunica2.Armar_Conexion()
 
             Zz = Weekday(Now, vbMonday)
@@ -457,8 +457,8 @@ Public Class Equipos
             End If
         Next
 
-        Equipo_IPAddr = Equipo(IdEqu).IPAddr
-        Equipo_IPPort = Equipo(IdEqu).IPPort
+        AddressIP = Equipo(IdEqu).IPAddr
+        PuertoIP = Equipo(IdEqu).IPPort
 
         Dim mensax As String = "Número de serie: " & Equipo(IdEqu).Numero & vbCrLf & _
             "Registros acumulados: " & Val(Strings.Right(RegistroB, 5)) & vbCrLf & _

@@ -36,7 +36,7 @@ Public Class FormatoReg_MF
         Mostrar_Correo_Seleccionados()
         ' This is the first day of the current month at midnight. On day 15, AddDays(-15 + 1) goes
         ' back 14 days.
-        DTDesde.Value = Today.Date.AddDays(-Day(Now()) + 1)
+        DTDesde.Value = Today.Date.AddDays(-DateAndTime.Day(Now()) + 1)
         ' This is 23:59:59 of the day before today. Cargando is still True, so the clamp handlers
         ' do not run.
         DTHasta.Value = Today.Date.AddSeconds(-1)

@@ -513,7 +513,7 @@ Ultimala:
     End Sub
 
     Private Sub menuEliminar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles menuEliminar.Click
-        CyvaNex.MainModule.Resp = MessageBox.Show("Está seguro de eliminar esta lista de habilitados", "Eliminar lista de habilitados", MessageBoxButtons.YesNo, MessageBoxIcon.Question)
+        MainModule.Resp = MessageBox.Show("Está seguro de eliminar esta lista de habilitados", "Eliminar lista de habilitados", MessageBoxButtons.YesNo, MessageBoxIcon.Question)
         If Resp = DialogResult.Yes Then
             Dim Leido As String
             Dim TheEnd As Boolean

@@ -240,7 +240,7 @@ Partial Public Class InformesPres
                         SerieAnterior = CodeFich(s).Serie
                         For y As Integer = 1 To 16384
                             If CodeFich(y).Serie = SerieAnterior And _
-                                CodeFich(s).Lector = Right(CodeFich(y).Codigo, 1) Then
+                                CodeFich(s).Lector = Strings.Right(CodeFich(y).Codigo, 1) Then
                                 LectoresOutDeEsaSerieSalida = LectoresOutDeEsaSerieSalida & SerieAnterior & ";" & _
                                      CodeFich(y).Codigo & ","
                                 Exit For

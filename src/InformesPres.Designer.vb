@@ -1,5 +1,21 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class InformesPres
     Inherits System.Windows.Forms.Form
+
+    'Form reemplaza a Dispose para limpiar la lista de componentes.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Requerido por el Diseñador de Windows Forms
+    Private components As System.ComponentModel.IContainer
 
     'NOTA: el Diseñador de Windows Forms necesita el siguiente procedimiento
     'Se puede modificar usando el Diseñador de Windows Forms.  
@@ -753,4 +769,36 @@ Partial Class InformesPres
 
     End Sub
 
+    Friend WithEvents Cerrar As System.Windows.Forms.Button
+    Friend WithEvents Activo As System.Windows.Forms.DataGridViewCheckBoxColumn
+    Friend WithEvents EntSal As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents btHacerInforme As System.Windows.Forms.Button
+    Friend WithEvents chkAccTodos As System.Windows.Forms.CheckBox
+    Friend WithEvents BuscarPer As System.Windows.Forms.Button
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents CBFiltros As System.Windows.Forms.ComboBox
+    Friend WithEvents BusText As System.Windows.Forms.TextBox
+    Friend WithEvents btAnterior As System.Windows.Forms.Button
+    Friend WithEvents btPosterior As System.Windows.Forms.Button
+    Friend WithEvents btQueDatos As System.Windows.Forms.Button
+    Friend WithEvents btSubeDato As System.Windows.Forms.Button
+    Friend WithEvents btBajaDato As System.Windows.Forms.Button
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents GeneFich As System.Windows.Forms.Button
+    Friend WithEvents FiltrarPersonas As System.Windows.Forms.Button
+    Friend WithEvents btRecuFich As System.Windows.Forms.Button
+    Friend WithEvents CloseFeriados As System.Windows.Forms.Button
+    Friend WithEvents EliminarFeri As System.Windows.Forms.Button
+    Friend WithEvents AgregarF As System.Windows.Forms.Button
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents RList As System.Windows.Forms.ListBox
+    Friend WithEvents GBDatosInfo As System.Windows.Forms.GroupBox
+    Friend WithEvents TabControl1 As System.Windows.Forms.TabControl
+    Friend WithEvents TabPage1 As System.Windows.Forms.TabPage
+    Friend WithEvents TabPage2 As System.Windows.Forms.TabPage
+    Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
 End Class

@@ -12,6 +12,37 @@ Partial Public Class InformesPres
     Dim ColApNo, ColLega, ColTarj, ColDocu, ColAcce As Integer
     Dim ColDiv1, ColDiv2, ColDiv3, ColDiv4, ColDiv5, ColDiv6, ColDiv7 As Integer
 
+    ' Accesos marcados como entrada (E) o salida (S) en GridAcc, entre comas: ",VIRTUALE,Puerta,"
+    Dim EntCodes, SalCodes As String
+    ReadOnly DeltaDia As TimeSpan = TimeSpan.FromDays(1)
+    ReadOnly DeltaSegundo As TimeSpan = TimeSpan.FromSeconds(1)
+
+    ''' <summary>
+    ''' Ponen DTDesde a las 00:00 y DTHasta a las 23:59 del día, la semana (lunes a domingo), la
+    ''' quincena (1 a 15 o 16 a fin de mes) o el mes que contiene la fecha D.
+    ''' </summary>
+    Private Sub Fijar_Periodo(ByVal Inicio As Date, ByVal Fin As Date)
+        DTDesde.Value = Inicio.Date
+        DTHasta.Value = Fin.Date.AddMinutes(1439)
+    End Sub
+    Private Sub Ultimo_Dia(ByVal D As Date)
+        Fijar_Periodo(D, D)
+    End Sub
+    Private Sub Ultima_Semana(ByVal D As Date)
+        Dim Lunes As Date = D.AddDays(1 - Weekday(D, FirstDayOfWeek.Monday))
+        Fijar_Periodo(Lunes, Lunes.AddDays(6))
+    End Sub
+    Private Sub Ultima_Quincena(ByVal D As Date)
+        If D.Day <= 15 Then
+            Fijar_Periodo(DateSerial(D.Year, D.Month, 1), DateSerial(D.Year, D.Month, 15))
+        Else
+            Fijar_Periodo(DateSerial(D.Year, D.Month, 16), DateSerial(D.Year, D.Month + 1, 0))
+        End If
+    End Sub
+    Private Sub Ultimo_Mes(ByVal D As Date)
+        Fijar_Periodo(DateSerial(D.Year, D.Month, 1), DateSerial(D.Year, D.Month + 1, 0))
+    End Sub
+
 
     ''' <summary>
     ''' Builds the 25 report columns. Personal-data columns follow DatosList order, and the fixed

@@ -110,6 +110,8 @@ Partial Module MainModule
             Persona(k).Id = 0
         Next k
         MaxIdPer = 0
+        LegaList.Items.Clear()
+        TarjeList.Items.Clear()
         If Dir(FilePersonas) = "" Then Exit Sub
         Dim nFile, Pos1, id, i As Integer
         Dim Rs, Sexo, fn As String
@@ -340,10 +342,8 @@ Partial Module MainModule
                         Cant = 0
                     End If
                     For j = 0 To Cant
-                        PrintLine(nFile, Equipo(id).Numero & Right("  " & j, 2) & StrDup(1024, "0"))
-                        ' The list entry starts with the two-character Id, while the matching file
-                        ' line starts with Numero.
-                        HabiList.Items.Add(Right("  " & id, 2) & Right("  " & j, 2) & StrDup(1024, "0"))
+                        PrintLine(nFile, Equipo(id).Numero & Right("  " & j, 2) & StrDup(8192, "0"))
+                        HabiList.Items.Add(Equipo(id).Numero & Right("  " & j, 2) & StrDup(8192, "0"))
                     Next j
                 End If
             Next id

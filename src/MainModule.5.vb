@@ -1,6 +1,5 @@
 Partial Module MainModule
 
-    Public Const QtyCamposFichadas As Integer = 11
 
     Public MaxVisitas As Integer
 

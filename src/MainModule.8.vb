@@ -3,7 +3,6 @@ Option Explicit On
 Imports VB = Microsoft.VisualBasic
 Partial Friend Module MainModule
     Public strRegi As strFichada
-    Public Const QtyCamposFichadas As Integer = 11
     Public MyHostName As String
 
     'Sección referida a funciones rutinarias
@@ -162,6 +161,7 @@ Partial Friend Module MainModule
     Public Sub Chequear_Validez_Licencia()
         Dim NFichero, Crypta, Fecha, Xredo As String
         Dim NumFich As Long
+        VersionLicenciada = False
         NFichero = Left(Licencia, InStr(Licencia, "-") - 1)
         Crypta = Mid(Licencia, InStr(Licencia, "-") + 1, 16)
 
@@ -178,14 +178,17 @@ Partial Friend Module MainModule
         Xredo = Xorear_MachineName(Xredo)
         If Crypta = Xredo Then
             If Val(Replace(XRear, "-", "")) < Val(Format(Now, "yyyyMMdd")) Then
-                Licenciar.Parent = CyvaNex
+                Licenciar.MdiParent = CyvaNex
                 Licenciar.Show() : Licenciar.BringToFront()
                 CyvaNex.Enabled = False
                 'Aquí vencimiento de la licencia
                 MsgBox("Debe renovar su licencia. Llame a su proveedor")
                 CyvaNex.Enabled = True
+            Else
+                VersionLicenciada = True
             End If
         Else
+            Licenciar.MdiParent = CyvaNex
             Licenciar.Show() : Licenciar.BringToFront()
             CyvaNex.Enabled = False
             MsgBox("Licencia inválida")

@@ -1,6 +1,5 @@
 Partial Module MainModule
 
-    Public Const QtyCamposFichadas As Integer = 11
     Public strFObser() As strFichObs
     Public ProximaComunicacion As String
     Public DesconozcoSerie As Boolean
@@ -316,7 +315,7 @@ Controlar_Nombre_Acceso_Repetido_1:
             If Cicl > 0 Then
                 ' Timer counts seconds since midnight; minute-based cycles start from the
                 ' beginning of the current hour.
-                Dim CuandoComunico As Integer = Int(Timer / 3600) * 3600
+                Dim CuandoComunico As Integer = Int(DateAndTime.Timer / 3600) * 3600
                 If InStr(CadaCuantoComunico, "minuto") = 0 Then
                     Dim aux As String
                     ' Other cycles are anchored to the HH:MM in the last five characters of the
@@ -330,7 +329,7 @@ Controlar_Nombre_Acceso_Repetido_1:
                 ' Steps to the last slot that is at most one cycle before now, then adds one more
                 ' cycle. At 10:00 (36000) the example reaches 23400 and then 37800, which is
                 ' 10:30.
-                Do Until CuandoComunico + Cicl >= Timer
+                Do Until CuandoComunico + Cicl >= DateAndTime.Timer
                     CuandoComunico = CuandoComunico + Cicl
                 Loop
                 CuandoComunico = CuandoComunico + Cicl

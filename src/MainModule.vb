@@ -483,4 +483,375 @@ Partial Module MainModule
         End If
     End Sub
 
+    '--- Carpetas y archivos que arma App_Inicio ---
+    Public DirFic, DirFCr, DirFoto, DirHTmp, DirDump As String
+    Public FileTarjeList, FileAcceHabi, FileChangeCodes As String
+
+    '--- Sesión y licencia ---
+    Public UserLevel As Integer     'Índice del perfil del usuario (1 = Supervisor/Administrador)
+    Public UsuarioActual As Integer
+    Public VersionLicenciada As Boolean
+
+    '--- Comunicaciones con los equipos ---
+    Public PararComunicaciones As Boolean
+    Public Comunicando As Boolean
+    Public FormComunicadorActivo As Boolean
+    Public Fichada_Recibida As String = ""
+    Public MemoriaLeida As String = ""
+    Public RegistroA As String = ""
+    Public RegistroB As String = ""
+    Public AddressIP As String
+    Public PuertoIP As Integer
+
+    ''' <summary>
+    ''' Inicio de la aplicación: carpetas bajo DirApp (que debe terminar en "\"), nombres de los
+    ''' archivos, tamaños de las tablas, parámetros del INI, conversión de versión y carga de datos.
+    ''' </summary>
+    Public Sub App_Inicio()
+        DirFiles = DirApp & "Archivos\"
+        DirIni = DirApp & "Ini\"
+        DirBKP = DirApp & "Backups\"
+        DirMon = DirApp & "Monitor\"
+        DirAcu = DirApp & "Acumulados\"
+        DirFic = DirApp & "Fichadas\"
+        DirFCr = DirApp & "FichadasCrudas\"
+        DirFoto = DirApp & "Fotos\"
+        DirHTmp = DirApp & "Huellas\"
+        DirDump = DirApp & "Dump\"
+        For Each Carpeta As String In New String() {DirFiles, DirIni, DirBKP, DirMon, DirAcu, DirFic, DirFCr, DirFoto, DirHTmp, DirDump}
+            If Not IO.Directory.Exists(Carpeta) Then MkDir(Carpeta)
+        Next
+
+        FileZenbetecWini = DirIni & "ZENBETECWin.ini"
+        FileUsuarios = DirIni & "Usuarios.ini"
+        FilePerfiles = DirIni & "Permisos.ini"
+        FilePersonas = DirFiles & "Personas.txt"
+        FileDivisiones = DirFiles & "Divisiones.txt"
+        FileFiltrosPerso = DirFiles & "FiltrosPerso.txt"
+        FileEquipos = DirFiles & "Equipos.txt"
+        FileCodeFich = DirFiles & "FileCodeFich.txt"
+        FileHabiList = DirFiles & "ListasHabi.txt"
+        FileMenus = DirFiles & "Menus.txt"
+        FileHorarios = DirFiles & "Horarios.txt"
+        FileHisHorarios = DirFiles & "HisHorarios.txt"
+        FileTimbres = DirFiles & "Timbres.txt"
+        FilePrecioCate = DirFiles & "PrecioCate.txt"
+        FileParamEqu = DirFiles & "ParamEqu.txt"
+        FileTarjeList = DirFiles & "TarjeList.txt"
+        FileVisitas = DirFiles & "Visitas.txt"
+        FileVisitasIn = DirFiles & "VisitasIn.txt"
+        FileFObser = DirFiles & "FichObser.txt"
+        FileAcceHabi = DirFiles & "Acces.Hab"
+        FileChangeCodes = DirFiles & "ChangeCodes.txt"
+        FileRespZK = DirApp & "RespZK.txt"
+        TempFile = DirApp & "Temporal.tmp"
+        MyHostName = Environment.MachineName
+
+        MaxEquipos = 99
+        MaxPersonas = 8192
+        MaxDivis = 1000
+        MaxVisitas = 1000
+        ReDim Equipo(MaxEquipos), Persona(MaxPersonas), DatoDivis(MaxDivis), PreCate(MaxDivis)
+        ReDim Visita(MaxVisitas), VisitaIn(MaxVisitas)
+        ReDim CodeFich(16384), TCodeFich(16384), ChangeCodes(1000)
+        ReDim DatosInfAcc(18), DatosInfPre(14), DatoExten(2), MaxQtyXDivi(7)
+        ReDim Timbres(128), DatoMenu(100), FiltrosPer(101), strUsuario(100), strPerfil(100)
+        ReDim strHorario(9999), HorDia(9999, 367), HorariosProg(32000), strFObser(1000)
+        ReDim Feriado(64), TicketCom(16), TicketFic(10)
+        ReDim RegFileMF(9), FormatoRegFile(9), AccesosRegFile(9), CorreoRegFile(9), EmisorRegFile(9)
+        LegaList = New ListBox With {.Sorted = True}
+        TarjeList = New ListBox With {.Sorted = True}
+        HabiList = New ListBox
+
+        Cargar_ZENBETECWinINI()
+        Convertir_Segun_Version()
+
+        Cargar_Divisiones()
+        Cargar_Precios_X_Categoria()
+        Cargar_Equipos()
+        Cargar_Codigos_De_Fichadas()
+        Cargar_Habilitados()
+        Cargar_Timbres()
+        Cargar_Menus()
+        Cargar_Filtros()
+        Cargar_Personas()
+        Cargar_Horarios()
+        Cargar_Historico_De_Horarios()
+        Cargar_Visitas()
+        Cargar_Visitas_Adentro()
+        Cargar_Usuarios_Y_Perfiles()
+
+        _SMSMTP = New Net.Mail.SmtpClient
+        _SMMessage = New Net.Mail.MailMessage
+    End Sub
+
+    ''' <summary>
+    ''' Lee ZENBETECWin.ini tal como lo escribe Salvar_ZENBETECWinINI. Si no existe lo genera con
+    ''' Generar_Parametros_Ini, que vuelve a llamar a esta rutina.
+    ''' </summary>
+    Public Sub Cargar_ZENBETECWinINI()
+        If Dir(FileZenbetecWini) = "" Then
+            Generar_Parametros_Ini()
+            Exit Sub
+        End If
+        Cargar_Defaults()
+        ' Lo que el archivo omite cuando está apagado
+        OtrasMarcas = False
+        ModuloComedor = False
+        ModuloPresentismo = False
+        ModuloControlHorario = False
+        ModuloEmails = False
+        ModuloVisitas = False
+        VenceDemoPres = ""
+        Mostrar_Bienvenida = True
+        NumeroDeSucursal = 1
+        CadaCuantoComunico = "Nunca (manual);00:00"
+        For I As Integer = 0 To 9
+            RegFileMF(I) = "" : FormatoRegFile(I) = "" : AccesosRegFile(I) = "" : CorreoRegFile(I) = "" : EmisorRegFile(I) = ""
+        Next
+        For I As Integer = 1 To 64
+            Feriado(I) = ""
+        Next
+
+        Dim FN As Integer = FreeFile()
+        Dim Seccion As String = ""
+        Dim Linea, Clave, Valor As String
+        Dim Fila As Integer = 0
+        FileOpen(FN, FileZenbetecWini, OpenMode.Input, OpenAccess.Default, OpenShare.Shared)
+        Do While Not EOF(FN)
+            Linea = LineInput(FN)
+            If Left(Linea, 1) = "[" Then
+                Seccion = Mid(Linea, 2, InStr(Linea & "]", "]") - 2)
+                ' Los títulos de las divisiones ya están leídos: los informes los toman de ahí.
+                If Seccion = "DatosInfAcc" Then Cargar_Datos_Informes()
+                Fila = 0
+                Continue Do
+            End If
+            Select Case Seccion
+                Case "Generales", "Liquidación"
+                    If InStr(Linea, "=") = 0 Then Continue Do
+                    Clave = Trim(Left(Linea, InStr(Linea, "=") - 1))
+                    Valor = Trim(Mid(Linea, InStr(Linea, "=") + 1))
+                    Select Case Clave
+                        Case "LastUser" : LastUser = Valor
+                        Case "VersionActual" : VersionActual = Valor
+                        Case "Licencia" : Licencia = Valor
+                        Case "NumeroDeSucursal" : NumeroDeSucursal = Val(Valor)
+                        Case "LenTar" : LenTar = Val(Valor)
+                        Case "Division1" : TituDivision1 = Valor
+                        Case "Division2" : TituDivision2 = Valor
+                        Case "Division3" : TituDivision3 = Valor
+                        Case "Division4" : TituDivision4 = Valor
+                        Case "Division5" : TituDivision5 = Valor
+                        Case "Division6" : TituDivision6 = Valor
+                        Case "Division7" : TituDivision7 = Valor
+                        Case "SinPerson" : SinPersonas = (Valor = "1")
+                        Case "ObliApell" : ObliApellido = (Valor = "1")
+                        Case "ObliNombr" : ObliNombre = (Valor = "1")
+                        Case "ObliLegaj" : ObliLegajo = (Valor = "1")
+                        Case "ObliTNDoc" : ObliTNDoc = (Valor = "1")
+                        Case "ObliTarje" : ObliTarjeta1 = (Valor = "1")
+                        Case "LegEsTarj" : LegEsTarj = (Valor = "1")
+                        Case "VerCumples" : VerCumples = (Valor = "1")
+                        Case "LenCamposExp" : LenCamposExp = Valor
+                        Case "LoopComu" : CadaCuantoComunico = Valor
+                        Case "TipoLoginAD" : TipoLoginAD = (Valor = "1")
+                        Case "EquiposDeComedor" : HayEquiposDeComedor = (Valor = "1")
+                        Case "GeneFich" : GenFichComuni = (Valor = "1")
+                        Case "GeneFPyU" : GenFichPriUlt = (Valor = "1")
+                        Case "ConOtrasMarcas" : OtrasMarcas = (Valor = "1")
+                        Case "AnchoPanel1" : AnchoPanel1 = Val(Valor)
+                        Case "AltoPanel1" : AltoPanel1 = Val(Valor)
+                        Case "Bienvenida" : Mostrar_Bienvenida = (Valor = "1")
+                        Case "FiMaEnt" : FiMaEnt = Valor
+                        Case "FiMaSal" : FiMaSal = Valor
+                        Case "DatoExtendido0" : DatoExten(0) = Val(Valor)
+                        Case "DatoExtendido1" : DatoExten(1) = Val(Valor)
+                        Case "DatoExtendido2" : DatoExten(2) = Val(Valor)
+                        Case "PuertoEnrol" : PuertoEnrol = Valor
+                        Case "NoBorrarFichadas" : NoBorrarFichadas = (Valor = "1")
+                        Case "EliminarRepetidas" : EliminarRepetidas = (Valor = "1")
+                        Case "PermitirBajadas" : PermitirBajadas = (Valor = "1")
+                        Case "BajarAlInicio" : BajarAlInicio = Valor
+                        Case "ComoSeIngresanNoAp" : ComoSeIngresanNoAp = Val(Valor)
+                        Case "MultiplesFS" : MultiplesFS = (Valor = "1")
+                        Case "ActualizarSiempreHora" : ActualizarSiempreHora = (Valor = "1")
+                        Case "QueIdentificaHuella" : QueIdentificaHuella = Val(Valor)
+                        Case "MonitHue" : MonitHue = (Valor = "1")
+                        Case "ChkFichCal" : ChkFichCal = (Valor = "1")
+                        Case "ChkPriUlt" : ChkPriUlt = (Valor = "1")
+                        Case "ChkMinimo12H" : ChkMinimo12H = (Valor = "1")
+                        Case "MinimoDescanso" : MinimoDescanso = Val(Valor)
+                    End Select
+                Case "ModulosExtras"
+                    If Left(Linea, 8) = "DEMOPRES" Then
+                        VenceDemoPres = Mid(Linea, 9)
+                        ModuloPresentismo = Chequear_Demo_Activa(VenceDemoPres)
+                    ElseIf InStr(Linea, "=") > 0 Then
+                        Clave = Left(Linea, InStr(Linea, "=") - 1)
+                        Valor = Desencriptar_Texto2(Mid(Linea, InStr(Linea, "=") + 1))
+                        Select Case Clave
+                            Case "ModuloComedor" : ModuloComedor = (Valor = Clave)
+                            Case "ModuloPresentismo" : ModuloPresentismo = (Valor = Clave)
+                            Case "ModuloControlHorario" : ModuloControlHorario = (Valor = Clave)
+                            Case "ModuloEmails" : ModuloEmails = (Valor = Clave)
+                            Case "ModuloVisitas" : ModuloVisitas = (Valor = Clave)
+                        End Select
+                    End If
+                Case "DatosInfAcc", "DatosInfPres"
+                    If InStr(Linea, ";") = 0 Then Continue Do
+                    If Seccion = "DatosInfAcc" And Fila <= 18 Then
+                        DatosInfAcc(Fila).Descripcion = Left(Linea, InStrRev(Linea, ";") - 1)
+                        DatosInfAcc(Fila).Activo = Val(Mid(Linea, InStrRev(Linea, ";") + 1))
+                    ElseIf Seccion = "DatosInfPres" And Fila <= 14 Then
+                        DatosInfPre(Fila).Descripcion = Left(Linea, InStrRev(Linea, ";") - 1)
+                        DatosInfPre(Fila).Activo = Val(Mid(Linea, InStrRev(Linea, ";") + 1))
+                    End If
+                    Fila += 1
+                Case "Fichadas"
+                    If Linea = "" Or Fila > 9 Then Continue Do
+                    Dim Campos() As String = Split(Linea & ";;;;;", ";")
+                    RegFileMF(Fila) = Campos(0)
+                    FormatoRegFile(Fila) = Campos(1)
+                    AccesosRegFile(Fila) = Campos(2)
+                    CorreoRegFile(Fila) = Campos(3)
+                    EmisorRegFile(Fila) = Campos(4)
+                    Fila += 1
+                Case "TicketCom"
+                    Fila += 1
+                    If Fila <= 16 Then TicketCom(Fila) = Linea
+                Case "TicketFic"
+                    Fila += 1
+                    If Fila <= 10 Then TicketFic(Fila) = Linea
+                Case "Feriados"
+                    If Linea <> "" And Fila < 64 Then
+                        Fila += 1
+                        Feriado(Fila) = Linea
+                    End If
+            End Select
+        Loop
+        FileClose(FN)
+        ACU = "S" & Right("000" & NumeroDeSucursal, 3)
+    End Sub
+
+    ''' <summary>
+    ''' Agrega una línea con fecha y hora al registro de la aplicación (ZENBETECWin.log en DirApp).
+    ''' </summary>
+    Public Sub Loguear_ZENBETECWin(ByVal Texto As String)
+        Dim FN As Integer = FreeFile()
+        FileOpen(FN, DirApp & "ZENBETECWin.log", OpenMode.Append, OpenAccess.Default, OpenShare.Shared)
+        PrintLine(FN, Format(Now, "yyyy-MM-dd HH:mm:ss") & " " & Texto)
+        FileClose(FN)
+    End Sub
+
+    ''' <summary>
+    ''' Carga usuarios y perfiles con Desencriptar_Texto. Si faltan, se crean como en la conversión a
+    ''' 8.6: usuario Supervisor sin clave y perfiles Supervisor (todo permitido) y Nulo.
+    ''' </summary>
+    Public Sub Cargar_Usuarios_Y_Perfiles()
+        If Dir(FileUsuarios) = "" Or Dir(FilePerfiles) = "" Then
+            strUsuario(1).Nombre = "Supervisor" : strUsuario(1).Clave = "" : strUsuario(1).Perfil = "Supervisor"
+            strPerfil(1).Nombre = "Supervisor"
+            strPerfil(2).Nombre = "Nulo" : strPerfil(2).Operaciones = StrDup(32, "0")
+            Salvar_Usuarios()
+            Salvar_Perfiles()
+        End If
+        Dim FN As Integer
+        Dim Partes() As String
+        Dim I As Integer
+        ReDim strUsuario(100), strPerfil(100)
+        FN = FreeFile()
+        FileOpen(FN, FileUsuarios, OpenMode.Input, OpenAccess.Default, OpenShare.Shared)
+        I = 1
+        Do While Not EOF(FN) And I <= 100
+            Partes = Split(Desencriptar_Texto(LineInput(FN)) & "^\¿^\¿", "^\¿")
+            If Trim(Partes(0)) <> "" Then
+                strUsuario(I).Nombre = Trim(Partes(0))
+                strUsuario(I).Clave = Trim(Partes(1))
+                strUsuario(I).Perfil = Trim(Partes(2))
+                I += 1
+            End If
+        Loop
+        FileClose(FN)
+        FN = FreeFile()
+        FileOpen(FN, FilePerfiles, OpenMode.Input, OpenAccess.Default, OpenShare.Shared)
+        I = 1
+        Do While Not EOF(FN) And I <= 100
+            Partes = Split(Desencriptar_Texto(LineInput(FN)) & "^\¿", "^\¿")
+            If Trim(Partes(0)) <> "" Then
+                strPerfil(I).Nombre = Trim(Partes(0))
+                strPerfil(I).Operaciones = Trim(Partes(1))
+                I += 1
+            End If
+        Loop
+        FileClose(FN)
+    End Sub
+
+    ''' <summary>
+    ''' Da por iniciada la sesión del usuario si existe y la clave coincide (con TipoLoginAD no se
+    ''' pide clave). Fija UserLevel (índice del perfil), Operaciones_Validas y la barra de estado.
+    ''' </summary>
+    Public Function Validar_Usuario(ByVal Nombre As String, ByVal Clave As String) As Boolean
+        For I As Integer = 1 To 100
+            If strUsuario(I).Nombre <> "" And LCase(strUsuario(I).Nombre) = LCase(Nombre) Then
+                If Not TipoLoginAD And strUsuario(I).Clave <> Clave Then Return False
+                UserLevel = 0
+                Operaciones_Validas = ""
+                For K As Integer = 1 To 100
+                    If strPerfil(K).Nombre <> "" And LCase(strPerfil(K).Nombre) = LCase(strUsuario(I).Perfil) Then
+                        UserLevel = K
+                        Operaciones_Validas = strPerfil(K).Operaciones
+                        Exit For
+                    End If
+                Next
+                LastUser = strUsuario(I).Nombre
+                CyvaNex.SBUsuario.Text = "Usuario: " & LastUser
+                Return True
+            End If
+        Next
+        Return False
+    End Function
+
+    ''' <summary>
+    ''' Pide usuario y clave hasta que sean válidos; con TipoLoginAD entra con el usuario de
+    ''' Windows. Cancelar el nombre de usuario cierra la aplicación.
+    ''' </summary>
+    Public Sub Iniciar_Sesion()
+        Dim Nombre, Clave As String
+        If TipoLoginAD Then
+            If Validar_Usuario(Environment.UserName, "") Then Exit Sub
+        End If
+        Do
+            Nombre = InputBox("Usuario", "Iniciar sesión", LastUser)
+            If Nombre = "" Then End
+            Clave = InputBox("Clave del usuario " & Nombre, "Iniciar sesión")
+            If Validar_Usuario(Nombre, Clave) Then Exit Do
+            MsgBox("Usuario o clave incorrectos")
+        Loop
+    End Sub
+
+    ''' <summary>
+    ''' Cambia la clave del usuario de la sesión y guarda los usuarios.
+    ''' </summary>
+    Public Sub Cambiar_Clave()
+        Dim Nueva As String
+        For I As Integer = 1 To 100
+            If strUsuario(I).Nombre <> "" And strUsuario(I).Nombre = LastUser Then
+                If InputBox("Clave actual", "Cambio de clave") <> strUsuario(I).Clave Then
+                    MsgBox("Clave incorrecta")
+                    Exit Sub
+                End If
+                Nueva = InputBox("Nueva clave", "Cambio de clave")
+                If Nueva <> InputBox("Repita la nueva clave", "Cambio de clave") Then
+                    MsgBox("Las claves no coinciden")
+                    Exit Sub
+                End If
+                strUsuario(I).Clave = Nueva
+                Salvar_Usuarios()
+                MsgBox("Clave cambiada")
+                Exit Sub
+            End If
+        Next
+    End Sub
+
 End Module

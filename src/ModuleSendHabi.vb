@@ -289,7 +289,7 @@ Module ModuleSendHabi
 
         Espera(1)
         Timeout = 0
-        Respuesta = ""
+        Respuesta_Recibida = ""
 
         lbOcupado.BackColor = Color.Yellow
         If Not AgregarTar Then
@@ -582,9 +582,9 @@ Module ModuleSendHabi
 
             Enviar_Comando_ZK("CLRHAB", Equipo(IdEqu).Numero, Equipo(IdEqu).IPAddr, "", "", "", Equipo(IdEqu).Usuario, Equipo(IdEqu).Password)
             ' Timer counts seconds, so this waits at most 3 seconds for the clear to be confirmed.
-            RespFile = Timer + 3
+            RespFile = DateAndTime.Timer + 3
 
-            While (Dir(FileRespZK) = "") And RespFile > Timer
+            While (Dir(FileRespZK) = "") And RespFile > DateAndTime.Timer
                 Application.DoEvents()
             End While
 
@@ -638,8 +638,8 @@ Module ModuleSendHabi
         FileClose(Fnum)
         Enviar_Comando_ZK("PUTHAB", Equipo(IdEqu).Numero, Equipo(IdEqu).IPAddr, "HabiFileZK.txt", "", "", Equipo(IdEqu).Usuario, Equipo(IdEqu).Password)
         ' The wait grows with the upload: 50 cards allow 3 + 5 = 8 seconds.
-        RespFile = Timer + (Cant * 0.1) + 3
-        While (Dir(FileRespZK) = "") And RespFile > Timer
+        RespFile = DateAndTime.Timer + (Cant * 0.1) + 3
+        While (Dir(FileRespZK) = "") And RespFile > DateAndTime.Timer
             Application.DoEvents()
         End While
 
@@ -915,8 +915,8 @@ Module ModuleSendHabi
         Dim Cant As Integer
         Dim idPer As Integer
 
-        Timeout = Timer + 3
-        Do While (Dir(FileRespZK) = "") And Timeout > Timer
+        Timeout = DateAndTime.Timer + 3
+        Do While (Dir(FileRespZK) = "") And Timeout > DateAndTime.Timer
             Application.DoEvents()
         Loop
 
@@ -943,9 +943,9 @@ Module ModuleSendHabi
         FileClose(Fnum)
         Enviar_Comando_ZK("PUTHAB", Equipo(IdEqu).Numero, Equipo(IdEqu).IPAddr, "HabiFileZK.txt", "", "", Equipo(IdEqu).Usuario, Equipo(IdEqu).Password)
         ' With at most one card, the wait is 3 or 3.1 seconds.
-        Timeout = Timer + (Cant * 0.1) + 3
+        Timeout = DateAndTime.Timer + (Cant * 0.1) + 3
 
-        While (Dir(FileRespZK) = "") And Timeout > Timer
+        While (Dir(FileRespZK) = "") And Timeout > DateAndTime.Timer
             Application.DoEvents()
 
         End While

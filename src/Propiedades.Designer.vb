@@ -60,4 +60,29 @@ Partial Class Propiedades
     Friend WithEvents chkModuloEmails As System.Windows.Forms.CheckBox
     Friend WithEvents GroupBox8 As System.Windows.Forms.GroupBox
     Friend WithEvents CBPerso As System.Windows.Forms.ComboBox
+    Friend WithEvents TabControlPropiedades As System.Windows.Forms.TabControl
+    Friend WithEvents TabPageSistemas As System.Windows.Forms.TabPage
+    Friend WithEvents TabPagePersonas As System.Windows.Forms.TabPage
+    Friend WithEvents TabPageEspeciales As System.Windows.Forms.TabPage
+    Friend WithEvents TabPageHerramientas As System.Windows.Forms.TabPage
+    Friend WithEvents TabPageUsoTecnico As System.Windows.Forms.TabPage
+    Friend WithEvents TabPageBackups As System.Windows.Forms.TabPage
+    Friend WithEvents TabPageModulos As System.Windows.Forms.TabPage
+    Friend WithEvents InDivi1 As System.Windows.Forms.TextBox
+    Friend WithEvents InDivi2 As System.Windows.Forms.TextBox
+    Friend WithEvents InDivi3 As System.Windows.Forms.TextBox
+    Friend WithEvents InDivi4 As System.Windows.Forms.TextBox
+    Friend WithEvents InDivi5 As System.Windows.Forms.TextBox
+    Friend WithEvents InDivi6 As System.Windows.Forms.TextBox
+    Friend WithEvents InDivi7 As System.Windows.Forms.TextBox
+    Friend WithEvents lbExplain As System.Windows.Forms.Label
+    Friend WithEvents chkObliApe As System.Windows.Forms.CheckBox
+    Friend WithEvents chkObliNom As System.Windows.Forms.CheckBox
+    Friend WithEvents chkObliLega As System.Windows.Forms.CheckBox
+    Friend WithEvents chkObliDocu As System.Windows.Forms.CheckBox
+    Friend WithEvents chkObliTarje As System.Windows.Forms.CheckBox
+    Friend WithEvents chkModuloPresentismo As System.Windows.Forms.CheckBox
+    Friend WithEvents chkComedor As System.Windows.Forms.CheckBox
+    Friend WithEvents UDLenTar As System.Windows.Forms.NumericUpDown
+    Friend WithEvents GroupBox6 As System.Windows.Forms.GroupBox
 End Class

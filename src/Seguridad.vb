@@ -20,7 +20,7 @@ Module Seguridad
         K = Val("&H" & Left$(S, 2))
         For I = 3 To S.Length - 5 Step 2
             K = Val("&H" & Mid$(S, I, 2)) Xor K
-            Desencriptar_Texto = Desencriptar_Texto & Chr$(K)
+            Desencriptar_Texto = Desencriptar_Texto & Chr(K)
             K = Val("&H" & Mid$(S, I, 2))
         Next
         J = 0 : K = 0
@@ -62,7 +62,7 @@ Module Seguridad
         K = Val("&H" & Left$(S, 2))
         For I = 3 To S.Length - 5 Step 2
             K = (Val("&H" & Mid$(S, I, 2)) Xor K Xor ((((I - 1) / 2) * 39) Mod 256))
-            Desencriptar_Texto2 = Desencriptar_Texto2 + Chr$(K)
+            Desencriptar_Texto2 = Desencriptar_Texto2 + Chr(K)
             K = Val("&H" & Mid$(S, I, 2))
         Next
         J = 0 : K = 0
