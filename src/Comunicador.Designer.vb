@@ -214,7 +214,7 @@ Partial Class Comunicador
         'colActivar
         '
         Me.colActivar.HeaderText = "Activar"
-        Me.colActivar.Name = "colActivar"
+        Me.colActivar.Name = "ColActivar"
         Me.colActivar.Resizable = System.Windows.Forms.DataGridViewTriState.[True]
         Me.colActivar.SortMode = System.Windows.Forms.DataGridViewColumnSortMode.Automatic
         Me.colActivar.Width = 50

@@ -348,6 +348,10 @@ ParoComu:
 
             ' Inicializar equipo
             QtyAcum = Inicializar_Equipo()
+            If QtyAcum < 0 Then
+                Loguear_ZENBETECWin("No se comunica con equipo " & Equipo(IdEqu).Descripcion)
+                Return False
+            End If
             Barra1.Maximum = QtyAcum
             If PararComunicaciones Then
                 Return False
@@ -507,7 +511,7 @@ ParoComu:
 
             If Dir(FileRespZK) = "" Then
                 MsgBox("No se pudo contar las fichadas acumuladas")
-                Return 0
+                Return -1
 
             End If
             ANError = FreeFile()
@@ -518,7 +522,7 @@ ParoComu:
             If LineInput(ANError) = "BAD" Then
                 FileClose(ANError)
                 MsgBox("No se pudo contar las fichadas acumuladas")
-                Return 0
+                Return -1
             End If
 
             QtyAcum = Val(LineInput(ANError))
@@ -564,7 +568,7 @@ ParoComu:
                         Continue While
                     End If
                     lbOcupado.Text = ""
-                    Return 0
+                    Return -1
                 End If
                 IntentoFallido = 0
                 RegistroA = Respuesta_Recibida
@@ -600,7 +604,7 @@ ParoComu:
                             Continue While
                         End If
                         lbOcupado.Text = ""
-                        Return 0
+                        Return -1
                     End If
 
                     IntentoFallido = 0
@@ -660,7 +664,7 @@ ParoComu:
                     Return False
                 End If
 
-                While (Fichada_Recibida = "" Or Fichada_Recibida = "BADXOR" Or NAK_Recibido)
+                While (Fichada_Recibida = "" Or NAK_Recibido)
                     If PararComunicaciones Then
                         Return False
                     End If
@@ -1279,7 +1283,7 @@ ParoComu:
                     If CorreoRegFile(n) <> "" Then
                         FilCom = FreeFile()
                         FileOpen(FilCom, DirApp & "EnviosDeCorreos.log", OpenMode.Append)
-                        If Enviar_Archivo("Envío de registros", Destino, "", "", EmisorRegFile(n), CorreoRegFile(n)) Then
+                        If Enviar_Archivo("Envío de registros", Destino, "", "", EmisorRegFile(n), RegFileMFEnUso) Then
                             PrintLine(FilCom, Format(Now, "yyyy-MM-dd HH:mm:ss") & vbCrLf _
                                           & "  Correo enviado con éxito por " & EmisorRegFile(n) & vbCrLf _
                                           & "  Al mail: " & CorreoRegFile(n) & vbCrLf _
@@ -1357,7 +1361,7 @@ ParoComu:
             End While
 
             IntentoFallido += 1
-            If Respuesta_Recibida = "" And Respuesta_Recibida = "Timeout" And NAK_Recibido Then
+            If Respuesta_Recibida = "" Or Respuesta_Recibida = "Timeout" Or NAK_Recibido Then
                 If IntentoFallido < 5 Then
                     lbOcupado.BackColor = Color.Red
                     Comunica2.Send_Comando_ZENBETEC(Chr(21), 3)
@@ -1403,7 +1407,7 @@ ParoComu:
 
                 ' Falló la comunicación intenta nuevamente
                 IntentoFallido += 1
-                If Respuesta_Recibida = "" And Respuesta_Recibida = "Timeout" And NAK_Recibido Then
+                If Respuesta_Recibida = "" Or Respuesta_Recibida = "Timeout" Or NAK_Recibido Then
                     If IntentoFallido < 5 Then
                         lbOcupado.BackColor = Color.Red
                         Comunica2.Send_Comando_ZENBETEC(Chr(21), 3)

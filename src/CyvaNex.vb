@@ -1,19 +1,15 @@
 ''' <summary>
-''' Ventana principal (MDI). Al cargar arma y lee todos los datos (App_Inicio); al mostrarse
-''' chequea la licencia, inicia la sesión, aplica las opciones y arranca la comunicación
-''' automática.
+''' Ventana principal (MDI). La aplicación arma y lee los datos (App_Inicio) antes de crearla y,
+''' cuando se muestra, llama a Comenzar_Sesion.
 ''' </summary>
 Public Class CyvaNex
     Dim HoraDeInicio As String = ""
 
-    Private Sub CyvaNex_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        DirApp = Application.StartupPath & "\"
-        App_Inicio()
-        ' El formulario oculto que aloja el socket de los equipos
-        Comunica2.CreateControl()
-    End Sub
-
-    Private Sub CyvaNex_Shown(sender As Object, e As EventArgs) Handles Me.Shown
+    ''' <summary>
+    ''' Chequea la licencia, inicia la sesión, aplica las opciones y arranca la comunicación
+    ''' automática; al final muestra la bienvenida.
+    ''' </summary>
+    Public Sub Comenzar_Sesion()
         If Licencia = "" Then
             Licenciar.MdiParent = Me
             Licenciar.Show()
@@ -152,7 +148,10 @@ End Class
 Namespace My
     Partial Friend Class MyApplication
         Protected Overrides Sub OnCreateMainForm()
+            DirApp = System.Windows.Forms.Application.StartupPath & "\"
+            App_Inicio()
             Me.MainForm = Global.CyvaNex.CyvaNex
+            AddHandler Me.MainForm.Shown, Sub() Global.CyvaNex.CyvaNex.Comenzar_Sesion()
         End Sub
     End Class
 End Namespace

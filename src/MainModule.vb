@@ -583,6 +583,8 @@ Partial Module MainModule
 
         _SMSMTP = New Net.Mail.SmtpClient
         _SMMessage = New Net.Mail.MailMessage
+        ' El formulario oculto que aloja el socket de los equipos
+        Comunica2.CreateControl()
     End Sub
 
     ''' <summary>
@@ -595,7 +597,12 @@ Partial Module MainModule
             Exit Sub
         End If
         Cargar_Defaults()
-        ' Lo que el archivo omite cuando está apagado
+        ' Valores de lo que el archivo puede no traer (el INI generado trae pocas claves)
+        LastUser = "" : Licencia = "" : LenCamposExp = "" : FiMaEnt = "" : FiMaSal = "" : PuertoEnrol = "" : BajarAlInicio = ""
+        SinPersonas = False : ObliApellido = False : ObliNombre = False : ObliLegajo = False : ObliTNDoc = False : ObliTarjeta1 = False
+        VerCumples = False : TipoLoginAD = False : HayEquiposDeComedor = False : GenFichComuni = False : GenFichPriUlt = False
+        NoBorrarFichadas = False : EliminarRepetidas = False : PermitirBajadas = False : MultiplesFS = False
+        ActualizarSiempreHora = False : MonitHue = False : QueIdentificaHuella = 0 : ComoSeIngresanNoAp = 0
         OtrasMarcas = False
         ModuloComedor = False
         ModuloPresentismo = False

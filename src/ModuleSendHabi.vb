@@ -246,6 +246,7 @@ Module ModuleSendHabi
 
         ' Example: Numero "12" becomes NroSerie "00012".
         NroSerie = Microsoft.VisualBasic.Right("00000" & Equipo(IdEqu).Numero, 5)
+        OPEC = ""
         AddressIP = Equipo(IdEqu).IPAddr
         PuertoIP = Equipo(IdEqu).IPPort
 

@@ -253,6 +253,7 @@ Public Class TimbresSirenas
         Dim DiasHabiles As Boolean
         If TSerie <> "" Then
             Aguarde_Un_Momento()
+            Conectar_Con_Equipo()
             CList.Items.Clear()
             CList.Items.Add("E0Q") 'Borrar todas las programaciones de este equipo
             'Borrar flag que prohibe a ZENBETEC mandar información a los MNT (sólo para Addon y LT8)
@@ -294,7 +295,6 @@ Public Class TimbresSirenas
                 If GridT.Item(8, I).Value Then CList.Items.Add("E9A" & Strings.Right("00" & Replace(GridT.Item("Hora", I).Value, ":", ""), 4) & Strings.Right("00" & Trim(GridT.Item("Duracion", I).Value), 2)) 'Programar feriado
 
             Next I
-            Conectar_Con_Equipo()
             Dim NR As Integer = 0
 
             For I = 0 To CList.Items.Count - 1
@@ -331,6 +331,7 @@ Public Class TimbresSirenas
         ' The number is left-padded to five digits, so "123" becomes "00123". Longer numbers keep
         ' only their last five digits.
         NroSerie = Strings.Right("00000" & Equipo(IdEqu).Numero, 5)
+        OPEC = ""
         AddressIP = Equipo(IdEqu).IPAddr
         PuertoIP = Equipo(IdEqu).IPPort
         Try

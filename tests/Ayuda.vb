@@ -43,14 +43,15 @@ Module Ayuda
 
     ' Cierra lo abierto por la prueba anterior y arranca sobre una carpeta vacía, como la primera vez.
     Public Function Arrancar() As String
-        For Each F As Form In Application.OpenForms.Cast(Of Form).ToList()
-            If F.Name <> "CyvaNex" Then F.Close()
+        For Each F As Form In Application.OpenForms.Cast(Of Form).Concat(Formas.CyvaNex.MdiChildren).Distinct.ToList()
+            If F.Name <> "CyvaNex" Then F.Close() : F.Dispose()
         Next
         Dim Carpeta As String = Path.Combine(Path.GetTempPath(), "cyvanex-" & Guid.NewGuid().ToString("N")) & "\"
         Directory.CreateDirectory(Carpeta)
         DirApp = Carpeta
         App_Inicio()
         Validar_Usuario("Supervisor", "")
+        Formas.CyvaNex.Show()
         Return Carpeta
     End Function
 
@@ -60,5 +61,45 @@ Module Ayuda
             Application.DoEvents()
             Thread.Sleep(5)
         Loop
+    End Sub
+End Module
+
+' Una terminal de prueba (stubs/Terminal) escuchando en un puerto libre de 127.0.0.1.
+Class TerminalDePrueba
+    Implements IDisposable
+    Public ReadOnly Puerto As Integer
+    Public ReadOnly Fichadas As String = Path.GetTempFileName()
+    Public ReadOnly Registro As String = Path.GetTempFileName()
+    Private ReadOnly Proceso As Process
+
+    Public Sub New(ByVal Serie As String, ParamArray Lineas() As String)
+        Dim Libre As New Net.Sockets.UdpClient(0)
+        Puerto = CType(Libre.Client.LocalEndPoint, Net.IPEndPoint).Port
+        Libre.Close()
+        File.WriteAllLines(Fichadas, Lineas)
+        Dim Exe As String = Path.Combine(Path.GetDirectoryName(GetType(TerminalDePrueba).Assembly.Location), "Terminal.exe")
+        Proceso = Process.Start(New ProcessStartInfo("mono", $"""{Exe}"" {Puerto} {Serie} ""{Fichadas}"" ""{Registro}""") With {.UseShellExecute = False})
+        Threading.Thread.Sleep(700)
+    End Sub
+
+    Public Function Comandos() As String()
+        Return File.ReadAllLines(Registro)
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        If Not Proceso.HasExited Then Proceso.Kill()
+    End Sub
+End Class
+
+Module Datos
+    ' Un equipo en 127.0.0.1 con un código 20 "Entrada" y uno 21 "Salida", y una persona con tarjeta 1234.
+    Sub Cargar_Equipo_Y_Persona(ByVal Serie As String, ByVal Puerto As Integer, Optional ByVal Tipo As String = "Regis")
+        File.WriteAllLines(FileEquipos, {"Id;Numero;Codigo;Descripcion;Ubicacion;Modelo;Hardware;TipoCom;IsDHCP;IPAddr;IPPort;IPGateway;IPMask;IPMACAddr;TipoPlaca;Seteos;TipoEqu;LastComu;UsoEqu;Usuario;Password;HusoHorario;",
+                                         $"1;{Serie};P1;Puerta;Planta;{Tipo};;UDP;0;127.0.0.1;{Puerto};;;;0;0;{Tipo};;;;;0;"})
+        File.WriteAllLines(FileCodeFich, {$"{Serie};0;20;20;Entrada;1;E;", $"{Serie};0;21;21;Salida;1;S;"})
+        File.WriteAllLines(FilePersonas, {"1;1;L1;1234;0;20111222;0;0;0;0;0;0;0;19800101;1;Perez;Juan;0;20200101;19000101;"})
+        Cargar_Equipos()
+        Cargar_Codigos_De_Fichadas()
+        Cargar_Personas()
     End Sub
 End Module

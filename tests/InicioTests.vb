@@ -13,7 +13,7 @@ Public Class InicioTests
                    Assert.True(OpePermitida(False, 42))
                    Assert.False(Validar_Usuario("Supervisor", "otra"))
                    Dim Principal = Formas.CyvaNex
-                   Assert.False(Principal.Visible)
+
                    Assert.Equal("Usuario: Supervisor", Principal.SBUsuario.Text)
                    For Each Item As ToolStripItem In {Principal.menuEquipos, Principal.menuComunicador, Principal.menuFichCodes, Principal.menuTimbres, Principal.menuPropiedades,
                                                        Principal.menuPersonas, Principal.menuHorarios, Principal.menuAsigGrupales, Principal.menuUnificarDivi,

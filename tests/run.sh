@@ -8,7 +8,7 @@ paquetes=$(dotnet nuget locals global-packages -l | sed 's/^global-packages: //'
 corredor="$paquetes/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe"
 pantalla=""
 [ -n "${DISPLAY:-}" ] || pantalla="xvfb-run -a"
-salida=$($pantalla timeout 1800 mono "$corredor" tests/bin/Debug/net48/Tests.dll 2>&1)
+salida=$($pantalla timeout 1800 mono "$corredor" tests/bin/Debug/net48/Tests.dll -noshadow 2>&1)
 rc=$?
 echo "$salida"
 read -r total errores fallas saltadas < <(echo "$salida" | sed -n 's/.*Total: \([0-9]*\), Errors: \([0-9]*\), Failed: \([0-9]*\), Skipped: \([0-9]*\).*/\1 \2 \3 \4/p' | tail -1)

@@ -1,0 +1,91 @@
+Public Class ComunicacionTests
+
+    ' Abre el comunicador desde el menú, marca el equipo y oprime Comenzar; espera el fin de la pasada.
+    Private Function Comunicar(Optional ByVal SoloHora As Boolean = False, Optional ByVal Segundos As Integer = 40) As CyvaNex.Comunicador
+        Formas.CyvaNex.menuComunicador.PerformClick()
+        Dim C = Formas.Comunicador
+        C.Reintentos = 1
+        C.Grid1.Item("ColActivar", 0).Value = True
+        C.Grid1.Item("PonerFyH", 0).Value = SoloHora
+        C.chkNoBajarF.Checked = SoloHora
+        C.Comenzar.PerformClick()
+        Dim Hasta As Date = Now.AddSeconds(Segundos)
+        Do
+            Esperar(0.2)
+        Loop Until C.IsDisposed OrElse (C.Comenzar.Text = "Comenzar" And Not C.TimerComu.Enabled) OrElse Now > Hasta
+        Return C
+    End Function
+
+    <Fact>
+    Public Sub Baja_Las_Fichadas_Las_Guarda_Con_Su_Persona_Y_Borra_El_Equipo()
+        EnHilo(Sub()
+                   Arrancar()
+                   Dim Hoy As String = Format(Now, "MMdd")
+                   Using T As New TerminalDePrueba("00123", "20 " & Hoy & "0800 001234", "21 " & Hoy & "1700 001234", "20 " & Hoy & "1800 009999")
+                       Cargar_Equipo_Y_Persona("00123", T.Puerto)
+                       Comunicar()
+                       Dim Dia As String() = File.ReadAllLines(DirAcu & ACU & Format(Now, "yyMMdd") & ".txt")
+                       Assert.Equal(3, Dia.Length)
+                       Assert.Equal(Format(Now, "yyyyMMdd") & "0800;00123;20;20;001234;1;Entrada;;;E;;", Dia(0))
+                       Assert.Equal(Format(Now, "yyyyMMdd") & "1700;00123;21;21;001234;1;Salida;;;S;;", Dia(1))
+                       Assert.StartsWith(Format(Now, "yyyyMMdd") & "1800;00123;20;20;009999;0;", Dia(2))
+                       Assert.Contains("2", T.Comandos())
+                       Assert.Equal("", File.ReadAllText(T.Fichadas))
+                       Assert.True(File.Exists(DirFCr & "FC" & Format(Now, "yyMMdd") & ".TXT"))
+                       Assert.NotEqual("", Equipo(1).LastComu)
+                       Assert.Contains("Comunicado con equipo Puerta", File.ReadAllText(DirApp & "ZENBETECWin.log"))
+                   End Using
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Pone_En_Hora_Sin_Bajar_Fichadas()
+        EnHilo(Sub()
+                   Arrancar()
+                   Using T As New TerminalDePrueba("00124", "20 01010800 001234")
+                       Cargar_Equipo_Y_Persona("00124", T.Puerto)
+                       Comunicar(SoloHora:=True)
+                       Dim Comandos As String() = T.Comandos()
+                       Assert.Contains(Comandos, Function(c) c.StartsWith("1" & Format(Now, "yyMMdd")) And c.Length = 14)
+                       Assert.DoesNotContain("0", Comandos)
+                       Assert.DoesNotContain("2", Comandos)
+                       Assert.NotEqual("", File.ReadAllText(T.Fichadas))
+                   End Using
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Un_Equipo_Que_No_Contesta_No_Queda_Comunicado()
+        EnHilo(Sub()
+                   Arrancar()
+                   Dim Libre As New Net.Sockets.UdpClient(0)
+                   Dim Puerto As Integer = CType(Libre.Client.LocalEndPoint, Net.IPEndPoint).Port
+                   Libre.Close()
+                   Cargar_Equipo_Y_Persona("00125", Puerto)
+                   Comunicar(Segundos:=90)
+                   Assert.Equal("", Equipo(1).LastComu)
+                   Dim Log As String = File.ReadAllText(DirApp & "ZENBETECWin.log")
+                   Assert.Contains("No se comunica con equipo Puerta", Log)
+                   Assert.DoesNotContain("Comunicado con equipo", Log)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub La_Comunicacion_Automatica_Abre_El_Comunicador_A_La_Hora()
+        EnHilo(Sub()
+                   Arrancar()
+                   CadaCuantoComunico = "Cada 24 horas;" & Format(Now.AddMinutes(-1), "HH:mm")
+                   Preparar_Proxima_Comunicacion()
+                   Formas.CyvaNex.Timer2.Enabled = True
+                   Esperar(1.5)
+                   Assert.False(FormComunicadorActivo)
+                   CadaCuantoComunico = "Cada 24 horas;" & Format(Now, "HH:mm")
+                   Esperar(1.5)
+                   Assert.True(FormComunicadorActivo)
+                   Assert.True(Comunicando)
+                   Formas.Comunicador.Close()
+                   Formas.CyvaNex.Timer2.Enabled = False
+                   Comunicacion_Automatica = False
+               End Sub)
+    End Sub
+End Class
