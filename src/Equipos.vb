@@ -56,6 +56,7 @@ Public Class Equipos
     End Sub
 
     Private Sub Cargar_Equipos_Local()
+        Cargando = True
         Grid1.Visible = False
 
         Grid1.Rows.Clear()
@@ -78,6 +79,7 @@ Public Class Equipos
         Grid1.Columns("Tipo").ReadOnly = (UserLevel < 9998)
 
         Grid1.Visible = True
+        Cargando = False
     End Sub
 
     Private Sub Remover_Timbres_Del_Equipo(ByVal Serie As String)
@@ -167,7 +169,7 @@ Public Class Equipos
         Mostrar_Este_Equipos()
     End Sub
 
-    Private Sub Grid1_CellEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles Grid1.CellEnter
+    Private Sub Grid1_CellEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles Grid1.CellEnter, Grid1.CellClick
         ActuFila = e.RowIndex
         ActuColu = e.ColumnIndex
 

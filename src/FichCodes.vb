@@ -109,6 +109,10 @@ Public Class FichCodes
         menuSalvar.BackColor = IIf(menuSalvar.BackColor = BackColor, Color.Red, BackColor)
     End Sub
 
+    Private Sub menuSalir_Click(sender As System.Object, e As System.EventArgs) Handles menuSalir.Click
+        Me.Close()
+    End Sub
+
     Private Sub menuSalvar_Click(sender As System.Object, e As System.EventArgs) Handles menuSalvar.Click
         Salvar_Codigos_De_Todos_Los_Equipos()
         Cargar_Codigos_De_Fichadas()

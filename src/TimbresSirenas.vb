@@ -70,6 +70,8 @@ Public Class TimbresSirenas
         Next I
         Botones(False)
         If GridT.Rows.Count > 0 Then
+            ' La celda en edición toma los valores recién cargados antes de ordenar.
+            GridT.CancelEdit()
             GridT.Sort(GridT.Columns("Hora"), System.ComponentModel.ListSortDirection.Ascending)
         End If
         TimerSave.Enabled = False

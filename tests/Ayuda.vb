@@ -52,6 +52,10 @@ Module Ayuda
         App_Inicio()
         Validar_Usuario("Supervisor", "")
         Formas.CyvaNex.Show()
+        Respuestas.Clear()
+        Vistos.Clear()
+        AlVer = Nothing
+        Responder()
         Return Carpeta
     End Function
 
@@ -101,5 +105,21 @@ Module Datos
         Cargar_Equipos()
         Cargar_Codigos_De_Fichadas()
         Cargar_Personas()
+    End Sub
+End Module
+
+Module Grillas
+    ' Pone la celda actual en (Columna, Fila). Mono avisa CellEnter solo cuando cambia la columna, así
+    ' que pasa antes por otra columna de la misma fila.
+    Sub Seleccionar(ByVal Grilla As DataGridView, ByVal Fila As Integer, Optional ByVal Columna As Integer = 0)
+        Grilla.CurrentCell = Grilla.Item(IIf(Columna = 0, 1, 0), Fila)
+        Grilla.CurrentCell = Grilla.Item(Columna, Fila)
+    End Sub
+
+    ' Escribe en la celda como el usuario: la celda queda actual y su edición toma el valor.
+    Sub Escribir(ByVal Grilla As DataGridView, ByVal Columna As String, ByVal Fila As Integer, ByVal Valor As Object)
+        Seleccionar(Grilla, Fila, Grilla.Columns(Columna).Index)
+        Grilla.Item(Columna, Fila).Value = Valor
+        Grilla.CancelEdit()
     End Sub
 End Module
