@@ -148,7 +148,7 @@ End Class
 Namespace My
     Partial Friend Class MyApplication
         Protected Overrides Sub OnCreateMainForm()
-            DirApp = System.Windows.Forms.Application.StartupPath & "\"
+            DirApp = System.Windows.Forms.Application.StartupPath & IO.Path.DirectorySeparatorChar
             App_Inicio()
             Me.MainForm = Global.CyvaNex.CyvaNex
             AddHandler Me.MainForm.Shown, Sub() Global.CyvaNex.CyvaNex.Comenzar_Sesion()

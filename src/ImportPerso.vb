@@ -192,55 +192,20 @@ Public Class ImportPerso
                     frPersona.Tarjeta2 = Val(Strings.Left(Linea, Z - 1).Trim())
                 ElseIf Col <= 12 Then
                     ' Columns 6 to 12 map to division types 1 to 7.
-                    DivisRet = Col - 5
-                    Dim p1 As Integer = 0
-                    For p1 = 1 To MaxIdDivi
-                        ' An empty name ends the scan, because the used entries are taken to be
-                        ' contiguous from slot 1.
-                        If DatoDivis(p1).Nombre = Nothing Or DatoDivis(p1).Nombre = "" Then
-                            DatoDivis(p1).Nombre = ""
-                            P = 0
-                            Salir = False
-                            Exit For
-                        End If
-                        If DatoDivis(p1).Tipo = DivisRet And DatoDivis(p1).Nombre = Strings.Left(Linea, Z - 1).Trim() Then
-                            If DatoDivis(p1).Tipo = 1 Then
-                                frPersona.Divi1 = DatoDivis(p1).IdD
-                            ElseIf DatoDivis(p1).Tipo = 2 Then
-                                frPersona.Divi2 = DatoDivis(p1).IdD
-                            ElseIf DatoDivis(p1).Tipo = 3 Then
-                                frPersona.Divi3 = DatoDivis(p1).IdD
-                            ElseIf DatoDivis(p1).Tipo = 4 Then
-                                frPersona.Divi4 = DatoDivis(p1).IdD
-                            ElseIf DatoDivis(p1).Tipo = 5 Then
-                                frPersona.Divi5 = DatoDivis(p1).IdD
-                            ElseIf DatoDivis(p1).Tipo = 6 Then
-                                frPersona.Divi6 = DatoDivis(p1).IdD
-                            ElseIf DatoDivis(p1).Tipo = 7 Then
-                                frPersona.Divi7 = DatoDivis(p1).IdD
-                            End If
-                            Salir = True
-                            Exit For
-                        End If
-                        P = 0
-                        Salir = False
-                    Next
-                    ' No existing division of this type has this name, so a new one is appended
-                    ' with IdD equal to its slot.
-                    If Not Salir Then
-                        MaxIdDivi += 1
-                        P = MaxIdDivi
-                        DatoDivis(MaxIdDivi).IdD = MaxIdDivi
-                        DatoDivis(MaxIdDivi).Tipo = DivisRet
-                        DatoDivis(MaxIdDivi).Nombre = Strings.Left(Linea, Z - 1).Trim()
-                        DatoDivis(MaxIdDivi).Propi = 0
-                    End If
+                    DivisRet = Check_Existe_Division(Strings.Left(Linea, Z - 1).Trim(), Col - 5)
+                    If Col = 6 Then frPersona.Divi1 = DivisRet
+                    If Col = 7 Then frPersona.Divi2 = DivisRet
+                    If Col = 8 Then frPersona.Divi3 = DivisRet
+                    If Col = 9 Then frPersona.Divi4 = DivisRet
+                    If Col = 10 Then frPersona.Divi5 = DivisRet
+                    If Col = 11 Then frPersona.Divi6 = DivisRet
+                    If Col = 12 Then frPersona.Divi7 = DivisRet
                 ElseIf Col = 13 Then
                     ' The text is read as YYYYMMDD. For example, "19850317" gives DateSerial(1985,
                     ' 3, 17).
                     frPersona.FechaNac = DateSerial(Val(Mid(Strings.Left(Linea, Z - 1).Trim(), 1, 4)), Val(Mid(Strings.Left(Linea, Z - 1).Trim(), 5, 2)), Val(Mid(Strings.Left(Linea, Z - 1).Trim(), 7, 2)))
                 ElseIf Col = 14 Then
-                    frPersona.FEgreso = #1/1/1900#
+                    If Strings.Left(Linea, Z - 1).Trim() <> "" Then frPersona.FIngreso = DateSerial(Val(Mid(Strings.Left(Linea, Z - 1).Trim(), 1, 4)), Val(Mid(Strings.Left(Linea, Z - 1).Trim(), 5, 2)), Val(Mid(Strings.Left(Linea, Z - 1).Trim(), 7, 2)))
                 ElseIf Col = 15 Then
                     If Not Strings.Left(Linea, Z - 1).Trim() = "" Then
                         ' Only the first character of the field decides: M/1 gives 1, F/0 gives 0,

@@ -24,7 +24,7 @@ Partial Module MainModule
         ' TempFile is shared by every save in this module, so two saves must not run at the same
         ' time.
         FileOpen(hndl, TempFile, OpenMode.Output)
-        PrintLine(hndl, "Id;Status;Legajo;Tarjeta1;Tarjeta2;Documento;Divi;Divi2;Divi3;Divi4;Divi5;Divi6;Divi7;FechaNac;Sexo;Apellido;Nombre;Horario;Ingreso;Egreso")
+        PrintLine(hndl, "Id;Status;Legajo;Tarjeta1;Tarjeta2;Documento;Divi;Divi2;Divi3;Divi4;Divi5;Divi6;Divi7;FechaNac;Sexo;Apellido;Nombre;Horario;Ingreso;Egreso;PaswZK")
         ' Slot 0 is never written. Persona must hold at least MaxPersonas + 1 entries, and an Id
         ' of 0 or less marks an empty slot.
         For xP = 1 To MaxPersonas
@@ -72,7 +72,8 @@ Partial Module MainModule
                         Trim(Persona(xP).Nombre) & ";" &
                         Persona(xP).Horario & ";" &
                             IIf(Format(Persona(xP).FIngreso, "yyyyMMdd") = "19000101", "19000101", Format(Persona(xP).FIngreso, "yyyyMMdd")) & ";" &
-                            IIf(Format(Persona(xP).FEgreso, "yyyyMMdd") = "19000101", "19000101", Format(Persona(xP).FEgreso, "yyyyMMdd")))
+                            IIf(Format(Persona(xP).FEgreso, "yyyyMMdd") = "19000101", "19000101", Format(Persona(xP).FEgreso, "yyyyMMdd")) & ";" &
+                            Persona(xP).PaswZK)
 
                 Catch ex As Exception
                     MsgBox(ex.Message)

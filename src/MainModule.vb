@@ -504,20 +504,22 @@ Partial Module MainModule
     Public PuertoIP As Integer
 
     ''' <summary>
-    ''' Inicio de la aplicación: carpetas bajo DirApp (que debe terminar en "\"), nombres de los
-    ''' archivos, tamaños de las tablas, parámetros del INI, conversión de versión y carga de datos.
+    ''' Inicio de la aplicación: carpetas bajo DirApp (que termina en el separador del sistema, "\" en
+    ''' Windows), nombres de los archivos, tamaños de las tablas, parámetros del INI, conversión de
+    ''' versión y carga de datos.
     ''' </summary>
     Public Sub App_Inicio()
-        DirFiles = DirApp & "Archivos\"
-        DirIni = DirApp & "Ini\"
-        DirBKP = DirApp & "Backups\"
-        DirMon = DirApp & "Monitor\"
-        DirAcu = DirApp & "Acumulados\"
-        DirFic = DirApp & "Fichadas\"
-        DirFCr = DirApp & "FichadasCrudas\"
-        DirFoto = DirApp & "Fotos\"
-        DirHTmp = DirApp & "Huellas\"
-        DirDump = DirApp & "Dump\"
+        Dim S As String = IO.Path.DirectorySeparatorChar
+        DirFiles = DirApp & "Archivos" & S
+        DirIni = DirApp & "Ini" & S
+        DirBKP = DirApp & "Backups" & S
+        DirMon = DirApp & "Monitor" & S
+        DirAcu = DirApp & "Acumulados" & S
+        DirFic = DirApp & "Fichadas" & S
+        DirFCr = DirApp & "FichadasCrudas" & S
+        DirFoto = DirApp & "Fotos" & S
+        DirHTmp = DirApp & "Huellas" & S
+        DirDump = DirApp & "Dump" & S
         For Each Carpeta As String In New String() {DirFiles, DirIni, DirBKP, DirMon, DirAcu, DirFic, DirFCr, DirFoto, DirHTmp, DirDump}
             If Not IO.Directory.Exists(Carpeta) Then MkDir(Carpeta)
         Next

@@ -161,6 +161,7 @@ Partial Public Class Personas
             inTarjeta1.Text = IdPer
         End If
         inTarjeta2.Text = Persona(IdPer).Tarjeta2
+        inPaswZK.Text = Persona(IdPer).PaswZK
         DTIngreso.Value = Persona(IdPer).FIngreso
 
         If (Persona(IdPer).Status And 1) = 0 Then
@@ -190,6 +191,7 @@ Partial Public Class Personas
                     ' For example, a width of 200 with picTama at 400 by 600 gives a height of
                     ' 300.
                     picFoto.Height = (picFoto.Width / picTama.Width) * picTama.Height
+                    fs.Position = 0
                     picFoto.Image = Image.FromStream(fs)
                     fs.Close()
                     btBorrarFoto.Visible = True
@@ -294,6 +296,7 @@ Partial Public Class Personas
                 Exit For
             End If
         Next
+        If IdPer > MaxIdPer Then MaxIdPer = IdPer
         ' In mode 3 the card number is the record index, so it can only be set after a slot is
         ' chosen.
         If QueIdentificaHuella = 3 Then

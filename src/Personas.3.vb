@@ -55,8 +55,8 @@ Partial Public Class Personas
         Persona(IdPer).Divi6 = Val(Microsoft.VisualBasic.Right(CBDivision6.SelectedItem, 5))
         Persona(IdPer).Divi7 = Val(Microsoft.VisualBasic.Right(CBDivision7.SelectedItem, 5))
         Persona(IdPer).FIngreso = DTIngreso.Value
-        Persona(IdPer).FEgreso = DTIngreso.Value
-        Persona(IdPer).PaswZK = DTIngreso.Value
+        Persona(IdPer).FEgreso = DTEgreso.Value
+        Persona(IdPer).PaswZK = inPaswZK.Text
 
     End Sub
 
@@ -84,7 +84,7 @@ Partial Public Class Personas
         Cargar_Personas_Local(True)
     End Sub
 
-    Private Sub Personas_Leave(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Personas_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Leave
         Salvar_ZENBETECWinINI()
         CerrarCamara()
     End Sub
@@ -144,7 +144,7 @@ Partial Public Class Personas
             btBajados.Width = 248
             DTEgreso.Visible = 0
         End If
-        Label14.Visible = DTEgreso.Visible
+        Label24.Visible = DTEgreso.Visible
     End Sub
 
     Private Sub btReactivar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btReactivar.Click
@@ -240,9 +240,9 @@ Partial Public Class Personas
         Try
             Dim moniker As String = String.Empty
             moniker = MiDispositivo
+            CerrarCamara()
             VideoSource = New VideoCaptureDevice(moniker)
             AddHandler VideoSource.NewFrame, New NewFrameEventHandler(AddressOf video_NewFrame)
-            CerrarCamara()
             ' This asks the camera for 640x480 frames.
             VideoSource.DesiredFrameSize = New Size(640, 480)
             VideoSource.Start()
@@ -271,7 +271,7 @@ Partial Public Class Personas
             If ObliLegajo Then
                 picFoto.Image.Save(DirFoto & inLegajo.Text & ".jpg", ImageFormat.Jpeg)
             ElseIf ObliTNDoc Then
-                picFoto.Image.Save(DirFoto & SoloNumeros(inTNDoc.Text) & ".jpg", ImageFormat.Jpeg)
+                picFoto.Image.Save(DirFoto & inLegajo.Text & ".jpg", ImageFormat.Jpeg)
             End If
         Catch ex As Exception
             MessageBox.Show("Error de captura" & vbCrLf & ex.Message, "Configurar Cámaras", MessageBoxButtons.OK)
@@ -334,6 +334,7 @@ Partial Public Class Personas
                 ' picTama's size gives the aspect ratio, and picFoto's height is scaled to its
                 ' width.
                 picFoto.Height = (picFoto.Width / picTama.Width) * picTama.Height
+                rdr.Position = 0
                 picFoto.Image = Image.FromStream(rdr)
                 rdr.Close()
             Catch ex As Exception

@@ -63,30 +63,11 @@ Partial Public Class Personas
     End Sub
 
     Private Sub EliminarCH_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EliminarCH.Click
-        Dim Linea As String
-        Dim i As Integer
-        Dim j As Integer
         If GridChH.CurrentCell.RowIndex >= 0 Then
-            Linea = Strings.Left(GridChH(1, GridChH.CurrentCell.RowIndex).Value, 16)
-            ' Turns "yyyy-MM-dd HH:mm" into the 12-character "yyyyMMddHHmm" form that HorariosProg
-            ' stores in positions 6 to 17.
-            Linea = Replace(Replace(Replace(Linea, "-", ""), ":", ""), " ", "")
-            For j = 1 To 32000
-                If Val(Strings.Left(HorariosProg(j), 5)) = IdPer And Mid(HorariosProg(j), 6, 12) = Linea Then
-                    ' Removes entry j by shifting later entries down one slot. It stops once an
-                    ' empty entry has been copied down, which marks the end of the used part of
-                    ' the array.
-                    For i = j + 1 To 32000
-                        HorariosProg(i - 1) = HorariosProg(i)
-                        If HorariosProg(i) = "" Then
-                            Exit For
-                        End If
-                    Next
-                End If
-            Next
             GridChH.Rows.RemoveAt(GridChH.CurrentCell.RowIndex)
         End If
-        Salvar_Historicos_De_Horarios()
+        Salvar_Horarios_De_Esta_Persona()
+        Cargar_Horarios_De_Esta_Persona()
     End Sub
 
     Private Sub ModificarCH_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ModificarCH.Click
@@ -346,7 +327,7 @@ Partial Public Class Personas
                     Return 3
                 End If
                 ' A card 2 of "0" is never counted as a repeat.
-                If inTarjeta2.Text = Persona(i).Tarjeta2 And inTarjeta2.Text <> "0" Then
+                If Val(inTarjeta2.Text) = Persona(i).Tarjeta2 And Val(inTarjeta2.Text) <> 0 Then
                     Return 4
                 End If
             Else
@@ -360,7 +341,7 @@ Partial Public Class Personas
                 If inTNDoc.Text = Persona(i).TNDocumento And IdPer <> i Then
                     Return 3
                 End If
-                If inTarjeta2.Text = Persona(i).Tarjeta2 And inTarjeta2.Text <> "0" And IdPer <> i Then
+                If Val(inTarjeta2.Text) = Persona(i).Tarjeta2 And Val(inTarjeta2.Text) <> 0 And IdPer <> i Then
                     Return 4
                 End If
             End If

@@ -38,7 +38,7 @@ Partial Public Class Personas
     Dim Activando As Boolean
     Dim Cargando As Boolean
 
-    Private Sub Personas_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Personas_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Cargar_Controles()
         Cargando = False
 
@@ -67,7 +67,7 @@ Partial Public Class Personas
     ''' Activated runs each time the form regains focus, so the lists are reloaded to pick up
     ''' changes made elsewhere.
     ''' </summary>
-    Private Sub Personas_Activated(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Personas_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
         Cargar_Divisiones_Local()
         Cargar_Filtros_Local()
         If PersonasFormateadas = True Then Cargar_Personas_Local(True)

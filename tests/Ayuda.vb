@@ -46,7 +46,7 @@ Module Ayuda
         For Each F As Form In Application.OpenForms.Cast(Of Form).Concat(Formas.CyvaNex.MdiChildren).Distinct.ToList()
             If F.Name <> "CyvaNex" Then F.Close() : F.Dispose()
         Next
-        Dim Carpeta As String = Path.Combine(Path.GetTempPath(), "cyvanex-" & Guid.NewGuid().ToString("N")) & "\"
+        Dim Carpeta As String = Path.Combine(Path.GetTempPath(), "cyvanex-" & Guid.NewGuid().ToString("N")) & Path.DirectorySeparatorChar
         Directory.CreateDirectory(Carpeta)
         DirApp = Carpeta
         App_Inicio()
@@ -114,6 +114,12 @@ Module Grillas
     Sub Seleccionar(ByVal Grilla As DataGridView, ByVal Fila As Integer, Optional ByVal Columna As Integer = 0)
         Grilla.CurrentCell = Grilla.Item(IIf(Columna = 0, 1, 0), Fila)
         Grilla.CurrentCell = Grilla.Item(Columna, Fila)
+    End Sub
+
+    ' Un clic del usuario en la celda.
+    Sub Clic(ByVal Grilla As DataGridView, ByVal Fila As Integer, Optional ByVal Columna As Integer = 0)
+        Seleccionar(Grilla, Fila, Columna)
+        GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Grilla, {New DataGridViewCellEventArgs(Columna, Fila)})
     End Sub
 
     ' Escribe en la celda como el usuario: la celda queda actual y su edición toma el valor.

@@ -144,7 +144,7 @@ Public Class CambioDeSerieTests
                    File.WriteAllLines(FileTimbres, {"Serie;Hora;DLMXJVSF;Duracion;Descripcion;", "13579;08:00;01111100;5;"})
                End Sub)
         Dim Exe As String = Path.Combine(Path.GetDirectoryName(GetType(CambioDeSerieTests).Assembly.Location), "Arnes.exe")
-        Dim Proceso As Process = Process.Start(New ProcessStartInfo("mono", $"""{Exe}"" ""{Carpeta.TrimEnd("\"c)}"" 777 No OK") With {.UseShellExecute = False})
+        Dim Proceso As Process = Process.Start(New ProcessStartInfo("mono", $"""{Exe}"" ""{Carpeta.TrimEnd(Path.DirectorySeparatorChar)}"" 777 No OK") With {.UseShellExecute = False})
         Assert.True(Proceso.WaitForExit(60000))
         Assert.True(File.Exists(Carpeta & "reiniciado"))
         For Each Archivo As String In {"Archivos/Equipos.txt", "Archivos/FileCodeFich.txt", "Archivos/Timbres.txt"}

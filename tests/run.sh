@@ -4,6 +4,8 @@ set -u
 cd "$(dirname "$0")/.."
 dotnet build tests/Tests.vbproj -nologo -v q || exit 1
 export MONO_IOMAP=all
+# El programa es para Windows en castellano: fechas día/mes y archivos en UTF-8.
+export LANG=es_AR.UTF-8
 paquetes=$(dotnet nuget locals global-packages -l | sed 's/^global-packages: //')
 corredor="$paquetes/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe"
 pantalla=""

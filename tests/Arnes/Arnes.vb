@@ -3,7 +3,7 @@
 ' se reinicia deja la marca "reiniciado", así el proceso que arranca Application.Restart termina solo.
 Module Arnes
     Sub Main(ByVal Args() As String)
-        DirApp = Args(0) & "\"
+        DirApp = Args(0) & Path.DirectorySeparatorChar
         If File.Exists(DirApp & "reiniciado") Then Exit Sub
         App_Inicio()
         Validar_Usuario("Supervisor", "")
