@@ -169,7 +169,7 @@ Public Class Equipos
         Mostrar_Este_Equipos()
     End Sub
 
-    Private Sub Grid1_CellEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles Grid1.CellEnter, Grid1.CellClick
+    Private Sub Grid1_CellEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles Grid1.CellEnter
         ActuFila = e.RowIndex
         ActuColu = e.ColumnIndex
 

@@ -82,6 +82,8 @@ Public Class HabiXAcceso
 
     Private Sub Cargar_Personas_Local()
         Dim SeTrajo As Boolean = False
+        ' Mientras se llena la grilla sus valores no son marcas del usuario.
+        Cargando = True
         GridP.Rows.Clear()
 
         For p As Integer = 1 To MaxPersonas
@@ -125,6 +127,7 @@ Public Class HabiXAcceso
         Next
         GridP.Sort(GridP.Columns(1), System.ComponentModel.ListSortDirection.Ascending)
         If GridP.Rows.Count > 0 Then GridP.CurrentCell = GridP.Rows(0).Cells(0)
+        Cargando = False
     End Sub
 
     Private Sub Cargar_Filtros_Local()
@@ -158,7 +161,7 @@ Public Class HabiXAcceso
         For p = 0 To f
             GridP.Item("GPHabi", p).Value = False
         Next
-        IdxHL = 0
+        IdxHL = -1
         chkTodos.Checked = False
         ' One character per person index, "1" = enabled. If no HabiList item matches, everybody
         ' shows unticked.
@@ -191,6 +194,8 @@ Public Class HabiXAcceso
             ' The Mid statement replaces one character in place, so LDH keeps its length. The
             ' 7-character key of the HabiList item is kept and only the flags are replaced.
             Mid(LDH, Val(GridP.Item("GPIdPer", e.RowIndex).Value), 1) = IIf(GridP.Item("GPHabi", e.RowIndex).Value, "1", "0")
+            ' Un acceso sin tabla recibe la suya.
+            If IdxHL < 0 Then HabiList.Items.Add(HeaderTH & LDH) : IdxHL = HabiList.Items.Count - 1
             HabiList.Items(IdxHL) = Mid(HabiList.Items(IdxHL), 1, 7) & LDH
         End If
     End Sub
@@ -249,6 +254,7 @@ Public Class HabiXAcceso
             Exit Sub 'Que no haga nada si el texto está vacío
         Else
             CBFiltros.SelectedIndex = 0
+            Cargando = True
             GridP.Rows.Clear()
 
             For ip As Integer = 1 To MaxPersonas
@@ -267,7 +273,7 @@ Public Class HabiXAcceso
             Next
             GridP.Sort(GridP.Columns(1), System.ComponentModel.ListSortDirection.Ascending)
             If GridP.Rows.Count > 0 Then GridP.CurrentCell = GridP.Rows(0).Cells(0)
-
+            Cargando = False
         End If
     End Sub
 

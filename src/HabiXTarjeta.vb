@@ -2,6 +2,7 @@ Public Class HabiXTarjeta
     Dim Cargando As Boolean = True
     Dim GridAccRI As Integer = 0
     Dim NoPudoComunicar As Boolean = False
+    Dim NombreAnterior As String = ""   ' nombre que tenía la lista renombrada, hasta que se salve
 
     Private Sub HabiXAcceso_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Cargar_Codigos_De_Fichadas()
@@ -325,9 +326,9 @@ Ultimala:
         Barra1.Value = 0
         Return True
     End Function
-    Private Function Enviar_Habilitados_M33(ByVal Tabla) As Object
+    Friend Function Enviar_Habilitados_M33(ByVal Tabla) As Object
         Espera(0.5)
-        If Not Mandar_Esto_Al_Equipo("X3T" & Tabla, 5) Then
+        If Not chkAddTarjetas.Checked AndAlso Not Mandar_Esto_Al_Equipo("X3T" & Tabla, 5) Then
             Conectado = False
             NoPudoComunicar = True
             Return False
@@ -409,6 +410,7 @@ Ultimala:
                 End If
             Next
             ' Only the combo entry is renamed here; the file changes only when the list is saved.
+            NombreAnterior = CBTarjeList.Items.Item(SelInd)
             CBTarjeList.Items.Item(SelInd) = Trim(inAcceHabi.Text)
             EnabledAll(True)
         End If
@@ -465,7 +467,7 @@ Ultimala:
             ' dropped.
             Do Until EOF(FicheroLect)
                 Leido = LineInput(FicheroLect)
-                If Leido = "[" + CBTarjeList.Text + "]" Then
+                If Leido = "[" + CBTarjeList.Text + "]" Or Leido = "[" + NombreAnterior + "]" Then
                     Do Until EOF(FicheroLect) Or TheEnd
                         Leido = LineInput(FicheroLect)
                         If Strings.Left(Leido, 1) <> "[" Then
@@ -489,6 +491,7 @@ Ultimala:
             FileClose(FicheroTemp)
             Kill(FileTarjeList)
             Rename(TempFile, FileTarjeList)
+            NombreAnterior = ""
         Else
             ' With no file yet, it is created holding only this list.
             FicheroSave = FreeFile()

@@ -549,7 +549,7 @@ Partial Module MainModule
         TempFile = DirApp & "Temporal.tmp"
         MyHostName = Environment.MachineName
 
-        MaxEquipos = 99
+        MaxEquipos = 500
         MaxPersonas = 8192
         MaxDivis = 1000
         MaxVisitas = 1000

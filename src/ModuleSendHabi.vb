@@ -24,7 +24,7 @@ Module ModuleSendHabi
         Dim Resp As Boolean = False
         For k = 1 To 500
 
-            If Equipo(k).Numero = CStr(Serie) Then
+            If Val(Equipo(k).Numero) = Serie And Equipo(k).Numero <> "" Then
                 ' From here on Equipo is indexed by IdEqu, so the Id value is used as the array
                 ' index, not k.
                 IdEqu = Equipo(k).Id
@@ -47,7 +47,7 @@ Module ModuleSendHabi
                     Resp = Enviar_Tarjetas_Equipo_LT8(Tarlist, Bar1, lbOcupado)
 
                 ElseIf Equipo(IdEqu).TipoEqu = "M33" Then
-                    Resp = Enviar_Tarjetas_Equipo_ZK(Tarlist, Tabla, Bar1, lbOcupado)
+                    Resp = HabiXTarjeta.Enviar_Habilitados_M33(Tabla)
 
                 End If
 
@@ -696,6 +696,10 @@ Module ModuleSendHabi
         ' A missing entry leaves LDigitos empty, and Val("") is 0, so the person is sent as
         ' disabled.
         Habi2Enviar = Microsoft.VisualBasic.Val(Microsoft.VisualBasic.Mid(LDigitos, p, 1))
+        ' Los envíos leen el equipo, la tabla y los habilitados de estas variables.
+        IdEqu = e
+        Tabla2S = l
+        LDH = LDigitos
         PararComunicaciones = False
 
         If Not Microsoft.VisualBasic.Left(Equipo(e).TipoEqu, 2) = "ZK" Then
