@@ -218,8 +218,8 @@ Public Class FormatoReg
         ' Counts through yyMMdd as a plain number, so 240131 to 240201 also tries 240132 to
         ' 240200; those files don't exist and are skipped.
         For FecAcu = Val(Format(DTDesde.Value, "yyMMdd")) To Val(Format(DTHasta.Value, "yyMMdd"))
-            If Not Dir(DirAcu & "S001" & FecAcu & ".TXT", FileAttribute.Normal) = "" Then
-                FileOpen(FF, DirAcu & "S001" & FecAcu & ".TXT", OpenMode.Input, OpenAccess.Default, OpenShare.Shared)
+            If Not Dir(DirAcu & ACU & FecAcu & ".TXT", FileAttribute.Normal) = "" Then
+                FileOpen(FF, DirAcu & ACU & FecAcu & ".TXT", OpenMode.Input, OpenAccess.Default, OpenShare.Shared)
                 Do While Not EOF(FF)
                     Fichero = LineInput(FF)
                     ' Characters 3 to 12 of a reading hold yyMMddHHmm. Both comparisons are
@@ -345,19 +345,18 @@ Public Class FormatoReg
                     ' Starts again from the template, since the previous record overwrote its copy
                     ' in place.
                     stemp = FormatoRegFile(0)
-                    IdEqu = Get_Id_Del_Equipo_Desde_Serie(Microsoft.VisualBasic.Right(linea, 5))
-                    ' The last 5 characters of a reading are the device serial; the rest holds the
-                    ' record code in characters 1-2, then the date and time.
-                    strFec = Microsoft.VisualBasic.Left(linea, linea.Length - 5)
-                    strPersona = Quien_Tiene_Esta_Tarjeta(Mid(strFec, 11))
-                    strPRES = Mid(strFec, 1, 2)
-                    strRES = ChangeCode(Mid(strFec, 7, 4), Equipo(IdEqu).Numero, Mid(strFec, 1, 2))
+                    ' The day-file record gives the terminal, codes, card and person.
+                    str_Fich(linea)
+                    IdEqu = Get_Id_Del_Equipo_Desde_Serie(strRegi.F_Equipo)
+                    strPersona = strRegi.F_IdPerso
+                    strPRES = strRegi.F_CodeO
+                    strRES = ChangeCode(Mid(linea, 9, 4), Equipo(IdEqu).Numero, strRegi.F_CodeO)
                     If LenT > 0 Then
-                        ' Card digits start at character 26 and are left-padded with zeros to the
-                        ' field width: "123" in a 6-wide field becomes "000123".
-                        Mid(stemp, Apos, LenT) = Microsoft.VisualBasic.Right("0000000000" & Mid(strFec, 26, LenT), LenT)
+                        ' The card is left-padded with zeros to the field width: "123" in a
+                        ' 6-wide field becomes "000123".
+                        Mid(stemp, Apos, LenT) = Microsoft.VisualBasic.Right("0000000000" & strRegi.F_Tarjeta, LenT)
                     End If
-                    strFec = Mid(strFec, 1, 12)
+                    strFec = Mid(linea, 1, 12)
                     If LenY > 0 Then
                         ' Positions 5, 7, 9 and 11 of strFec are month, day, hour and minute,
                         ' because the record code occupies the first two characters.
@@ -417,6 +416,7 @@ Public Class FormatoReg
                     If Val(Mid(stemp, Apos, LenT)) > 0 Then
                         PrintLine(FF, stemp)
                     End If
+                    Lintemp = linea
                 End If
             Next i
             FileClose(FF)

@@ -299,9 +299,9 @@ Public Class FormatoReg_MF
         ' also probes 240230 to 240299; those files do not exist, so Dir returns "" and they are
         ' skipped.
         For Dia = MesDesde To MesHasta
-            If Dir(DirAcu & "S001" & Dia & ".TXT") <> "" Then
+            If Dir(DirAcu & ACU & Dia & ".TXT") <> "" Then
                 ' Opened with shared access, so other processes can keep the day file open.
-                FileOpen(Nf, DirAcu & "S001" & Dia & ".TXT", OpenMode.Input, , OpenShare.Shared)
+                FileOpen(Nf, DirAcu & ACU & Dia & ".TXT", OpenMode.Input, , OpenShare.Shared)
                 Do While Not EOF(Nf)
                     Txt = LineInput(Nf)
                     Adc = False
@@ -455,11 +455,11 @@ Public Class FormatoReg_MF
                     Next
                     NombP = strRegi.F_IdPerso
                     TiFi = Strings.Left(Ff, Ff.Length - 5)
-                    Codigo = Mid(TiFi, 1, 2)
-                    Tarjeta = ChangeCode(Mid(TiFi, 7, 4), Equipo(IdEqu).Numero, Mid(TiFi, 1, 2))
-                    ' The card is taken from char 26 of the record and zero-padded on the left to
-                    ' H. For example, H=6 and "1234" give "001234".
-                    If H > 0 Then Mid(Lin, H1, H) = Strings.Right("0000000000" & Mid(TiFi, 26, H), H)
+                    Codigo = strRegi.F_CodeO
+                    Tarjeta = ChangeCode(Mid(Ff, 9, 4), Equipo(IdEqu).Numero, strRegi.F_CodeO)
+                    ' The card is zero-padded on the left to H. For example, H=6 and "1234" give
+                    ' "001234".
+                    If H > 0 Then Mid(Lin, H1, H) = Strings.Right("0000000000" & strRegi.F_Tarjeta, H)
                     ' Chars 1-12 are read as yyyyMMddHHmm: 1-4 year, 5-6 month, 7-8 day, 9-10
                     ' hour, 11-12 minute. With Y=2, only the last two digits of the year are
                     ' written.
@@ -502,6 +502,7 @@ Public Class FormatoReg_MF
                     ' Only lines whose card field reads as a number above zero are written, so
                     ' "000000" is dropped.
                     If Val(Mid(Lin, H1, H)) > 0 Then PrintLine(Np, Lin)
+                    UltTiFi = Ff
                 End If
             Next
 

@@ -148,7 +148,7 @@ Partial Public Class InformesPres
                             ' match.
                             For Dia = 1 To 64
                                 If Feriado(Dia) <> "" Then
-                                    If Format(Desd, "yyyy-MM-dd") = Mid(Feriado(Dia), 5) Then
+                                    If Format(Desd, "yyyy-MM-dd") = Strings.Right(Feriado(Dia), 10) Then
                                         Listados.Grid1(12, .Rows.Count - 1).Style.BackColor = Color.Gold
                                         Exit For
                                     End If
@@ -224,7 +224,7 @@ Partial Public Class InformesPres
                                     ElseIf Tipo = "PCalPyU" Then
                                         If InStr(EntCodes, "," & Capt & ",") > 0 Then
                                             ' Only the first entry of the day is kept, while every
-                                            ' exit overwrites 14, so the row shows the first entry
+                                            ' exit overwrites 16, so the row shows the first entry
                                             ' and the last exit.
                                             If Listados.Grid1.Item(13, .Rows.Count - 1).Value = "" And
                                                     Listados.Grid1.Item(14, .Rows.Count - 1).Value = "" Then
@@ -235,16 +235,16 @@ Partial Public Class InformesPres
                                                         Color.Red, Color.Green, Color.Blue)
                                             End If
                                         ElseIf InStr(SalCodes, "," & Capt & ",") > 0 Then
-                                            Listados.Grid1(14, .Rows.Count - 1).Value = Hora
-                                            Listados.Grid1(20, .Rows.Count - 1).Value = Hecho
-                                            Listados.Grid1(14, .Rows.Count - 1).Style.ForeColor =
+                                            Listados.Grid1(16, .Rows.Count - 1).Value = Hora
+                                            Listados.Grid1(22, .Rows.Count - 1).Value = Hecho
+                                            Listados.Grid1(16, .Rows.Count - 1).Style.ForeColor =
                                                     Choose(k + 1, Listados.Grid1.Item(0, .Rows.Count - 1).Style.ForeColor,
                                                     Color.Red, Color.Green, Color.Blue)
                                         End If
                                     ElseIf Tipo = "PPyU" Then
                                         If InStr(EntCodes, "," & Capt & ",") > 0 Or InStr(SalCodes, "," & Capt & ",") > 0 Then
                                             ' Direction is ignored here. The first matching punch
-                                            ' fills 13 and each later one overwrites 14, giving
+                                            ' fills 13 and each later one overwrites 16, giving
                                             ' the first and last punch.
                                             If Listados.Grid1.Item(13, .Rows.Count - 1).Value = "" And
                                                     Listados.Grid1.Item(14, .Rows.Count - 1).Value = "" Then
@@ -254,9 +254,9 @@ Partial Public Class InformesPres
                                                         Choose(k + 1, Listados.Grid1.Item(0, .Rows.Count - 1).Style.ForeColor,
                                                         Color.Red, Color.Green, Color.Blue)
                                             Else
-                                                Listados.Grid1(14, .Rows.Count - 1).Value = Hora
-                                                Listados.Grid1(20, .Rows.Count - 1).Value = Hecho
-                                                Listados.Grid1(14, .Rows.Count - 1).Style.ForeColor =
+                                                Listados.Grid1(16, .Rows.Count - 1).Value = Hora
+                                                Listados.Grid1(22, .Rows.Count - 1).Value = Hecho
+                                                Listados.Grid1(16, .Rows.Count - 1).Style.ForeColor =
                                                         Choose(k + 1, Listados.Grid1.Item(0, .Rows.Count - 1).Style.ForeColor,
                                                         Color.Red, Color.Green, Color.Blue)
                                             End If

@@ -136,7 +136,7 @@ Partial Public Class InformesPres
         Return DateSerial(Val(Strings.Right(TXT, 4)), Val(Mid(TXT, 4, 2)), Val(Strings.Left(TXT, 2)))
     End Function
 
-    Private Sub CBPeriodos_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub CBPeriodos_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CBPeriodos.SelectedIndexChanged
         DoH = 0
         ' Previous and next are offered only for indexes 2 and 3. Indexes from 4 on leave the
         ' dates as they are.
@@ -291,8 +291,8 @@ Partial Public Class InformesPres
                         .Grid1.Item(ColDiv7, .Grid1.Rows.Count - 1).Value = DatoDivis(Persona(idPer).Divi7).Nombre
                         ' A date on or before 1/1/1900 counts as not set, and the cell is left
                         ' blank.
-                        If Persona(idPer).FIngreso > #1/1/1900# Then .Grid1.Item(ColFIng, .Grid1.Rows.Count - 1).Value = Format(Persona(idPer).FIngreso, "yyyy-MM-dd")
-                        If Persona(idPer).FEgreso > #1/1/1900# Then .Grid1.Item(ColFEgre, .Grid1.Rows.Count - 1).Value = Format(Persona(idPer).FEgreso, "yyyy-MM-dd")
+                        If Persona(idPer).FIngreso > #1/1/1900# Then .Grid1.Item("FecIngre", .Grid1.Rows.Count - 1).Value = Format(Persona(idPer).FIngreso, "yyyy-MM-dd")
+                        If Persona(idPer).FEgreso > #1/1/1900# Then .Grid1.Item("FecEgres", .Grid1.Rows.Count - 1).Value = Format(Persona(idPer).FEgreso, "yyyy-MM-dd")
 
                         ' lazo los dias
                         For r As Integer = 0 To DateDiff(DateInterval.Day, DTDesde.Value, DTHasta.Value)
@@ -310,7 +310,7 @@ Partial Public Class InformesPres
                                 If Feriado(fei) = "" Then
                                     Exit For
                                 End If
-                                If Mid(Feriado(fei), 5) = .Grid1.Item(12, .Grid1.Rows.Count - 1).Value Then .Grid1.Item(12, .Grid1.Rows.Count - 1).Style.BackColor = Color.Gold
+                                If Strings.Right(Feriado(fei), 10) = .Grid1.Item(12, .Grid1.Rows.Count - 1).Value Then .Grid1.Item(12, .Grid1.Rows.Count - 1).Style.BackColor = Color.Gold
                             Next
 
                             ' a la ultima le agrego una fila en blanco, 

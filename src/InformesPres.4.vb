@@ -154,13 +154,13 @@ Partial Public Class InformesPres
         Return hmz
     End Function
 
-    Private Sub FList_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub FList_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles FList.MouseDown
         dragging = True
         PosicionX = e.X
         PosicionY = e.Y
     End Sub
 
-    Private Sub FList_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub FList_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles FList.MouseMove
         If dragging Then
             ' e.X and e.Y are relative to the list, so the grab offset stays fixed while it moves.
             FList.Location = New Point(FList.Location.X + e.X - PosicionX, FList.Location.Y + e.Y - PosicionY)
@@ -168,11 +168,11 @@ Partial Public Class InformesPres
         End If
     End Sub
 
-    Private Sub FList_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub FList_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles FList.MouseUp
         dragging = False
     End Sub
 
-    Private Sub btFeriados_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub btFeriados_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles btFeriados.MouseDown
         ' Toggles between 380 and 1000; any other position moves the list to 380.
         If UserLevel >= 9998 And e.Button = MouseButtons.Right Then FList.Left = IIf(FList.Left = 380, 1000, 380)
     End Sub

@@ -161,34 +161,34 @@ Partial Public Class InformesPres
         End If
     End Sub
 
-    Private Sub GridFeri_RowEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
+    Private Sub GridFeri_RowEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles GridFeri.RowEnter
         FeriRow = e.RowIndex
     End Sub
 
 
-    Private Sub DTDesde_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub DTDesde_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DTDesde.ValueChanged
         ' Keeps the range ordered: moving one end past the other drags the other along.
         If DTHasta.Value < DTDesde.Value Then DTHasta.Value = DTDesde.Value
     End Sub
 
-    Private Sub DTHasta_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub DTHasta_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DTHasta.ValueChanged
         If DTDesde.Value > DTHasta.Value Then DTDesde.Value = DTHasta.Value
     End Sub
 
-    Private Sub CheckBox1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub CheckBox1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox1.CheckedChanged
         ' Changes made while the form is loading are not counted as user edits.
         If Cargando Then Exit Sub
         HuboCambios = True
         ChkFichCal = CheckBox1.Checked
     End Sub
 
-    Private Sub CheckBox2_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub CheckBox2_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox2.CheckedChanged
         If Cargando Then Exit Sub
         HuboCambios = True
         ChkPriUlt = CheckBox2.Checked
     End Sub
 
-    Private Sub chkTMinDesc_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub chkTMinDesc_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkTMinDesc.CheckedChanged
         If Cargando Then Exit Sub
         HuboCambios = True
         ChkMinimo12H = chkTMinDesc.Checked
@@ -197,17 +197,17 @@ Partial Public Class InformesPres
         MinimoDescanso = DatePart(DateInterval.Hour, DTMinDescanso.Value) * 60 + DatePart(DateInterval.Minute, DTMinDescanso.Value)
     End Sub
 
-    Private Sub btAntes_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btAntes_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btAntes.Click
         ' Desde moves back first, so neither date passes the other partway through the shift.
         DTDesde.Value = DTDesde.Value.AddDays(-1)
         DTHasta.Value = DTHasta.Value.AddDays(-1)
     End Sub
 
-    Private Sub btDespues_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btDespues_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btDespues.Click
         DTDesde.Value = DTDesde.Value.AddDays(1)
         DTHasta.Value = DTHasta.Value.AddDays(1)
     End Sub
-    Private Sub AgregarF_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub AgregarF_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AgregarF.Click
         Dim n As Integer
         If Cargando Then Exit Sub
         For n = 0 To GridFeri.Rows.Count - 1
@@ -225,7 +225,7 @@ Partial Public Class InformesPres
         lbQtyFer.Text = GridFeri.Rows.Count & " feriados cargados"
     End Sub
 
-    Private Sub EliminarFeri_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub EliminarFeri_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EliminarFeri.Click
         If FeriRow >= 0 Then GridFeri.Rows.RemoveAt(FeriRow)
         FeriRow = FeriRow - 1
         GuardarFeri.Enabled = True
@@ -239,7 +239,7 @@ Partial Public Class InformesPres
         End If
     End Sub
 
-    Private Sub GuardarFeri_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub GuardarFeri_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GuardarFeri.Click
         Dim n As Integer
         ' Slots 1 to 64 are blanked so holidays deleted since the last save are not kept; row 0
         ' goes into slot 1.
@@ -256,21 +256,21 @@ Partial Public Class InformesPres
         lbQtyFer.Text = GridFeri.Rows.Count & " feriados cargados"
     End Sub
 
-    Private Sub CloseFeriados_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub CloseFeriados_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CloseFeriados.Click
         GBFeriados.Visible = False
         chkPerTodos.Visible = True
         PerList.Visible = True
         btFeriados.Text = "Definir feriados"
     End Sub
 
-    Private Sub DTMinDescanso_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub DTMinDescanso_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DTMinDescanso.ValueChanged
         If Cargando Then Exit Sub
         HuboCambios = True
         ChkMinimo12H = chkTMinDesc.Checked
         DTMinDescanso.Enabled = chkTMinDesc.Checked
         MinimoDescanso = DatePart(DateInterval.Hour, DTMinDescanso.Value) * 60 + DatePart(DateInterval.Minute, DTMinDescanso.Value)
     End Sub
-    Private Sub DatosList_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub DatosList_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DatosList.SelectedIndexChanged
         If Cargando Then Exit Sub
         HuboCambios = True
     End Sub

@@ -43,6 +43,181 @@ Partial Public Class InformesPres
         Fijar_Periodo(DateSerial(D.Year, D.Month, 1), DateSerial(D.Year, D.Month + 1, 0))
     End Sub
 
+    Private Sub InformesPres_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+        Dim Prop As String
+        Cargando = True
+        ReDim H_Dias(366)
+        FeriRow = -1
+        Desde = Today
+        ' Los accesos de los códigos válidos, con entrada o salida según sus propiedades
+        GridAcc.Rows.Clear()
+        For k As Integer = 1 To 16384
+            If CodeFich(k).Serie <> "" And CodeFich(k).CFValido And Trim(CodeFich(k).Acceso) <> "" Then
+                For r As Integer = 0 To GridAcc.Rows.Count
+                    If r = GridAcc.Rows.Count Then
+                        Prop = CodeFich(k).Propiedades
+                        GridAcc.Rows.Add(True, Trim(CodeFich(k).Acceso), IIf(InStr(Prop, "E") > 0, "E", IIf(InStr(Prop, "S") > 0, "S", "")))
+                        Exit For
+                    ElseIf GridAcc.Item(1, r).Value = Trim(CodeFich(k).Acceso) Then
+                        Exit For
+                    End If
+                Next
+            End If
+        Next
+        CBFiltros.Items.Clear()
+        CBFiltros.Items.Add("")
+        For n As Integer = 1 To 100
+            If FiltrosPer(n).Nombre = "" Then Exit For
+            CBFiltros.Items.Add(FiltrosPer(n).Nombre)
+        Next
+        Cargar_Personas_Local(0)
+        DatosList.Items.Clear()
+        For n As Integer = 0 To 14
+            DatosList.Items.Add(DatosInfPre(n).Descripcion, DatosInfPre(n).Activo = 1)
+        Next
+        CBPeriodos.Items.Clear()
+        CBPeriodos.Items.AddRange(New String() {"Día", "Semana", "Quincena", "Mes"})
+        CBBreack.Items.Clear()
+        CBBreack.Items.AddRange(New String() {"Sin corte", "0:15", "0:30", "0:45", "1:00", "1:30", "2:00"})
+        CBBreack.SelectedIndex = 0
+        CheckBox1.Checked = ChkFichCal
+        CheckBox2.Checked = ChkPriUlt
+        chkTMinDesc.Checked = ChkMinimo12H
+        DTMinDescanso.Value = DTMinDescanso.Value.Date.AddMinutes(MinimoDescanso)
+        DTMinDescanso.Enabled = ChkMinimo12H
+        CBPeriodos.SelectedIndex = 0
+        Cargando = False
+    End Sub
+
+    ''' <summary>
+    ''' Las personas activas que pasan el filtro elegido; el índice va al final de cada ítem.
+    ''' </summary>
+    Private Sub Cargar_Personas_Local(ByVal IdFiltro As Integer)
+        PerList.Items.Clear()
+        For p As Integer = 1 To MaxPersonas
+            If Persona(p).Id > 0 And (Persona(p).Status And 1) = 1 And Persona_En_El_Filtro(IdFiltro, p) Then
+                PerList.Items.Add(Persona(p).Apellido & ", " & Persona(p).Nombre & Space(100) & p)
+            End If
+        Next
+    End Sub
+
+    Private Sub btHacerInforme_Click(sender As Object, e As EventArgs) Handles btHacerInforme.Click
+        Dim Tipo As String = "P" & IIf(ChkFichCal, "Cal", "") & IIf(ChkPriUlt, "PyU", "")
+        ' Entradas y salidas según la columna E/S, más las fichadas virtuales de Listados
+        EntCodes = ",VIRTUALE,"
+        SalCodes = ",VIRTUALS,"
+        For r As Integer = 0 To GridAcc.Rows.Count - 1
+            If UCase(GridAcc.Item(2, r).Value) = "E" Then EntCodes &= Trim(GridAcc.Item(1, r).Value) & ","
+            If UCase(GridAcc.Item(2, r).Value) = "S" Then SalCodes &= Trim(GridAcc.Item(1, r).Value) & ","
+        Next
+        Listados.TipoList = "P"
+        Prepare_Pantalla_Listados(Tipo)
+        If chkTMinDesc.Checked Then
+            Generar_Informe_Pre_Cor()
+        Else
+            Generar_Informe_Pre(Tipo, PBFich)
+        End If
+        Listados.Show()
+        Listados.BringToFront()
+    End Sub
+
+    Private Sub Cerrar_Click(sender As Object, e As EventArgs) Handles Cerrar.Click
+        Me.Close()
+    End Sub
+
+    Private Sub InformesPres_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
+        If Not HuboCambios Then Exit Sub
+        For n As Integer = 0 To 14
+            DatosInfPre(n).Descripcion = DatosList.Items(n)
+            DatosInfPre(n).Activo = IIf(DatosList.GetItemChecked(n), 1, 0)
+        Next
+        Salvar_ZENBETECWinINI()
+    End Sub
+
+    Private Sub chkAccTodos_CheckedChanged(sender As Object, e As EventArgs) Handles chkAccTodos.CheckedChanged
+        For r As Integer = 0 To GridAcc.Rows.Count - 1
+            GridAcc.Item(0, r).Value = chkAccTodos.Checked
+        Next
+    End Sub
+
+    Private Sub chkPerTodos_CheckedChanged(sender As Object, e As EventArgs) Handles chkPerTodos.CheckedChanged
+        SetChecked(PerList, chkPerTodos.Checked)
+    End Sub
+
+    Private Sub CBFiltros_SelectedIndexChanged(sender As Object, e As EventArgs) Handles CBFiltros.SelectedIndexChanged
+        Dim IdFiltro As Integer = 0
+        For n As Integer = 1 To 100
+            If CBFiltros.Text <> "" And FiltrosPer(n).Nombre = CBFiltros.Text Then IdFiltro = n : Exit For
+        Next
+        Cargar_Personas_Local(IdFiltro)
+    End Sub
+
+    Private Sub FiltrarPersonas_Click(sender As Object, e As EventArgs) Handles FiltrarPersonas.Click
+        FiltroPer.MdiParent = Me.MdiParent
+        FiltroPer.Show()
+    End Sub
+
+    Private Sub BuscarPer_Click(sender As Object, e As EventArgs) Handles BuscarPer.Click
+        Buscar_Personas_Por_Parte(CBFiltros, PerList, BusText.Text)
+    End Sub
+
+    Private Sub BusText_KeyDown(sender As Object, e As KeyEventArgs) Handles BusText.KeyDown
+        If e.KeyCode = Keys.Enter Then Buscar_Personas_Por_Parte(CBFiltros, PerList, BusText.Text)
+    End Sub
+
+    ' El período anterior contiene el día previo a DTDesde; el posterior, el siguiente a DTHasta.
+    Private Sub btAnterior_Click(sender As Object, e As EventArgs) Handles btAnterior.Click
+        Desde = DTDesde.Value.Date.AddDays(-1)
+        Seleccionar_Periodo()
+    End Sub
+
+    Private Sub btPosterior_Click(sender As Object, e As EventArgs) Handles btPosterior.Click
+        Desde = DTHasta.Value.Date.AddDays(1)
+        Seleccionar_Periodo()
+    End Sub
+
+    Private Sub btQueDatos_Click(sender As Object, e As EventArgs) Handles btQueDatos.Click
+        If GBDatosInfo.Left > Me.ClientSize.Width Then
+            GBDatosInfo.Location = PerList.Location
+            GBDatosInfo.BringToFront()
+        Else
+            GBDatosInfo.Left = 749
+        End If
+    End Sub
+
+    Private Sub btSubeDato_Click(sender As Object, e As EventArgs) Handles btSubeDato.Click
+        If DatosList.SelectedIndex > 0 Then Mover_Dato(DatosList.SelectedIndex, DatosList.SelectedIndex - 1)
+    End Sub
+
+    Private Sub btBajaDato_Click(sender As Object, e As EventArgs) Handles btBajaDato.Click
+        If DatosList.SelectedIndex >= 0 And DatosList.SelectedIndex < DatosList.Items.Count - 1 Then Mover_Dato(DatosList.SelectedIndex, DatosList.SelectedIndex + 1)
+    End Sub
+
+    Private Sub Mover_Dato(ByVal De As Integer, ByVal A As Integer)
+        Dim Dato As String = DatosList.Items(De)
+        Dim Marca As Boolean = DatosList.GetItemChecked(De)
+        DatosList.Items(De) = DatosList.Items(A)
+        DatosList.SetItemChecked(De, DatosList.GetItemChecked(A))
+        DatosList.Items(A) = Dato
+        DatosList.SetItemChecked(A, Marca)
+        DatosList.SelectedIndex = A
+        HuboCambios = True
+    End Sub
+
+    Private Sub btFeriados_Click(sender As Object, e As EventArgs) Handles btFeriados.Click
+        GridFeri.Rows.Clear()
+        For n As Integer = 1 To 64
+            If Feriado(n) <> "" Then GridFeri.Rows.Add(Trim(Strings.Left(Feriado(n), Feriado(n).Length - 10)), Strings.Right(Feriado(n), 10))
+        Next
+        lbQtyFer.Text = GridFeri.Rows.Count & " feriados cargados"
+        FeriRow = IIf(GridFeri.Rows.Count > 0, 0, -1)
+        GuardarFeri.Enabled = False
+        GBFeriados.Visible = True
+        GBFeriados.BringToFront()
+        chkPerTodos.Visible = False
+        PerList.Visible = False
+    End Sub
+
 
     ''' <summary>
     ''' Builds the 25 report columns. Personal-data columns follow DatosList order, and the fixed
@@ -51,6 +226,7 @@ Partial Public Class InformesPres
     Private Sub Prepare_Pantalla_Listados(ByVal Tipo As String)
         Listados.MdiParent = CyvaNex
         With Listados.Grid1
+            .Columns.Clear()
             'Preparamos columnas
             For I = 0 To 24
                 ' Indexes below assume the grid starts with no columns, so these are 0 to 24; each
@@ -141,6 +317,7 @@ Partial Public Class InformesPres
                     ColDiv7 = I
                 End If
             Next
+            Listados.ColLega = ColLega
             ' Columns 12 and 13 were titled from the list above; these fixed headers replace those
             ' titles, and check states 12 and 13 instead drive columns 23 and 24.
             .Columns(12).HeaderText = "Fecha"

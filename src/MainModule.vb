@@ -744,6 +744,47 @@ Partial Module MainModule
     End Sub
 
     ''' <summary>
+    ''' Dir como en Windows, sin distinguir mayúsculas de minúsculas en el nombre, también cuando
+    ''' el programa corre con Mono en Linux, donde los nombres de archivo sí las distinguen. En
+    ''' Windows es el Dir de Visual Basic.
+    ''' </summary>
+    Public Function Dir(ByVal PathName As String, Optional ByVal Attributes As FileAttribute = FileAttribute.Normal) As String
+        If IO.Path.DirectorySeparatorChar = "\"c Then Return FileSystem.Dir(PathName, Attributes)
+        PathName = PathName.Replace("\"c, "/"c)
+        Dim Carpeta As String = IO.Path.GetDirectoryName(PathName)
+        Dim Patron As String = IO.Path.GetFileName(PathName)
+        Dim Nombres As New List(Of String)
+        If Carpeta = "" Then Carpeta = "."
+        If IO.Directory.Exists(Carpeta) Then
+            Nombres.AddRange(IO.Directory.GetFiles(Carpeta))
+            If (Attributes And FileAttribute.Directory) = FileAttribute.Directory Then Nombres.AddRange(IO.Directory.GetDirectories(Carpeta))
+        End If
+        DirPendientes = New Queue(Of String)(Nombres.Select(Function(N) IO.Path.GetFileName(N)).Where(Function(N) LikeOperator.LikeString(N, Patron, CompareMethod.Text)).OrderBy(Function(N) N))
+        Return Dir()
+    End Function
+    Private DirPendientes As New Queue(Of String)
+    Public Function Dir() As String
+        If IO.Path.DirectorySeparatorChar = "\"c Then Return FileSystem.Dir()
+        Return If(DirPendientes.Count > 0, DirPendientes.Dequeue(), "")
+    End Function
+
+    ''' <summary>
+    ''' Una persona pasa el filtro si cada división está en su lista (",id,id,"; "," no restringe)
+    ''' y el sexo coincide (3 = todos). El filtro 0 deja pasar a todos.
+    ''' </summary>
+    Public Function Persona_En_El_Filtro(ByVal IdFiltro As Integer, ByVal p As Integer) As Boolean
+        If IdFiltro = 0 Then Return True
+        With FiltrosPer(IdFiltro)
+            Dim Divis() As Integer = {Persona(p).Divi1, Persona(p).Divi2, Persona(p).Divi3, Persona(p).Divi4, Persona(p).Divi5, Persona(p).Divi6, Persona(p).Divi7}
+            Dim Filtros() As String = {.Filtro1, .Filtro2, .Filtro3, .Filtro4, .Filtro5, .Filtro6, .Filtro7}
+            For d As Integer = 0 To 6
+                If Filtros(d) <> "," And InStr(Filtros(d), "," & Divis(d) & ",") = 0 Then Return False
+            Next
+            Return .Filtro8 = "" Or .Filtro8 = "3" Or Persona(p).Sexo = Val(.Filtro8)
+        End With
+    End Function
+
+    ''' <summary>
     ''' Agrega una línea con fecha y hora al registro de la aplicación (ZENBETECWin.log en DirApp).
     ''' </summary>
     Public Sub Loguear_ZENBETECWin(ByVal Texto As String)

@@ -86,9 +86,9 @@ Public Class RecuFich
                     System.Windows.Forms.Application.DoEvents()
                     B = LineInput(FN)
                     If InStr(D1, "," & Mid(B, 14, 5) & ",") > 0 Then
-                        ' Each item is serial (5), code (2), MMddhhmm (8) and then the card,
-                        ' LenTar characters long.
-                        FichList.Items.Add(Mid(B, 14, 5) & Mid(B, 20, 2) & Mid(B, 5, 8) & Mid(B, 26, LenTar))
+                        ' Each item is code (2), MMddhhmm (8), the card (LenTar characters) and
+                        ' the serial (5), the layout of a record read from a terminal.
+                        FichList.Items.Add(Mid(B, 20, 2) & Mid(B, 5, 8) & Mid(B, 26, LenTar) & Mid(B, 14, 5))
                     End If
                 End While
                 FileClose(FN)
@@ -123,7 +123,7 @@ Public Class RecuFich
         For IntD = 0 To 9
             CantFich = FichList.Items.Count
             If FormatoRegFile(IntD) <> "" And RegFileMF(IntD) <> "" Then
-                RegFileMFEnUso = RegFileMF(IntD)
+                RegFileMFEnUso = Replace(RegFileMF(IntD), "YYYYMMDDHHMM", Format(Now, "yyyyMMddHHmm"), , , CompareMethod.Text)
                 Reg = FormatoRegFile(IntD)
 
                 'Regulando el formato a vaciar:
@@ -343,6 +343,7 @@ Public Class RecuFich
                                     PrintLine(IntF, Reg)
                                 End If
                             End If
+                            FichAnt = RegAnt
                         End If
                         IntI = IntI + 1
                     End While
@@ -353,7 +354,7 @@ Public Class RecuFich
                     If CorreoRegFile(IntD) <> "" Then
                         IntMFU = FreeFile()
                         FileOpen(IntMFU, DirApp & "EnviosDeCorreos.log", OpenMode.Append)
-                        If Enviar_Archivo("Envío de registros", CorreoRegFile(IntD), "", "", EmisorRegFile(IntD), CorreoRegFile(IntD)) Then
+                        If Enviar_Archivo("Envío de registros", CorreoRegFile(IntD), "", "", EmisorRegFile(IntD), RegFileMFEnUso) Then
                             PrintLine(IntMFU, Format(Now, "yyyy-MM-dd HH:mm:ss") & vbCrLf & "  Correo enviado con éxito por " & EmisorRegFile(IntD) & vbCrLf & "  Al mail: " & CorreoRegFile(IntD) & vbCrLf & "  Incluyendo archivo: " & CorreoRegFile(IntD))
 
                         Else

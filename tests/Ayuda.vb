@@ -129,3 +129,10 @@ Module Grillas
         Grilla.CancelEdit()
     End Sub
 End Module
+
+Module Formularios
+    ' Un doble clic del usuario sobre el formulario o control.
+    Sub DobleClic(ByVal Control As Control)
+        GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Control, {EventArgs.Empty})
+    End Sub
+End Module

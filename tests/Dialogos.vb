@@ -31,7 +31,14 @@ Module Dialogos
                 Dim Respuesta As String = If(Respuestas.Count > 0, Respuestas.Dequeue(), Nothing)
                 Dim Botones = F.Controls.OfType(Of Button).ToList()
                 Dim Caja = F.Controls.OfType(Of TextBox).FirstOrDefault()
-                If Caja IsNot Nothing Then
+                Dim Combos = F.Controls.OfType(Of ComboBox).ToList()
+                If Botones.Any(Function(B) B.Text = "Save" Or B.Text = "Open") And Combos.Count >= 2 Then
+                    ' Cuadro de archivo: "ruta|número de tipo" (el número es el FilterIndex)
+                    Dim Partes() As String = Respuesta.Split("|"c)
+                    If Partes.Length > 1 Then Combos(0).SelectedIndex = CInt(Partes(1)) - 1
+                    Combos(1).Text = Partes(0)
+                    Botones.First(Function(B) B.Text = "Save" Or B.Text = "Open").PerformClick()
+                ElseIf Caja IsNot Nothing Then
                     If Respuesta IsNot Nothing Then Caja.Text = Respuesta
                     Botones.First(Function(B) B.Text = IIf(Respuesta Is Nothing, "Cancel", "OK")).PerformClick()
                 Else
