@@ -750,6 +750,26 @@ Partial Module MainModule
     ''' </summary>
     Public Function Dir(ByVal PathName As String, Optional ByVal Attributes As FileAttribute = FileAttribute.Normal) As String
         If IO.Path.DirectorySeparatorChar = "\"c Then Return FileSystem.Dir(PathName, Attributes)
+        DirPendientes = New Queue(Of String)(Archivos_Que_Coinciden(PathName, Attributes))
+        Return Dir()
+    End Function
+    Private DirPendientes As New Queue(Of String)
+    Public Function Dir() As String
+        If IO.Path.DirectorySeparatorChar = "\"c Then Return FileSystem.Dir()
+        Return If(DirPendientes.Count > 0, DirPendientes.Dequeue(), "")
+    End Function
+    ''' <summary>
+    ''' Kill con la misma regla de nombres que Dir, sin tocar una búsqueda de Dir en curso.
+    ''' </summary>
+    Public Sub Kill(ByVal PathName As String)
+        If IO.Path.DirectorySeparatorChar = "\"c Then FileSystem.Kill(PathName) : Exit Sub
+        Dim Nombres As List(Of String) = Archivos_Que_Coinciden(PathName, FileAttribute.Normal)
+        If Nombres.Count = 0 Then FileSystem.Kill(PathName)
+        For Each Nombre As String In Nombres
+            IO.File.Delete(IO.Path.Combine(IO.Path.GetDirectoryName(PathName.Replace("\"c, "/"c)), Nombre))
+        Next
+    End Sub
+    Private Function Archivos_Que_Coinciden(ByVal PathName As String, ByVal Attributes As FileAttribute) As List(Of String)
         PathName = PathName.Replace("\"c, "/"c)
         Dim Carpeta As String = IO.Path.GetDirectoryName(PathName)
         Dim Patron As String = IO.Path.GetFileName(PathName)
@@ -759,13 +779,7 @@ Partial Module MainModule
             Nombres.AddRange(IO.Directory.GetFiles(Carpeta))
             If (Attributes And FileAttribute.Directory) = FileAttribute.Directory Then Nombres.AddRange(IO.Directory.GetDirectories(Carpeta))
         End If
-        DirPendientes = New Queue(Of String)(Nombres.Select(Function(N) IO.Path.GetFileName(N)).Where(Function(N) LikeOperator.LikeString(N, Patron, CompareMethod.Text)).OrderBy(Function(N) N))
-        Return Dir()
-    End Function
-    Private DirPendientes As New Queue(Of String)
-    Public Function Dir() As String
-        If IO.Path.DirectorySeparatorChar = "\"c Then Return FileSystem.Dir()
-        Return If(DirPendientes.Count > 0, DirPendientes.Dequeue(), "")
+        Return Nombres.Select(Function(N) IO.Path.GetFileName(N)).Where(Function(N) LikeOperator.LikeString(N, Patron, CompareMethod.Text)).OrderBy(Function(N) N).ToList()
     End Function
 
     ''' <summary>

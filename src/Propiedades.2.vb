@@ -9,7 +9,7 @@ Partial Public Class Propiedades
     Friend WithEvents chkOtrasMarcas As System.Windows.Forms.CheckBox
     Friend WithEvents DTRemDup As System.Windows.Forms.DateTimePicker
 
-    Dim Cargando As Boolean
+    Dim Cargando As Boolean = True
     Dim HuboCambios As Boolean
     Dim FromDMPTipo As Integer
 
@@ -202,74 +202,74 @@ Partial Public Class Propiedades
         End If
     End Sub
 
-    Private Sub VerDMPHab_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub VerDMPHab_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles VerDMPHab.Click
         If Cargando Then Exit Sub
         MsgBox("Opción no implementada aun")
         Exit Sub
     End Sub
 
-    Private Sub VerDMPEvn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub VerDMPEvn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles VerDMPEvn.Click
         If Cargando Then Exit Sub
         MsgBox("Opción no implementada aun")
         Exit Sub
     End Sub
 
-    Private Sub VerDMPMen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub VerDMPMen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles VerDMPMen.Click
         If Cargando Then Exit Sub
         MsgBox("Opción no implementada aun")
         Exit Sub
     End Sub
 
-    Private Sub VerDMPHor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub VerDMPHor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles VerDMPHor.Click
         If Cargando Then Exit Sub
         MsgBox("Opción no implementada aun")
         Exit Sub
     End Sub
 
-    Private Sub VerDMPFer_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub VerDMPFer_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles VerDMPFer.Click
         If Cargando Then Exit Sub
         MsgBox("Opción no implementada aun")
         Exit Sub
     End Sub
 
-    Private Sub CVEmples_MouseHover(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub CVEmples_MouseHover(ByVal sender As Object, ByVal e As System.EventArgs) Handles CVEmples.MouseHover
         lbExplica.Text = "Antes de oprimir este botón, recuerde colocar el archivo EMPLESxx.DAT en el subdirectorio 'FROM_ZENBETECWin7' en el mismo directorio del CyvaNex. Una vez cargados tome en cuenta definir 'Categorías' de personas y dentro de ellas cuales tendrán control horario. Finalmente asigne esas categorías a las personas. Puede hacerlo en forma individual o grupal."
     End Sub
 
-    Private Sub CVEmples_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub CVEmples_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles CVEmples.MouseLeave
         lbExplica.Text = ""
     End Sub
 
-    Private Sub ConvertirACUs_MouseHover(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ConvertirACUs_MouseHover(ByVal sender As Object, ByVal e As System.EventArgs) Handles ConvertirACUs.MouseHover
         lbExplica.Text = "Antes de oprimir este botón, recuerde colocar el directorio completo ACU del ZENBETECWin7 en el subdirectorio 'FROM_ZENBETECWin7' dentro del directorio del CyvaNex. También asegúrese de que el largo de tarjeta está bien definido. Finalmente recuerde que deben estar definidos cada uno de los accesos correspondiente a los lectores de cada equipo."
     End Sub
 
-    Private Sub ConvertirACUs_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ConvertirACUs_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles ConvertirACUs.MouseLeave
         lbExplica.Text = ""
     End Sub
 
-    Private Sub Relacionar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Relacionar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Relacionar.Click
         If Cargando Then Exit Sub
         DatoExten(CBQCampo.SelectedIndex) = CBQPongo.SelectedIndex
         HuboCambios = True
     End Sub
 
-    Private Sub CBQCampo_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub CBQCampo_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CBQCampo.SelectedIndexChanged
         If Cargando Then Exit Sub
         HuboCambios = True
         CBQPongo.SelectedIndex = DatoExten(CBQCampo.SelectedIndex)
     End Sub
 
-    Private Sub CVEquipos_MouseHover(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub CVEquipos_MouseHover(ByVal sender As Object, ByVal e As System.EventArgs) Handles CVEquipos.MouseHover
         lbExplica.Text = "Antes de oprimir este botón, recuerde colocar el archivo ZenbetecW.CFG en el subdirectorio 'FROM_ZENBETECWin7' dentro del directorio del CyvaNex. A medida que se vayan cargando los equipos se le va a preguntar el modelo de cada uno. Luego defina correctamente la conexión del equipo, lectores utilizados con sus códigos de fichadas y accesos controlados."
     End Sub
 
-    Private Sub CVEquipos_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub CVEquipos_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles CVEquipos.MouseLeave
         lbExplica.Text = ""
     End Sub
 
     ' Transforma el archivo MNETW.cfg al archivo de equipos
-    Private Sub CVEquipos_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub CVEquipos_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CVEquipos.Click
         Dim FileEqui As String
         Dim intPosAnt As Integer, fileDAT As Integer 'Archivo de datos
         Dim fileTXT As Integer, strTestCFG As String, fileEquACU As Integer
@@ -284,7 +284,7 @@ Partial Public Class Propiedades
         ' fileTXT.
         FileOpen(fileTXT, FileEquipos, OpenMode.Output, OpenAccess.Default, OpenShare.Default)
         fileEquACU = FreeFile()
-        FileOpen(fileEquACU, FileAcceHabi, OpenMode.Append, OpenAccess.Default, OpenShare.Default)
+        FileOpen(fileEquACU, FileHabiList, OpenMode.Append, OpenAccess.Default, OpenShare.Default)
         strTestCFG = ""
         intPosAnt = 1
         ' Imported devices are numbered from Id 1 and overwrite the entries already in Equipo.
@@ -342,7 +342,7 @@ Partial Public Class Propiedades
         MsgBox("Revise la configuración de cada equipo." + vbCrLf + "Tome en cuenta que en el archivo anterior" + vbCrLf + "falta mucha información requerida en esta" + vbCrLf + "versión." + vbCrLf + "Una vez cargados y conectados los equipos" + vbCrLf + "no olvide capturar los parámetros y fundamentalmente generar los códigos de fichadas válidos de cada equipo, sino no podrá transformar las fichadas antiguas.")
     End Sub
 
-    Private Sub chkOtrasMarcas_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub chkOtrasMarcas_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkOtrasMarcas.CheckedChanged
         If Cargando Then Exit Sub
         HuboCambios = True
         OtrasMarcas = chkOtrasMarcas.Checked
@@ -350,7 +350,7 @@ Partial Public Class Propiedades
         My.Forms.CyvaNex.Setear_Opciones()
     End Sub
 
-    Private Sub brBorraRepe_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub brBorraRepe_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles brBorraRepe.Click
         Dim I As Integer
         Me.Cursor = Cursors.WaitCursor
         Me.Refresh()

@@ -20,7 +20,7 @@ Partial Public Class Propiedades
 
 #Region " Reidentificación "
 
-    Private Sub btIdentificar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btIdentificar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btIdentificar.Click
         Dim limiteInferior, limiteSuperior, dia As Integer
 
         Me.Cursor = Cursors.WaitCursor : Me.Refresh()
@@ -100,7 +100,7 @@ Partial Public Class Propiedades
 
 #Region " Recuperación "
 
-    Private Sub btRecuperar_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub btRecuperar_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btRecuperar.Click
         Dim limiteInferior, limiteSuperior, dia As Integer
         Dim FList As ListBox
 
@@ -150,7 +150,7 @@ Partial Public Class Propiedades
 
 #Region " Opciones "
 
-    Private Sub chkModuloVisitas_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub chkModuloVisitas_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkModuloVisitas.CheckedChanged
         ' Skipped while the form is loading controls, so setting initial values doesn't count as a
         ' change.
         If Cargando Then Exit Sub
@@ -159,21 +159,21 @@ Partial Public Class Propiedades
         CyvaNex.Refresh()
     End Sub
 
-    Private Sub chkModuloComedor_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub chkModuloComedor_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkModuloComedor.CheckedChanged
         If Cargando Then Exit Sub
         HuboCambios = True
         ModuloComedor = chkModuloComedor.Checked
         CyvaNex.Refresh()
     End Sub
 
-    Private Sub chkModuloHorarios_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub chkModuloHorarios_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkModuloHorarios.CheckedChanged
         If Cargando Then Exit Sub
         HuboCambios = True
         ModuloControlHorario = chkModuloHorarios.Checked
         CyvaNex.Setear_Opciones()
     End Sub
 
-    Private Sub UnificarIdsPer_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub UnificarIdsPer_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles UnificarIdsPer.Click
         Dim FType As Integer
         Dim DiasAtrás As Integer
         Dim DiaB As Date
@@ -223,7 +223,7 @@ Partial Public Class Propiedades
         Me.Cursor = Cursors.Default
     End Sub
 
-    Private Sub chkNoBorrarFichadas_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub chkNoBorrarFichadas_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkNoBorrarFichadas.CheckedChanged
         If Cargando Then Exit Sub
         If chkNoBorrarFichadas.Checked = True Then
             ' Setting Checked to False here fires this handler again, but an unchecked box skips
@@ -239,13 +239,13 @@ Partial Public Class Propiedades
         NoBorrarFichadas = chkNoBorrarFichadas.Checked
     End Sub
 
-    Private Sub chkEliminarRepetidas_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub chkEliminarRepetidas_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkEliminarRepetidas.CheckedChanged
         If Cargando Then Exit Sub
         HuboCambios = True
         EliminarRepetidas = chkEliminarRepetidas.Checked
     End Sub
 
-    Private Sub ConvertirHUL_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ConvertirHUL_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ConvertirHUL.Click
         Dim Archi As String
         Me.Cursor = Cursors.WaitCursor
 
@@ -285,7 +285,7 @@ Partial Public Class Propiedades
             If Persona(Hi_P).Tarjeta1 = Hj_serv Then
                 ' The name is the card number zero-padded to 10 digits, such as 0000012345. Only
                 ' Tarjeta1 is compared, and files with no matching employee produce no output.
-                NomArchOut = DirHTmp & Strings.Right("P0000000000" & Hj_serv, 10) & ".HUL"
+                NomArchOut = DirHTmp & "P" & Strings.Right("0000000000" & Hj_serv, 10) & ".HUL"
                 Exit For
             End If
         Next
@@ -304,13 +304,13 @@ Partial Public Class Propiedades
         End If
     End Sub
 
-    Private Sub chkPermitirBajadas_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub chkPermitirBajadas_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkPermitirBajadas.CheckedChanged
         If Cargando Then Exit Sub
         HuboCambios = True
         PermitirBajadas = chkPermitirBajadas.Checked
     End Sub
 
-    Private Sub DeleteAntiguos_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub DeleteAntiguos_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DeleteAntiguos.Click
         Dim Archivo_A_Eliminar As String
         Dim DiasAtrás As Integer
 
@@ -346,7 +346,7 @@ Partial Public Class Propiedades
 
 #Region " Monver "
 
-    Private Sub btGetFromMC_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub btGetFromMC_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btGetFromMC.Click
         Me.Cursor = Cursors.WaitCursor
         Dim limiteInferior, limiteSuperior, dia, i As Integer
         Dim Archivo As String

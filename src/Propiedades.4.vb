@@ -34,9 +34,6 @@ Partial Public Class Propiedades
             End If
             Do While Not EOF(FileOrigen)
                 Auxis = LineInput(FileOrigen)
-                If Auxis = "14:02:31.931 12345 I <STX>300614141928213810<ETX><0>" Then
-                    Stop
-                End If
                 ' PosCodes must begin and end with a comma for its first and last codes to match;
                 ' the <ETX> test requires the card field to be exactly LenTar characters from
                 ' position 37.
@@ -372,18 +369,18 @@ Partial Public Class Propiedades
         FileClose(FI)
     End Sub
 
-    Private Sub ConvertirHUL_MouseHover(sender As Object, e As EventArgs)
+    Private Sub ConvertirHUL_MouseHover(sender As Object, e As EventArgs) Handles ConvertirHUL.MouseHover
         lbExplica.Text = "Antes de oprimir este botón, recuerde colocar el subdirectorio 'Huellas' del ZENBETECWin7 dentro del subdirectorio 'FROM_ZENBETECWin7' del CyvaNex. También asegúrese de que el largo de tarjeta está bien definido. Finalmente recuerde que deben estar definidos cada uno de los accesos corresopndiente a los lectores de cada equipos."
     End Sub
 
-    Private Sub ConvertirHAB_MouseHover(sender As Object, e As EventArgs)
+    Private Sub ConvertirHAB_MouseHover(sender As Object, e As EventArgs) Handles ConvertirHAB.MouseHover
         lbExplica.Text = "Antes de oprimir este botón, recuerde colocar los archivos *.HAB del ZENBETECWin7 dentro del subdirectorio 'FROM_ZENBETECWin7' del CyvaNex. También asegúrese de que el largo de tarjeta está bien definido. Finalmente recuerde que deben estar definidos cada uno de los accesos corresopndiente a los lectores de cada equipos."
     End Sub
-    Private Sub ConvertirEVN_MouseHover(sender As Object, e As EventArgs)
+    Private Sub ConvertirEVN_MouseHover(sender As Object, e As EventArgs) Handles ConvertirEVN.MouseHover
         lbExplica.Text = "Antes de oprimir este botón, recuerde colocar los archivos *.EVN del ZENBETECWin7 dentro del subdirectorio 'FROM_ZENBETECWin7' del CyvaNex. También asegúrese de que el largo de tarjeta está bien definido. Finalmente recuerde que deben estar definidos cada uno de los accesos corresopndiente a los lectores de cada equipos."
     End Sub
 
-    Private Sub ConvertirHAB_Click(sender As Object, e As EventArgs)
+    Private Sub ConvertirHAB_Click(sender As Object, e As EventArgs) Handles ConvertirHAB.Click
         Dim FHAB As String = Dir(DirApp & "FROM_ZENBETECWin7\*.HAB", FileAttribute.Normal)
         Dim UnNumero As String = ""
         Do While Not FHAB = ""
@@ -416,7 +413,7 @@ Partial Public Class Propiedades
         Loop
     End Sub
 
-    Private Sub ConvertirEVN_Click(sender As Object, e As EventArgs)
+    Private Sub ConvertirEVN_Click(sender As Object, e As EventArgs) Handles ConvertirEVN.Click
         Dim FEVN As String = Dir(DirApp & "FROM_ZENBETECWin7\*.EVN", FileAttribute.Normal)
 
         Do While Not FEVN = ""
@@ -424,11 +421,11 @@ Partial Public Class Propiedades
         Loop
     End Sub
 
-    Private Sub btConvertFichXSuc_Click(sender As Object, e As EventArgs)
+    Private Sub btConvertFichXSuc_Click(sender As Object, e As EventArgs) Handles btConvertFichXSuc.Click
         Adjuntar_Fichadas_De_Otra_Sucursal()
     End Sub
 
-    Private Sub inNumSuc_ValueChanged(sender As System.Object, e As System.EventArgs)
+    Private Sub inNumSuc_ValueChanged(sender As System.Object, e As System.EventArgs) Handles inNumSuc.ValueChanged
         ' Cargando suppresses this handler while the form sets the control's value on load.
         If Not Cargando Then
             HuboCambios = True

@@ -61,7 +61,7 @@ Partial Public Class Propiedades
                 Try
                     ' The day's S001 file becomes the T001 input copy. Corregir_Donde_Falte_Acceso
                     ' then writes a fresh S file from it.
-                    Rename(DirAcu & "S001" & Fecha & ".txt", DirAcu & "T001" & Fecha & ".txt")
+                    Rename(DirAcu & ACU & Fecha & ".txt", DirAcu & "T" & Mid(ACU, 2) & Fecha & ".txt")
                 Catch ex As Exception
                     Err = ex
                     Mensaje = Err.Message
@@ -91,7 +91,7 @@ Partial Public Class Propiedades
         Label26.Text = ""
         Try
             For Fecha = AniMesDiaD To AniMesDiaH
-                Kill(DirAcu & "T001" & Fecha & ".txt")
+                Kill(DirAcu & "T" & Mid(ACU, 2) & Fecha & ".txt")
             Next
         Catch ex As Exception
             Err = ex
@@ -209,7 +209,7 @@ Partial Public Class Propiedades
         Next
         Salvar_Personas()
     End Sub
-    Private Sub btDelBackup_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btDelBackup_Click(sender As System.Object, e As System.EventArgs) Handles btDelBackup.Click
         If GridR.CurrentCell.RowIndex >= 0 Then
             ' Dir checks that the file exists before Kill runs, since Kill raises an error on a
             ' missing file.
@@ -219,7 +219,7 @@ Partial Public Class Propiedades
         End If
         Seleccionar_Archivos_BKP()
     End Sub
-    Private Sub ArchivoList_SelectedIndexChanged(sender As Object, e As System.EventArgs)
+    Private Sub ArchivoList_SelectedIndexChanged(sender As Object, e As System.EventArgs) Handles ArchivoList.SelectedIndexChanged
         Seleccionar_Archivos_BKP()
     End Sub
     Private Sub Seleccionar_Archivos_BKP()
@@ -239,7 +239,7 @@ Partial Public Class Propiedades
         btRecBackup.Enabled = (GridR.Rows.Count > 0)
         GridR.Sort(GridR.Columns(0), System.ComponentModel.ListSortDirection.Descending)
     End Sub
-    Private Sub btRecBackup_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btRecBackup_Click(sender As System.Object, e As System.EventArgs) Handles btRecBackup.Click
         If GridR.CurrentCell.RowIndex >= 0 Then
             Dim ArcA, ArcB As String
             ' ArcA, ArcB and the Choose list in Seleccionar_Archivos_BKP are matched by position
@@ -267,46 +267,46 @@ Partial Public Class Propiedades
             Hacer_Backups_Ini(ArchDes)
         End If
     End Sub
-    Private Sub InDivi1_TextChanged(sender As Object, e As System.EventArgs)
+    Private Sub InDivi1_TextChanged(sender As Object, e As System.EventArgs) Handles InDivi1.TextChanged
         If Cargando Then Exit Sub
         HuboCambios = True
     End Sub
-    Private Sub InDivi2_TextChanged(sender As Object, e As System.EventArgs)
+    Private Sub InDivi2_TextChanged(sender As Object, e As System.EventArgs) Handles InDivi2.TextChanged
         If Cargando Then Exit Sub
         HuboCambios = True
     End Sub
-    Private Sub InDivi3_TextChanged(sender As Object, e As System.EventArgs)
+    Private Sub InDivi3_TextChanged(sender As Object, e As System.EventArgs) Handles InDivi3.TextChanged
         If Cargando Then Exit Sub
         HuboCambios = True
     End Sub
-    Private Sub InDivi4_TextChanged(sender As Object, e As System.EventArgs)
+    Private Sub InDivi4_TextChanged(sender As Object, e As System.EventArgs) Handles InDivi4.TextChanged
         If Cargando Then Exit Sub
         HuboCambios = True
     End Sub
-    Private Sub InDivi5_TextChanged(sender As Object, e As System.EventArgs)
+    Private Sub InDivi5_TextChanged(sender As Object, e As System.EventArgs) Handles InDivi5.TextChanged
         If Cargando Then Exit Sub
         HuboCambios = True
     End Sub
-    Private Sub InDivi6_TextChanged(sender As Object, e As System.EventArgs)
+    Private Sub InDivi6_TextChanged(sender As Object, e As System.EventArgs) Handles InDivi6.TextChanged
         If Cargando Then Exit Sub
         HuboCambios = True
     End Sub
-    Private Sub InDivi7_TextChanged(sender As Object, e As System.EventArgs)
+    Private Sub InDivi7_TextChanged(sender As Object, e As System.EventArgs) Handles InDivi7.TextChanged
         If Cargando Then Exit Sub
         HuboCambios = True
     End Sub
-    Private Sub CBQPongo_SelectedIndexChanged(sender As Object, e As System.EventArgs)
+    Private Sub CBQPongo_SelectedIndexChanged(sender As Object, e As System.EventArgs) Handles CBQPongo.SelectedIndexChanged
         If Cargando Then Exit Sub
         HuboCambios = True
     End Sub
-    Private Sub DTDesdeMN_ValueChanged(sender As Object, e As System.EventArgs)
+    Private Sub DTDesdeMN_ValueChanged(sender As Object, e As System.EventArgs) Handles DTDesdeMN.ValueChanged
         ' Together with DTHastaMN_ValueChanged, this keeps Desde no later than Hasta and both
         ' dates in one calendar year. A Hasta in a later year pulls Desde to 1 January of that
         ' year.
         If DTHastaMN.Value < DTDesdeMN.Value Then DTHastaMN.Value = DTDesdeMN.Value
         If Year(DTDesdeMN.Value) < Year(DTHastaMN.Value) Then DTDesdeMN.Value = DateSerial(Year(DTHastaMN.Value), 1, 1)
     End Sub
-    Private Sub DTHastaMN_ValueChanged(sender As Object, e As System.EventArgs)
+    Private Sub DTHastaMN_ValueChanged(sender As Object, e As System.EventArgs) Handles DTHastaMN.ValueChanged
         If DTDesdeMN.Value > DTHastaMN.Value Then DTDesdeMN.Value = DTHastaMN.Value
         ' A Hasta in a later year than Desde is pulled back to 31 December of Desde's year.
         If Year(DTHastaMN.Value) > Year(DTDesdeMN.Value) Then DTHastaMN.Value = DateSerial(Year(DTDesdeMN.Value), 12, 31)
@@ -319,10 +319,10 @@ Partial Public Class Propiedades
     Private Sub DTHastaAA_ValueChanged(sender As Object, e As System.EventArgs) Handles DTHastaAA.ValueChanged
         If DTDesdeAA.Value > DTHastaAA.Value Then DTDesdeAA.Value = DTHastaAA.Value
     End Sub
-    Private Sub DTDesde_ValueChanged(sender As Object, e As System.EventArgs)
+    Private Sub DTDesde_ValueChanged(sender As Object, e As System.EventArgs) Handles DTDesde.ValueChanged
         If DTHasta.Value < DTDesde.Value Then DTHasta.Value = DTDesde.Value
     End Sub
-    Private Sub DTHasta_ValueChanged(sender As Object, e As System.EventArgs)
+    Private Sub DTHasta_ValueChanged(sender As Object, e As System.EventArgs) Handles DTHasta.ValueChanged
         If DTDesde.Value > DTHasta.Value Then DTDesde.Value = DTHasta.Value
     End Sub
     Private Sub BuscarDUMP_Click(sender As System.Object, e As System.EventArgs) Handles BuscarDUMP.Click
@@ -340,7 +340,7 @@ Partial Public Class Propiedades
         VerDMPHab.Enabled = (inDUMPFile.Text <> "")
         GBTiposF.Enabled = (inDUMPFile.Text <> "")
     End Sub
-    Private Sub chkTipoF1_CheckedChanged(sender As System.Object, e As System.EventArgs)
+    Private Sub chkTipoF1_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles chkTipoF1.CheckedChanged
         ' The sub-options apply only to the F1 record type, so they follow its check box.
         chkTipoF0.Enabled = chkTipoF1.Checked
         chkTipoF9.Enabled = chkTipoF1.Checked

@@ -130,6 +130,7 @@ Partial Public Class Propiedades
     End Sub
     Private Sub chkMonitHue_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkMonitHue.CheckedChanged
         MonitHue = chkMonitHue.Checked
+        HuboCambios = True
     End Sub
     Private Sub chkModuloEmails_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkModuloEmails.CheckedChanged
         If Cargando = True Then Exit Sub
@@ -198,7 +199,7 @@ Partial Public Class Propiedades
                     Dato = FechaMarcada & ";" & Serie & ";" & Codigo & ";" & Codigo & ";" & Tarjeta & ";" & IdPerso & ";" & Acceso & ";;;" & Propiedades & ";;"
                     ' Each line is appended to the daily file named by yyMMdd, taken from
                     ' characters 3–8.
-                    ArchAcu = FreeFile() : FileOpen(ArchAcu, DirAcu & "S001" & Mid(FechaMarcada, 3, 6) & ".txt", OpenMode.Append)
+                    ArchAcu = FreeFile() : FileOpen(ArchAcu, DirAcu & ACU & Mid(FechaMarcada, 3, 6) & ".txt", OpenMode.Append)
                     PrintLine(ArchAcu, Dato) : FileClose(ArchAcu)
                 End If
             Loop : FileClose(ArchNum) : Me.Cursor = Cursors.Default
@@ -212,8 +213,8 @@ Partial Public Class Propiedades
         Dim Reg$ = "", N%, M%, A% : Dim Tarj As Integer = 0
         Me.Cursor = Cursors.WaitCursor
         Do While DateDiff(DateInterval.Day, FDes, FHas) >= 0
-            If Dir(DirAcu & "S001" & Format(FDes, "yyMMdd") & ".txt") <> "" Then
-                N = FreeFile() : FileOpen(N, DirAcu & "S001" & Format(FDes, "yyMMdd") & ".txt", OpenMode.Input, OpenAccess.Default, OpenShare.Shared)
+            If Dir(DirAcu & ACU & Format(FDes, "yyMMdd") & ".txt") <> "" Then
+                N = FreeFile() : FileOpen(N, DirAcu & ACU & Format(FDes, "yyMMdd") & ".txt", OpenMode.Input, OpenAccess.Default, OpenShare.Shared)
                 M = FreeFile() : FileOpen(M, TempFile, OpenMode.Output)
                 Do While Not EOF(N)
                     Reg$ = LineInput(N) : str_Fich(Reg$)
@@ -231,8 +232,8 @@ Partial Public Class Propiedades
                 Loop
                 FileClose(M) : FileClose(N)
                 ' The original daily file is replaced by the rewritten copy.
-                Kill(DirAcu & "S001" + Format(FDes, "yyMMdd") & ".txt")
-                Rename(TempFile, DirAcu & "S001" & Format(FDes, "yyMMdd") + ".txt")
+                Kill(DirAcu & ACU + Format(FDes, "yyMMdd") & ".txt")
+                Rename(TempFile, DirAcu & ACU & Format(FDes, "yyMMdd") + ".txt")
             End If
             FDes = FDes.AddDays(1)
         Loop

@@ -110,5 +110,6 @@ Partial Class Propiedades
     Private Sub ChkCumpleaños_CheckedChanged_1(sender As System.Object, e As System.EventArgs) Handles ChkCumpleaños.CheckedChanged
         ' Takes effect immediately on the shared flag.
         VerCumples = ChkCumpleaños.Checked
+        HuboCambios = True
     End Sub
 End Class

@@ -37,13 +37,13 @@ Partial Public Class Propiedades
     ''' Menus are re-applied on every close, but the settings file is written only when HuboCambios
     ''' is True.
     ''' </summary>
-    Private Sub Propiedades_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs)
+    Private Sub Propiedades_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         Habilitar_Menus_Segun_Personas()
         If HuboCambios = True Then
             Salvar_ZENBETECWinINI()
         End If
     End Sub
-    Private Sub Propiedades_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Propiedades_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' The link covers the whole label text, from 0 to Text.Length, so a click anywhere on it
         ' opens the stored target.
         LinkManualCyvaNex.Links.Add(0, LinkManualCyvaNex.Text.Length, "www.ejemplosoft.example/Descargas/CYVANEX_Manual_Del_Usuario.pdf")
@@ -216,7 +216,7 @@ Partial Public Class Propiedades
     ''' and the title is updated afterwards. The old TituDivision1 is the search key, so it must
     ''' change last. If no entry matches, only the title changes. Empty text is accepted as a name.
     ''' </summary>
-    Private Sub InDivi1_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub InDivi1_KeyDown(sender As Object, e As KeyEventArgs) Handles InDivi1.KeyDown
         If e.KeyCode = Keys.Enter Then
             ' DatosInfAcc needs at least 19 elements and DatosInfPre at least 13. Only the first
             ' matching entry in each array is renamed, so a duplicate description keeps the old
@@ -239,7 +239,7 @@ Partial Public Class Propiedades
     ''' <summary>
     ''' This is the same rename as division 1, applied to TituDivision2.
     ''' </summary>
-    Private Sub InDivi2_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub InDivi2_KeyDown(sender As Object, e As KeyEventArgs) Handles InDivi2.KeyDown
         If e.KeyCode = Keys.Enter Then
             For x As Integer = 0 To 18
                 If DatosInfAcc(x).Descripcion = TituDivision2 Then
@@ -259,7 +259,7 @@ Partial Public Class Propiedades
     ''' <summary>
     ''' This is the same rename as division 1, applied to TituDivision3.
     ''' </summary>
-    Private Sub InDivi3_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub InDivi3_KeyDown(sender As Object, e As KeyEventArgs) Handles InDivi3.KeyDown
         If e.KeyCode = Keys.Enter Then
             For x As Integer = 0 To 18
                 If DatosInfAcc(x).Descripcion = TituDivision3 Then
@@ -279,7 +279,7 @@ Partial Public Class Propiedades
     ''' <summary>
     ''' This is the same rename as division 1, applied to TituDivision4.
     ''' </summary>
-    Private Sub InDivi4_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub InDivi4_KeyDown(sender As Object, e As KeyEventArgs) Handles InDivi4.KeyDown
         If e.KeyCode = Keys.Enter Then
             For x As Integer = 0 To 18
                 If DatosInfAcc(x).Descripcion = TituDivision4 Then
@@ -295,6 +295,63 @@ Partial Public Class Propiedades
             Next
             TituDivision4 = InDivi4.Text
         End If
+    End Sub
+    ''' <summary>
+    ''' The same rename for divisions 5 to 7.
+    ''' </summary>
+    Private Sub InDivi5_KeyDown(sender As Object, e As KeyEventArgs) Handles InDivi5.KeyDown, InDivi6.KeyDown, InDivi7.KeyDown
+        If e.KeyCode <> Keys.Enter Then Exit Sub
+        If sender Is InDivi5 Then Renombrar_Division(TituDivision5, InDivi5.Text)
+        If sender Is InDivi6 Then Renombrar_Division(TituDivision6, InDivi6.Text)
+        If sender Is InDivi7 Then Renombrar_Division(TituDivision7, InDivi7.Text)
+    End Sub
+    Private Sub Renombrar_Division(ByRef Titulo As String, ByVal Nuevo As String)
+        For x As Integer = 0 To 18
+            If DatosInfAcc(x).Descripcion = Titulo Then
+                DatosInfAcc(x).Descripcion = Nuevo
+                Exit For
+            End If
+        Next
+        For x As Integer = 0 To 12
+            If DatosInfPre(x).Descripcion = Titulo Then
+                DatosInfPre(x).Descripcion = Nuevo
+                Exit For
+            End If
+        Next
+        Titulo = Nuevo
+    End Sub
+
+    Private Sub chkObliNom_CheckedChanged(sender As Object, e As EventArgs) Handles chkObliNom.CheckedChanged
+        If Cargando Then Exit Sub
+        HuboCambios = True
+        ObliNombre = chkObliNom.Checked
+    End Sub
+
+    Private Sub chkObliDocu_CheckedChanged(sender As Object, e As EventArgs) Handles chkObliDocu.CheckedChanged
+        If Cargando Then Exit Sub
+        HuboCambios = True
+        ObliTNDoc = chkObliDocu.Checked
+    End Sub
+
+    Private Sub UDLenTar_ValueChanged(sender As Object, e As EventArgs) Handles UDLenTar.ValueChanged
+        If Cargando Then Exit Sub
+        HuboCambios = True
+        LenTar = UDLenTar.Value
+    End Sub
+
+    Private Sub chkBajarAlInicio_CheckedChanged(sender As Object, e As EventArgs) Handles chkBajarAlInicio.CheckedChanged
+        If Cargando Then Exit Sub
+        HuboCambios = True
+        BajarAlInicio = IIf(chkBajarAlInicio.Checked, Format(Now, "yyyyMMdd"), "")
+    End Sub
+
+    Private Sub chkModuloPresentismo_CheckedChanged(sender As Object, e As EventArgs) Handles chkModuloPresentismo.CheckedChanged
+        If Cargando Then Exit Sub
+        HuboCambios = True
+        ModuloPresentismo = chkModuloPresentismo.Checked
+        GroupBox6.Visible = ModuloPresentismo
+        chkModuloHorarios.Enabled = ModuloPresentismo
+        CyvaNex.Setear_Opciones()
     End Sub
 
 End Class

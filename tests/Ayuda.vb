@@ -135,4 +135,9 @@ Module Formularios
     Sub DobleClic(ByVal Control As Control)
         GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Control, {EventArgs.Empty})
     End Sub
+
+    ' El usuario oprime una tecla sobre el control.
+    Sub Tecla(ByVal Control As Control, ByVal Cual As Keys)
+        GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Control, {New KeyEventArgs(Cual)})
+    End Sub
 End Module

@@ -1,0 +1,95 @@
+Public Class PropiedadesTests
+
+    Private Function Abrir() As CyvaNex.Propiedades
+        Formas.CyvaNex.menuPropiedades.PerformClick()
+        Return Formas.Propiedades
+    End Function
+
+    <Fact>
+    Public Sub Los_Ajustes_Cambiados_Se_Guardan_Al_Cerrar_Y_Vuelven()
+        EnHilo(Sub()
+                   Arrancar()
+                   Dim P = Abrir()
+                   Assert.True(P.TabPageHerramientas.Parent Is P.TabControlPropiedades)
+                   Assert.True(P.TabPageUsoTecnico.Parent Is Nothing)
+                   P.chkEliminarRepetidas.Checked = True
+                   P.ChkCumpleaños.Checked = True
+                   P.UDLenTar.Value = 8
+                   P.chkBajarAlInicio.Checked = True
+                   P.TabControlPropiedades.SelectedTab = P.TabPagePersonas
+                   P.TabControl1.SelectedTab = P.TabPage1
+                   P.InDivi3.Text = "Turno"
+                   Tecla(P.InDivi3, Keys.Enter)
+                   P.InDivi6.Text = "Puesto"
+                   Tecla(P.InDivi6, Keys.Enter)
+                   P.Close()
+                   EliminarRepetidas = False : VerCumples = False : LenTar = 6 : BajarAlInicio = "" : TituDivision3 = "" : TituDivision6 = ""
+                   Cargar_ZENBETECWinINI()
+                   Assert.True(EliminarRepetidas)
+                   Assert.True(VerCumples)
+                   Assert.Equal(8, LenTar)
+                   Assert.Equal(Format(Now, "yyyyMMdd"), BajarAlInicio)
+                   Assert.Equal("Turno", TituDivision3)
+                   Assert.Equal("Puesto", TituDivision6)
+                   Assert.Contains(DatosInfPre.Take(13), Function(d) d.Descripcion = "Turno")
+                   Formas.CyvaNex.menuPersonas.PerformClick()
+                   Assert.Equal("Turno", Formas.Personas.Label9.Text)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Un_Backup_Se_Hace_Se_Lista_Y_Se_Restaura()
+        EnHilo(Sub()
+                   Arrancar()
+                   File.WriteAllLines(FilePersonas, {"1;1;L1;1111;0;100;0;0;0;0;0;0;0;19800101;1;Gomez;Ana;0;20200101;19000101;"})
+                   Dim P = Abrir()
+                   P.TabControlPropiedades.SelectedTab = P.TabPageBackups
+                   P.ArchivoList.SelectedIndex = 0
+                   P.btResguardar.PerformClick()
+                   P.ArchivoList.SelectedIndex = -1
+                   P.ArchivoList.SelectedIndex = 0
+                   Assert.Equal(1, P.GridR.Rows.Count)
+                   File.WriteAllText(FilePersonas, "")
+                   Responder("Yes")
+                   P.btRecBackup.PerformClick()
+                   Assert.Contains("Gomez", File.ReadAllText(FilePersonas))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Identificar_Da_Persona_A_Una_Fichada_Que_No_La_Tenia()
+        EnHilo(Sub()
+                   Arrancar()
+                   File.WriteAllLines(FilePersonas, {"1;1;L1;1111;0;100;0;0;0;0;0;0;0;19800101;1;Gomez;Ana;0;20200101;19000101;"})
+                   File.WriteAllLines(DirAcu & ACU & "261210.txt", {"202612100800;00123;20;20;001111;0;Entrada;;;E;;", "202612100900;00123;20;20;009999;0;Entrada;;;E;;"})
+                   App_Inicio()
+                   Dim P = Abrir()
+                   P.TabControlPropiedades.SelectedTab = P.TabPageHerramientas
+                   P.DTDesde.Value = #12/9/2026#
+                   P.DTHasta.Value = #12/11/2026#
+                   P.btIdentificar.PerformClick()
+                   Dim Dia As String() = File.ReadAllLines(DirAcu & ACU & "261210.txt")
+                   Assert.Equal("202612100800;00123;20;20;1111;1;Entrada;;;E;;", Dia(0))
+                   Assert.Equal("202612100900;00123;20;20;009999;0;Entrada;;;E;;", Dia(1))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Borrar_Antiguos_Quita_Solo_Los_Archivos_Del_Rango()
+        EnHilo(Sub()
+                   Arrancar()
+                   For Each Dia As String In {"220101", "240615", "250101", "250102"}
+                       File.WriteAllText(DirAcu & ACU & Dia & ".txt", "x")
+                   Next
+                   Dim P = Abrir()
+                   P.TabControlPropiedades.SelectedTab = P.TabPageHerramientas
+                   P.DTEliminar.Value = #1/1/2025#
+                   Responder("Yes")
+                   P.DeleteAntiguos.PerformClick()
+                   Assert.True(File.Exists(DirAcu & ACU & "220101.txt"))
+                   Assert.False(File.Exists(DirAcu & ACU & "240615.txt"))
+                   Assert.False(File.Exists(DirAcu & ACU & "250101.txt"))
+                   Assert.True(File.Exists(DirAcu & ACU & "250102.txt"))
+               End Sub)
+    End Sub
+End Class
