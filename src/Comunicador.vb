@@ -467,7 +467,7 @@ ParoComu:
         PuertoIP = Equipo(IdEqu).IPPort
 
         Try
-            If Strings.Left(Equipo(IdEqu).Modelo, 2) = "ZK" Then
+            If Strings.Left(Equipo(IdEqu).TipoEqu, 2) = "ZK" Then
                 Return True
 
             Else
@@ -816,7 +816,7 @@ ParoComu:
                 Renglon = LineInput(FilFichZK)
                 Cont += 1
                 Tarjeta = Persona(Val(Mid(Renglon, 11))).Tarjeta1
-                FichTemp.Items.Add(Strings.Left(Renglon, 10) & Strings.Right(StrDup(LenTar, "0") & Tarjeta, LenTar))
+                FichTemp.Items.Add(Strings.Left(Renglon, 10) & Strings.Right(StrDup(LenTar, "0") & Tarjeta, LenTar) & Equipo(IdEqu).Numero)
             End While
             FileClose(FilFichZK)
             Kill(DirApp & "FichadasZK.txt")
@@ -1388,7 +1388,7 @@ ParoComu:
         IntentoFallido = 0
 
         lbTimer.Text = "Puesta en hora"
-        If Strings.Left(Equipo(IdEqu).Modelo, 2) = "ZK" Then
+        If Strings.Left(Equipo(IdEqu).TipoEqu, 2) = "ZK" Then
             Enviar_Comando_ZK("PUTFYH", Equipo(IdEqu).Numero, Equipo(IdEqu).IPAddr, "", "", "", Equipo(IdEqu).Usuario, Equipo(IdEqu).Password)
         Else
 

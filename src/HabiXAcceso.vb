@@ -60,7 +60,7 @@ Public Class HabiXAcceso
                     ' ",20,".
                     If Tipo = "M33" Then
                         HabiLectores = ",20,21,22,23,24,25,26,27,"
-                    ElseIf Tipo = "LT8" Then
+                    ElseIf Tipo = "LT8" Or Strings.Left(Tipo, 2) = "ZK" Then
                         HabiLectores = ",20,21,22,23,"
                     ElseIf Tipo = "REGIS" Then
                         HabiLectores = ",20,21,22,23,"
