@@ -180,6 +180,8 @@ Public Class Comunicador
         Hay = False
         If Comienzo <= 0 Then
             TimerComu.Enabled = False
+            ' A pass that starts by itself clears an earlier stop, as Comenzar does.
+            PararComunicaciones = False
             Cursor = Cursors.WaitCursor
             Me.Refresh()
             ' Verifica si selecciono algún equipo
@@ -1453,18 +1455,20 @@ ParoComu:
         If Cargando Then Exit Sub
         TimerComu.Enabled = False
         Call Preparar_Comunicacion_Automatica()
+        Call Salvar_ZENBETECWinINI()
     End Sub
 
     Private Sub CBComuProg_SelectedIndexChanged(sender As Object, e As EventArgs) Handles CBComuProg.SelectedIndexChanged
         If Cargando Then Exit Sub
         TimerComu.Enabled = False
-        ' For choices other than manual only the INI is saved here. CadaCuantoComunico is rebuilt
-        ' when the start time changes.
+        ' Other choices rebuild CadaCuantoComunico and the next time, as a new start time does.
         If CBComuProg.SelectedIndex = 0 Then
             Comunicacion_Automatica = False
             ComuProgStatus = False
             CyvaNex.SBComuProg.Text = ""
             CadaCuantoComunico = "Nunca (manual);00:00"
+        Else
+            Call Preparar_Comunicacion_Automatica()
         End If
         Call Salvar_ZENBETECWinINI()
     End Sub

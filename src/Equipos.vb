@@ -277,6 +277,8 @@ Public Class Equipos
         menuCancelar.Visible = True
         Timer1.Enabled = True
 
+        ' Cleared so that choosing the same model as in the previous add still opens its form.
+        CBtiposEqu.SelectedIndex = -1
         CBtiposEqu.Visible = True
         Label3.Visible = True
     End Sub
@@ -391,6 +393,7 @@ Public Class Equipos
     End Sub
 
     Private Sub CBtiposEqu_SelectedIndexChanged_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CBtiposEqu.SelectedIndexChanged
+        If CBtiposEqu.SelectedIndex < 0 Then Exit Sub
         Label3.Visible = False
         Label4.Visible = False
         ' Refresh makes the list disappear on screen before the device form opens.
@@ -463,7 +466,6 @@ Public Class Equipos
         PuertoIP = Equipo(IdEqu).IPPort
 
         Dim mensax As String = "Número de serie: " & Equipo(IdEqu).Numero & vbCrLf & _
-            "Registros acumulados: " & Val(Strings.Right(RegistroB, 5)) & vbCrLf & _
             "Dirección IP: " & Equipo(IdEqu).IPAddr & vbCrLf & _
             "Puerta de enlace: " & Equipo(IdEqu).IPGateway & vbCrLf & _
             "Máscara de red: " & Equipo(IdEqu).IPMask & vbCrLf & _

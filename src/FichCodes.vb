@@ -7,7 +7,7 @@ Public Class FichCodes
     Dim ChangeList As New ListBox
 
 
-    Private Sub FichCodes_FormClosed(sender As Object, e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
+    Private Sub FichCodes_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
         If TimerSave.Enabled Then
             Resp = MessageBox.Show("Ha realizado cambios en los códigos de registros. Desea gusrdarlos", "Salvar cambios", MessageBoxButtons.YesNo, MessageBoxIcon.Question)
             If Resp = Windows.Forms.DialogResult.Yes Then

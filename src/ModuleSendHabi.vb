@@ -907,8 +907,8 @@ Module ModuleSendHabi
     End Function
 
     ''' <summary>
-    ''' Uploads a file of at most one line. When the person is off in LDH, inactive or has no
-    ''' Tarjeta1, the uploaded file is empty.
+    ''' Uploads a file of at most one line, ending in 1 or, for a person off in LDH, in 0 so the
+    ''' helper removes it. When the person is inactive or has no Tarjeta1, the file is empty.
     ''' </summary>
     Private Function Send_Habilitacion_Personas_ZK(ByVal IdPH As Integer, ByVal Habi As Integer)
         Dim Timeout As Integer
@@ -935,7 +935,7 @@ Module ModuleSendHabi
         Fnum = FreeFile()
         FileOpen(Fnum, DirApp & "HabiFileZK.txt", OpenMode.Output)
 
-        If Microsoft.VisualBasic.Mid(LDH, idPer, 1) = "1" And (Persona(idPer).Status And 1) = 1 Then
+        If (Persona(idPer).Status And 1) = 1 Then
             If Persona(idPer).Tarjeta1 > 0 Then
                 Cant = Cant + 1
                 Digitos = Microsoft.VisualBasic.Right(Space(10) & Persona(idPer).Id, 10)

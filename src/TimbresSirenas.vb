@@ -84,6 +84,8 @@ Public Class TimbresSirenas
             MsgBox("La cantidad de timbres está completa")
             Exit Sub
         End If
+        ' Rows.Add raises CellLeave before the hour is in the new row.
+        Cargando = True
         GridT.Rows.Add()
         GridT.Item("Hora", GridT.Rows.Count - 1).Value = Format(Now, "HH:mm")
         GridT.Item("Duracion", GridT.Rows.Count - 1).Value = "5"
@@ -92,6 +94,9 @@ Public Class TimbresSirenas
         GridT.Item("MIE", GridT.Rows.Count - 1).Value = True
         GridT.Item("JUE", GridT.Rows.Count - 1).Value = True
         GridT.Item("VIE", GridT.Rows.Count - 1).Value = True
+        ' La celda en edición toma los valores recién puestos.
+        GridT.CancelEdit()
+        Cargando = False
         ActuRow = GridT.Rows.Count - 1
         GridT.Enabled = True
         TimerSave.Enabled = True

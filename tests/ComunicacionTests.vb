@@ -1,14 +1,15 @@
 Public Class ComunicacionTests
 
-    ' Abre el comunicador desde el menú, marca el equipo y oprime Comenzar; espera el fin de la pasada.
-    Private Function Comunicar(Optional ByVal SoloHora As Boolean = False, Optional ByVal Segundos As Integer = 40) As CyvaNex.Comunicador
+    ' Abre el comunicador desde el menú, marca el equipo y oprime Comenzar (o deja que termine la
+    ' cuenta regresiva); espera el fin de la pasada.
+    Private Function Comunicar(Optional ByVal SoloHora As Boolean = False, Optional ByVal Segundos As Integer = 40, Optional ByVal PorCuenta As Boolean = False) As CyvaNex.Comunicador
         Formas.CyvaNex.menuComunicador.PerformClick()
         Dim C = Formas.Comunicador
         C.Reintentos = 1
         C.Grid1.Item("ColActivar", 0).Value = True
         C.Grid1.Item("PonerFyH", 0).Value = SoloHora
         C.chkNoBajarF.Checked = SoloHora
-        C.Comenzar.PerformClick()
+        If PorCuenta Then C.Comienzo = 1 Else C.Comenzar.PerformClick()
         Dim Hasta As Date = Now.AddSeconds(Segundos)
         Do
             Esperar(0.2)
@@ -23,7 +24,10 @@ Public Class ComunicacionTests
                    Dim Hoy As String = Format(Now, "MMdd")
                    Using T As New TerminalDePrueba("00123", "20 " & Hoy & "0800 001234", "21 " & Hoy & "1700 001234", "20 " & Hoy & "1800 009999")
                        Cargar_Equipo_Y_Persona("00123", T.Puerto)
-                       Comunicar()
+                       ' Cerrado una vez, la cuenta regresiva de la próxima apertura igual comunica
+                       Formas.CyvaNex.menuComunicador.PerformClick()
+                       Formas.Comunicador.Close()
+                       Comunicar(PorCuenta:=True)
                        Dim Dia As String() = File.ReadAllLines(DirAcu & ACU & Format(Now, "yyMMdd") & ".txt")
                        Assert.Equal(3, Dia.Length)
                        Assert.Equal(Format(Now, "yyyyMMdd") & "0800;00123;20;20;001234;1;Entrada;;;E;;", Dia(0))
@@ -71,9 +75,25 @@ Public Class ComunicacionTests
     End Sub
 
     <Fact>
-    Public Sub La_Comunicacion_Automatica_Abre_El_Comunicador_A_La_Hora()
+    Public Sub La_Comunicacion_Automatica_Elegida_Se_Guarda_Y_Abre_El_Comunicador_A_La_Hora()
         EnHilo(Sub()
                    Arrancar()
+                   ' Lejos del cambio de minuto, así la próxima comunicación no llega en medio
+                   Do While Now.Second > 50 : Esperar(1) : Loop
+                   Formas.CyvaNex.menuComunicador.PerformClick()
+                   Dim C = Formas.Comunicador
+                   C.CBComuProg.SelectedItem = "Cada 8 horas"
+                   Assert.True(C.CBDesde.Enabled)
+                   C.CBDesde.SelectedItem = "06:15"
+                   Assert.Contains("LoopComu=Cada 8 horas;06:15", File.ReadAllLines(FileZenbetecWini))
+                   C.CBComuProg.SelectedItem = "Cada 2 minutos"
+                   Assert.False(C.CBDesde.Enabled)
+                   C.Close()
+                   Esperar(1.5)
+                   Assert.Equal("Próxima comunicación: " & ProximaComunicacion, Formas.CyvaNex.SBComuProg.Text)
+                   Assert.InRange(CDate(ProximaComunicacion), CDate(Format(Now, "HH:mm")).AddMinutes(1), CDate(Format(Now, "HH:mm")).AddMinutes(2))
+                   App_Inicio()
+                   Assert.Equal("Cada 2 minutos;00:00", CadaCuantoComunico)
                    CadaCuantoComunico = "Cada 24 horas;" & Format(Now.AddMinutes(-1), "HH:mm")
                    Preparar_Proxima_Comunicacion()
                    Formas.CyvaNex.Timer2.Enabled = True

@@ -42,6 +42,14 @@ Public Class EquiposTests
                    Assert.Contains("2;00654;P1;Puerta;;Regis;;;0;;0;;;;0;0;Regis;;;;;0;", File.ReadAllLines(FileEquipos))
                    R.Close()
 
+                   ' Otro del mismo modelo a continuación
+                   R = Agregar("Regis")
+                   Assert.True(R.Visible)
+                   R.inSerie.Text = "655" : R.inCodigo.Text = "P2" : R.inDescripcion.Text = "Portón"
+                   R.Salvar.PerformClick()
+                   Assert.Contains("3;00655;P2;Portón;;Regis;;;0;;0;;;;0;0;Regis;;;;;0;", File.ReadAllLines(FileEquipos))
+                   R.Close()
+
                    Cargar_Equipos()
                    Cargar_Codigos_De_Fichadas()
                    D = Editar(0)

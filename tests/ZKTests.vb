@@ -52,6 +52,14 @@ Public Class ZKTests
                    H.SalvarCambios.PerformClick()
                    H.btEnviar.PerformClick()
                    Assert.Equal({"         1Perez Ju      1234"}, Seccion(Estado, "Tarjetas"))
+
+                   ' Deshabilitada en Habilitación individual, sale del equipo
+                   Formas.CyvaNex.menuHabilitacionIndividual.PerformClick()
+                   Dim P = Formas.HabiXPerso
+                   P.PerList.SelectedIndex = 0
+                   Escribir(P.GridA, "GAHabi", 0, False)
+                   P.Enviar.PerformClick()
+                   Assert.Empty(Seccion(Estado, "Tarjetas"))
                End Sub)
     End Sub
 End Class
