@@ -78,6 +78,7 @@ Partial Class AsigGrupales
         Me.Cerrar.Name = "Cerrar"
         Me.Cerrar.Size = New System.Drawing.Size(50, 40)
         Me.Cerrar.TabIndex = 64
+        Me.Cerrar.Text = "Cerrar"
         Me.Cerrar.UseVisualStyleBackColor = False
         '
         'CBTipoDivi
@@ -145,8 +146,9 @@ Partial Class AsigGrupales
         Me.FiltrarPersonas.Image = CType(resources.GetObject("FiltrarPersonas.Image"), System.Drawing.Image)
         Me.FiltrarPersonas.Location = New System.Drawing.Point(219, 33)
         Me.FiltrarPersonas.Name = "FiltrarPersonas"
-        Me.FiltrarPersonas.Size = New System.Drawing.Size(32, 26)
+        Me.FiltrarPersonas.Size = New System.Drawing.Size(48, 26)
         Me.FiltrarPersonas.TabIndex = 71
+        Me.FiltrarPersonas.Text = "Filtrar"
         Me.ToolTip1.SetToolTip(Me.FiltrarPersonas, "Filtrar personas")
         Me.FiltrarPersonas.UseVisualStyleBackColor = True
         '

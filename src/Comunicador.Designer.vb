@@ -272,6 +272,7 @@ Partial Class Comunicador
         Me.Cerrar.Name = "Cerrar"
         Me.Cerrar.Size = New System.Drawing.Size(50, 40)
         Me.Cerrar.TabIndex = 63
+        Me.Cerrar.Text = "Cerrar"
         Me.Cerrar.UseVisualStyleBackColor = False
         '
         'TimerWait

@@ -146,7 +146,7 @@ Partial Class Equipos
         '
         'menuAgregar
         '
-        Me.menuAgregar.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.menuAgregar.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.ImageAndText
         Me.menuAgregar.Image = CType(resources.GetObject("menuAgregar.Image"), System.Drawing.Image)
         Me.menuAgregar.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.menuAgregar.Name = "menuAgregar"
@@ -155,7 +155,7 @@ Partial Class Equipos
         '
         'menuEliminar
         '
-        Me.menuEliminar.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.menuEliminar.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.ImageAndText
         Me.menuEliminar.Image = CType(resources.GetObject("menuEliminar.Image"), System.Drawing.Image)
         Me.menuEliminar.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.menuEliminar.Name = "menuEliminar"
@@ -165,17 +165,17 @@ Partial Class Equipos
         '
         'menuEditar
         '
-        Me.menuEditar.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.menuEditar.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.ImageAndText
         Me.menuEditar.Image = CType(resources.GetObject("menuEditar.Image"), System.Drawing.Image)
         Me.menuEditar.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.menuEditar.Name = "menuEditar"
         Me.menuEditar.Size = New System.Drawing.Size(28, 28)
-        Me.menuEditar.Text = "ToolStripButton2"
+        Me.menuEditar.Text = "Editar"
         Me.menuEditar.ToolTipText = "Editar"
         '
         'menuCancelar
         '
-        Me.menuCancelar.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.menuCancelar.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.ImageAndText
         Me.menuCancelar.Image = CType(resources.GetObject("menuCancelar.Image"), System.Drawing.Image)
         Me.menuCancelar.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.menuCancelar.Name = "menuCancelar"
@@ -185,7 +185,7 @@ Partial Class Equipos
         '
         'menuActualizar
         '
-        Me.menuActualizar.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.menuActualizar.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.ImageAndText
         Me.menuActualizar.Image = CType(resources.GetObject("menuActualizar.Image"), System.Drawing.Image)
         Me.menuActualizar.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.menuActualizar.Name = "menuActualizar"
@@ -194,7 +194,7 @@ Partial Class Equipos
         '
         'HacerPING
         '
-        Me.HacerPING.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.HacerPING.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.ImageAndText
         Me.HacerPING.Image = CType(resources.GetObject("HacerPING.Image"), System.Drawing.Image)
         Me.HacerPING.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.HacerPING.Name = "HacerPING"
@@ -203,17 +203,17 @@ Partial Class Equipos
         '
         'menuDatosEqu
         '
-        Me.menuDatosEqu.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.menuDatosEqu.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.ImageAndText
         Me.menuDatosEqu.Image = CType(resources.GetObject("menuDatosEqu.Image"), System.Drawing.Image)
         Me.menuDatosEqu.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.menuDatosEqu.Name = "menuDatosEqu"
         Me.menuDatosEqu.Size = New System.Drawing.Size(28, 28)
-        Me.menuDatosEqu.Text = "ToolStripButton1"
+        Me.menuDatosEqu.Text = "Datos principales"
         Me.menuDatosEqu.ToolTipText = "Datos principales"
         '
         'menuSalvar
         '
-        Me.menuSalvar.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.menuSalvar.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.ImageAndText
         Me.menuSalvar.Image = CType(resources.GetObject("menuSalvar.Image"), System.Drawing.Image)
         Me.menuSalvar.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.menuSalvar.Name = "menuSalvar"
@@ -229,7 +229,7 @@ Partial Class Equipos
         '
         'menuSalir
         '
-        Me.menuSalir.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.menuSalir.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.ImageAndText
         Me.menuSalir.Image = CType(resources.GetObject("menuSalir.Image"), System.Drawing.Image)
         Me.menuSalir.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.menuSalir.Name = "menuSalir"

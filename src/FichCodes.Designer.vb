@@ -160,7 +160,7 @@ Partial Class FichCodes
         '
         'menuActualizar
         '
-        Me.menuActualizar.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.menuActualizar.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.ImageAndText
         Me.menuActualizar.Image = CType(resources.GetObject("menuActualizar.Image"), System.Drawing.Image)
         Me.menuActualizar.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.menuActualizar.Name = "menuActualizar"
@@ -169,7 +169,7 @@ Partial Class FichCodes
         '
         'menuSalvar
         '
-        Me.menuSalvar.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.menuSalvar.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.ImageAndText
         Me.menuSalvar.Image = CType(resources.GetObject("menuSalvar.Image"), System.Drawing.Image)
         Me.menuSalvar.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.menuSalvar.Name = "menuSalvar"
@@ -184,7 +184,7 @@ Partial Class FichCodes
         '
         'menuSalir
         '
-        Me.menuSalir.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.menuSalir.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.ImageAndText
         Me.menuSalir.Image = CType(resources.GetObject("menuSalir.Image"), System.Drawing.Image)
         Me.menuSalir.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.menuSalir.Name = "menuSalir"

@@ -276,6 +276,7 @@ Partial Class FiltroPer
         '
         'UpMenu
         '
+        Me.UpMenu.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.UpMenu.ImageScalingSize = New System.Drawing.Size(24, 24)
         Me.UpMenu.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.menuAgregar, Me.menuEliminar, Me.BorrarFiltro, Me.menuEditar, Me.menuSalvar, Me.ToolStripSeparator1, Me.menuSalir})
         Me.UpMenu.Location = New System.Drawing.Point(0, 0)
@@ -285,7 +286,7 @@ Partial Class FiltroPer
         '
         'menuAgregar
         '
-        Me.menuAgregar.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.menuAgregar.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.ImageAndText
         Me.menuAgregar.Image = CType(resources.GetObject("menuAgregar.Image"), System.Drawing.Image)
         Me.menuAgregar.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.menuAgregar.Name = "menuAgregar"
@@ -295,7 +296,7 @@ Partial Class FiltroPer
         '
         'menuEliminar
         '
-        Me.menuEliminar.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.menuEliminar.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.ImageAndText
         Me.menuEliminar.Image = CType(resources.GetObject("menuEliminar.Image"), System.Drawing.Image)
         Me.menuEliminar.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.menuEliminar.Name = "menuEliminar"
@@ -305,27 +306,28 @@ Partial Class FiltroPer
         '
         'BorrarFiltro
         '
-        Me.BorrarFiltro.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.BorrarFiltro.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.ImageAndText
         Me.BorrarFiltro.Image = CType(resources.GetObject("BorrarFiltro.Image"), System.Drawing.Image)
         Me.BorrarFiltro.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.BorrarFiltro.Name = "BorrarFiltro"
         Me.BorrarFiltro.Size = New System.Drawing.Size(28, 28)
+        Me.BorrarFiltro.Text = "Borrar filtro"
         Me.BorrarFiltro.ToolTipText = "Borrar filtro"
         '
         'menuEditar
         '
-        Me.menuEditar.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.menuEditar.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.ImageAndText
         Me.menuEditar.Image = CType(resources.GetObject("menuEditar.Image"), System.Drawing.Image)
         Me.menuEditar.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.menuEditar.Name = "menuEditar"
         Me.menuEditar.Size = New System.Drawing.Size(28, 28)
-        Me.menuEditar.Text = "ToolStripButton2"
+        Me.menuEditar.Text = "Editar"
         Me.menuEditar.ToolTipText = "Editar"
         Me.menuEditar.Visible = False
         '
         'menuSalvar
         '
-        Me.menuSalvar.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.menuSalvar.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.ImageAndText
         Me.menuSalvar.Image = CType(resources.GetObject("menuSalvar.Image"), System.Drawing.Image)
         Me.menuSalvar.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.menuSalvar.Name = "menuSalvar"
@@ -340,7 +342,7 @@ Partial Class FiltroPer
         '
         'menuSalir
         '
-        Me.menuSalir.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.menuSalir.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.ImageAndText
         Me.menuSalir.Image = CType(resources.GetObject("menuSalir.Image"), System.Drawing.Image)
         Me.menuSalir.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.menuSalir.Name = "menuSalir"

@@ -201,36 +201,39 @@ Partial Class FormatoReg
         '
         'menuAgregar
         '
-        Me.menuAgregar.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.menuAgregar.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.ImageAndText
         Me.menuAgregar.Image = CType(resources.GetObject("menuAgregar.Image"), System.Drawing.Image)
         Me.menuAgregar.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.menuAgregar.Name = "menuAgregar"
         Me.menuAgregar.Size = New System.Drawing.Size(28, 28)
+        Me.menuAgregar.Text = "Agregar"
         Me.menuAgregar.Visible = False
         '
         'menuEliminar
         '
-        Me.menuEliminar.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.menuEliminar.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.ImageAndText
         Me.menuEliminar.Image = CType(resources.GetObject("menuEliminar.Image"), System.Drawing.Image)
         Me.menuEliminar.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.menuEliminar.Name = "menuEliminar"
         Me.menuEliminar.Size = New System.Drawing.Size(28, 28)
+        Me.menuEliminar.Text = "Eliminar"
         Me.menuEliminar.ToolTipText = "Eliminar"
         Me.menuEliminar.Visible = False
         '
         'menuEditar
         '
-        Me.menuEditar.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.menuEditar.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.ImageAndText
         Me.menuEditar.Image = CType(resources.GetObject("menuEditar.Image"), System.Drawing.Image)
         Me.menuEditar.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.menuEditar.Name = "menuEditar"
         Me.menuEditar.Size = New System.Drawing.Size(28, 28)
+        Me.menuEditar.Text = "Editar"
         Me.menuEditar.ToolTipText = "Editar"
         Me.menuEditar.Visible = False
         '
         'menuCancelar
         '
-        Me.menuCancelar.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.menuCancelar.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.ImageAndText
         Me.menuCancelar.Enabled = False
         Me.menuCancelar.Image = CType(resources.GetObject("menuCancelar.Image"), System.Drawing.Image)
         Me.menuCancelar.ImageTransparentColor = System.Drawing.Color.Magenta
@@ -241,20 +244,22 @@ Partial Class FormatoReg
         '
         'menuBuscar
         '
-        Me.menuBuscar.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.menuBuscar.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.ImageAndText
         Me.menuBuscar.Image = CType(resources.GetObject("menuBuscar.Image"), System.Drawing.Image)
         Me.menuBuscar.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.menuBuscar.Name = "menuBuscar"
         Me.menuBuscar.Size = New System.Drawing.Size(28, 28)
+        Me.menuBuscar.Text = "Buscar"
         Me.menuBuscar.ToolTipText = "Buscar"
         '
         'menuSalvar
         '
-        Me.menuSalvar.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.menuSalvar.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.ImageAndText
         Me.menuSalvar.Image = CType(resources.GetObject("menuSalvar.Image"), System.Drawing.Image)
         Me.menuSalvar.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.menuSalvar.Name = "menuSalvar"
         Me.menuSalvar.Size = New System.Drawing.Size(28, 28)
+        Me.menuSalvar.Text = "Salvar"
         Me.menuSalvar.ToolTipText = "Salvar"
         '
         'ToolStripSeparator1
@@ -264,11 +269,12 @@ Partial Class FormatoReg
         '
         'menuSalir
         '
-        Me.menuSalir.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.menuSalir.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.ImageAndText
         Me.menuSalir.Image = CType(resources.GetObject("menuSalir.Image"), System.Drawing.Image)
         Me.menuSalir.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.menuSalir.Name = "menuSalir"
         Me.menuSalir.Size = New System.Drawing.Size(28, 28)
+        Me.menuSalir.Text = "Cerrar"
         Me.menuSalir.ToolTipText = "Salir"
         '
         'GBFile

@@ -253,6 +253,7 @@ Partial Class FormatoReg_MF
         Me.BuscaFile.Name = "BuscaFile"
         Me.BuscaFile.Size = New System.Drawing.Size(26, 25)
         Me.BuscaFile.TabIndex = 100
+        Me.BuscaFile.Text = "..."
         Me.BuscaFile.UseVisualStyleBackColor = True
         '
         'FormatoHelp
@@ -262,6 +263,7 @@ Partial Class FormatoReg_MF
         Me.FormatoHelp.Name = "FormatoHelp"
         Me.FormatoHelp.Size = New System.Drawing.Size(26, 25)
         Me.FormatoHelp.TabIndex = 65
+        Me.FormatoHelp.Text = "?"
         Me.FormatoHelp.UseVisualStyleBackColor = True
         '
         'chkFecHorFile
@@ -324,8 +326,9 @@ Partial Class FormatoReg_MF
         Me.RecuperarAccesos.Image = CType(resources.GetObject("RecuperarAccesos.Image"), System.Drawing.Image)
         Me.RecuperarAccesos.Location = New System.Drawing.Point(138, 19)
         Me.RecuperarAccesos.Name = "RecuperarAccesos"
-        Me.RecuperarAccesos.Size = New System.Drawing.Size(24, 20)
+        Me.RecuperarAccesos.Size = New System.Drawing.Size(46, 20)
         Me.RecuperarAccesos.TabIndex = 96
+        Me.RecuperarAccesos.Text = "Recup."
         Me.RecuperarAccesos.UseVisualStyleBackColor = True
         '
         'AccList
@@ -392,33 +395,36 @@ Partial Class FormatoReg_MF
         '
         'menuAgregar
         '
-        Me.menuAgregar.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.menuAgregar.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.ImageAndText
         Me.menuAgregar.Image = CType(resources.GetObject("menuAgregar.Image"), System.Drawing.Image)
         Me.menuAgregar.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.menuAgregar.Name = "menuAgregar"
         Me.menuAgregar.Size = New System.Drawing.Size(28, 28)
+        Me.menuAgregar.Text = "Agregar"
         '
         'menuEliminar
         '
-        Me.menuEliminar.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.menuEliminar.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.ImageAndText
         Me.menuEliminar.Image = CType(resources.GetObject("menuEliminar.Image"), System.Drawing.Image)
         Me.menuEliminar.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.menuEliminar.Name = "menuEliminar"
         Me.menuEliminar.Size = New System.Drawing.Size(28, 28)
+        Me.menuEliminar.Text = "Eliminar"
         Me.menuEliminar.ToolTipText = "Eliminar"
         '
         'menuEditar
         '
-        Me.menuEditar.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.menuEditar.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.ImageAndText
         Me.menuEditar.Image = CType(resources.GetObject("menuEditar.Image"), System.Drawing.Image)
         Me.menuEditar.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.menuEditar.Name = "menuEditar"
         Me.menuEditar.Size = New System.Drawing.Size(28, 28)
+        Me.menuEditar.Text = "Editar"
         Me.menuEditar.ToolTipText = "Editar"
         '
         'menuCancelar
         '
-        Me.menuCancelar.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.menuCancelar.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.ImageAndText
         Me.menuCancelar.Enabled = False
         Me.menuCancelar.Image = CType(resources.GetObject("menuCancelar.Image"), System.Drawing.Image)
         Me.menuCancelar.ImageTransparentColor = System.Drawing.Color.Magenta
@@ -428,11 +434,12 @@ Partial Class FormatoReg_MF
         '
         'menuSalvar
         '
-        Me.menuSalvar.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.menuSalvar.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.ImageAndText
         Me.menuSalvar.Image = CType(resources.GetObject("menuSalvar.Image"), System.Drawing.Image)
         Me.menuSalvar.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.menuSalvar.Name = "menuSalvar"
         Me.menuSalvar.Size = New System.Drawing.Size(28, 28)
+        Me.menuSalvar.Text = "Salvar"
         Me.menuSalvar.ToolTipText = "Salvar"
         '
         'ToolStripSeparator1
@@ -442,11 +449,12 @@ Partial Class FormatoReg_MF
         '
         'menuSalir
         '
-        Me.menuSalir.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.menuSalir.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.ImageAndText
         Me.menuSalir.Image = CType(resources.GetObject("menuSalir.Image"), System.Drawing.Image)
         Me.menuSalir.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.menuSalir.Name = "menuSalir"
         Me.menuSalir.Size = New System.Drawing.Size(28, 28)
+        Me.menuSalir.Text = "Cerrar"
         Me.menuSalir.ToolTipText = "Salir"
         '
         'TimerSave

@@ -63,6 +63,7 @@ Partial Class HabiXAcceso
         Me.Cerrar.Name = "Cerrar"
         Me.Cerrar.Size = New System.Drawing.Size(50, 40)
         Me.Cerrar.TabIndex = 51
+        Me.Cerrar.Text = "Cerrar"
         Me.ToolTip1.SetToolTip(Me.Cerrar, "Cerrar")
         Me.Cerrar.UseVisualStyleBackColor = False
         '
@@ -114,8 +115,9 @@ Partial Class HabiXAcceso
         Me.FiltrarPersonas.Image = CType(resources.GetObject("FiltrarPersonas.Image"), System.Drawing.Image)
         Me.FiltrarPersonas.Location = New System.Drawing.Point(512, 467)
         Me.FiltrarPersonas.Name = "FiltrarPersonas"
-        Me.FiltrarPersonas.Size = New System.Drawing.Size(32, 25)
+        Me.FiltrarPersonas.Size = New System.Drawing.Size(41, 25)
         Me.FiltrarPersonas.TabIndex = 75
+        Me.FiltrarPersonas.Text = "Filtrar"
         Me.ToolTip1.SetToolTip(Me.FiltrarPersonas, "Filtrar personas")
         Me.FiltrarPersonas.UseVisualStyleBackColor = True
         '
@@ -225,8 +227,9 @@ Partial Class HabiXAcceso
         Me.BuscarPer.Image = CType(resources.GetObject("BuscarPer.Image"), System.Drawing.Image)
         Me.BuscarPer.Location = New System.Drawing.Point(512, 435)
         Me.BuscarPer.Name = "BuscarPer"
-        Me.BuscarPer.Size = New System.Drawing.Size(32, 24)
+        Me.BuscarPer.Size = New System.Drawing.Size(41, 24)
         Me.BuscarPer.TabIndex = 77
+        Me.BuscarPer.Text = "Buscar"
         Me.ToolTip1.SetToolTip(Me.BuscarPer, "Buscar persona")
         Me.BuscarPer.UseVisualStyleBackColor = True
         '

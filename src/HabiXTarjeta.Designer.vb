@@ -228,7 +228,7 @@ Partial Class HabiXTarjeta
         '
         'menuAgregar
         '
-        Me.menuAgregar.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.menuAgregar.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.ImageAndText
         Me.menuAgregar.Image = CType(resources.GetObject("menuAgregar.Image"), System.Drawing.Image)
         Me.menuAgregar.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.menuAgregar.Name = "menuAgregar"
@@ -237,7 +237,7 @@ Partial Class HabiXTarjeta
         '
         'menuEliminar
         '
-        Me.menuEliminar.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.menuEliminar.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.ImageAndText
         Me.menuEliminar.Image = CType(resources.GetObject("menuEliminar.Image"), System.Drawing.Image)
         Me.menuEliminar.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.menuEliminar.Name = "menuEliminar"
@@ -247,17 +247,17 @@ Partial Class HabiXTarjeta
         '
         'menuEditar
         '
-        Me.menuEditar.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.menuEditar.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.ImageAndText
         Me.menuEditar.Image = CType(resources.GetObject("menuEditar.Image"), System.Drawing.Image)
         Me.menuEditar.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.menuEditar.Name = "menuEditar"
         Me.menuEditar.Size = New System.Drawing.Size(28, 28)
-        Me.menuEditar.Text = "ToolStripButton2"
+        Me.menuEditar.Text = "Editar"
         Me.menuEditar.ToolTipText = "Editar"
         '
         'menuCancelar
         '
-        Me.menuCancelar.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.menuCancelar.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.ImageAndText
         Me.menuCancelar.Image = CType(resources.GetObject("menuCancelar.Image"), System.Drawing.Image)
         Me.menuCancelar.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.menuCancelar.Name = "menuCancelar"
@@ -267,7 +267,7 @@ Partial Class HabiXTarjeta
         '
         'menuRefrescar
         '
-        Me.menuRefrescar.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.menuRefrescar.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.ImageAndText
         Me.menuRefrescar.Image = CType(resources.GetObject("menuRefrescar.Image"), System.Drawing.Image)
         Me.menuRefrescar.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.menuRefrescar.Name = "menuRefrescar"
@@ -276,7 +276,7 @@ Partial Class HabiXTarjeta
         '
         'menuSalvar
         '
-        Me.menuSalvar.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.menuSalvar.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.ImageAndText
         Me.menuSalvar.Image = CType(resources.GetObject("menuSalvar.Image"), System.Drawing.Image)
         Me.menuSalvar.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.menuSalvar.Name = "menuSalvar"
@@ -291,7 +291,7 @@ Partial Class HabiXTarjeta
         '
         'menuSalir
         '
-        Me.menuSalir.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.menuSalir.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.ImageAndText
         Me.menuSalir.Image = CType(resources.GetObject("menuSalir.Image"), System.Drawing.Image)
         Me.menuSalir.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.menuSalir.Name = "menuSalir"

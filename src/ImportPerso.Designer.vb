@@ -69,6 +69,7 @@ Partial Class ImportPerso
         Me.btBuscarFile.Name = "btBuscarFile"
         Me.btBuscarFile.Size = New System.Drawing.Size(50, 40)
         Me.btBuscarFile.TabIndex = 53
+        Me.btBuscarFile.Text = "Buscar"
         Me.ToolTip1.SetToolTip(Me.btBuscarFile, "Buscar archivo")
         Me.btBuscarFile.UseVisualStyleBackColor = True
         '
@@ -149,6 +150,7 @@ Partial Class ImportPerso
         Me.Cerrar.Name = "Cerrar"
         Me.Cerrar.Size = New System.Drawing.Size(50, 40)
         Me.Cerrar.TabIndex = 97
+        Me.Cerrar.Text = "Cerrar"
         Me.ToolTip1.SetToolTip(Me.Cerrar, "Salir")
         Me.Cerrar.UseVisualStyleBackColor = False
         '
@@ -234,6 +236,7 @@ Partial Class ImportPerso
         Me.btBajaDato.Name = "btBajaDato"
         Me.btBajaDato.Size = New System.Drawing.Size(50, 40)
         Me.btBajaDato.TabIndex = 106
+        Me.btBajaDato.Text = "Bajar"
         Me.btBajaDato.UseVisualStyleBackColor = False
         Me.btBajaDato.Visible = False
         '
@@ -246,6 +249,7 @@ Partial Class ImportPerso
         Me.btSubeDato.Name = "btSubeDato"
         Me.btSubeDato.Size = New System.Drawing.Size(50, 40)
         Me.btSubeDato.TabIndex = 105
+        Me.btSubeDato.Text = "Subir"
         Me.btSubeDato.UseVisualStyleBackColor = False
         Me.btSubeDato.Visible = False
         '

@@ -106,6 +106,7 @@ Partial Class InformesPres
         Me.Cerrar.Name = "Cerrar"
         Me.Cerrar.Size = New System.Drawing.Size(50, 40)
         Me.Cerrar.TabIndex = 78
+        Me.Cerrar.Text = "Cerrar"
         Me.Cerrar.UseVisualStyleBackColor = False
         '
         'GridAcc
@@ -208,8 +209,9 @@ Partial Class InformesPres
         Me.BuscarPer.Image = CType(resources.GetObject("BuscarPer.Image"), System.Drawing.Image)
         Me.BuscarPer.Location = New System.Drawing.Point(662, 34)
         Me.BuscarPer.Name = "BuscarPer"
-        Me.BuscarPer.Size = New System.Drawing.Size(28, 24)
+        Me.BuscarPer.Size = New System.Drawing.Size(42, 24)
         Me.BuscarPer.TabIndex = 68
+        Me.BuscarPer.Text = "Buscar"
         Me.BuscarPer.UseVisualStyleBackColor = True
         '
         'Label2
@@ -256,6 +258,7 @@ Partial Class InformesPres
         Me.btAnterior.Name = "btAnterior"
         Me.btAnterior.Size = New System.Drawing.Size(27, 25)
         Me.btAnterior.TabIndex = 84
+        Me.btAnterior.Text = "<"
         Me.btAnterior.UseVisualStyleBackColor = True
         '
         'btPosterior
@@ -265,6 +268,7 @@ Partial Class InformesPres
         Me.btPosterior.Name = "btPosterior"
         Me.btPosterior.Size = New System.Drawing.Size(27, 25)
         Me.btPosterior.TabIndex = 85
+        Me.btPosterior.Text = ">"
         Me.btPosterior.UseVisualStyleBackColor = True
         '
         'FList
@@ -307,6 +311,7 @@ Partial Class InformesPres
         Me.btSubeDato.Name = "btSubeDato"
         Me.btSubeDato.Size = New System.Drawing.Size(50, 40)
         Me.btSubeDato.TabIndex = 90
+        Me.btSubeDato.Text = "Subir"
         Me.btSubeDato.UseVisualStyleBackColor = False
         '
         'btBajaDato
@@ -318,6 +323,7 @@ Partial Class InformesPres
         Me.btBajaDato.Name = "btBajaDato"
         Me.btBajaDato.Size = New System.Drawing.Size(50, 40)
         Me.btBajaDato.TabIndex = 91
+        Me.btBajaDato.Text = "Bajar"
         Me.btBajaDato.UseVisualStyleBackColor = False
         '
         'Label7
@@ -431,8 +437,9 @@ Partial Class InformesPres
         Me.FiltrarPersonas.Image = CType(resources.GetObject("FiltrarPersonas.Image"), System.Drawing.Image)
         Me.FiltrarPersonas.Location = New System.Drawing.Point(487, 32)
         Me.FiltrarPersonas.Name = "FiltrarPersonas"
-        Me.FiltrarPersonas.Size = New System.Drawing.Size(32, 26)
+        Me.FiltrarPersonas.Size = New System.Drawing.Size(46, 26)
         Me.FiltrarPersonas.TabIndex = 97
+        Me.FiltrarPersonas.Text = "Filtrar"
         Me.ToolTip1.SetToolTip(Me.FiltrarPersonas, "Filtrar personas")
         Me.FiltrarPersonas.UseVisualStyleBackColor = True
         '
@@ -468,8 +475,9 @@ Partial Class InformesPres
         Me.CloseFeriados.Image = CType(resources.GetObject("CloseFeriados.Image"), System.Drawing.Image)
         Me.CloseFeriados.Location = New System.Drawing.Point(284, 195)
         Me.CloseFeriados.Name = "CloseFeriados"
-        Me.CloseFeriados.Size = New System.Drawing.Size(40, 40)
+        Me.CloseFeriados.Size = New System.Drawing.Size(55, 40)
         Me.CloseFeriados.TabIndex = 116
+        Me.CloseFeriados.Text = "Cerrar"
         Me.ToolTip1.SetToolTip(Me.CloseFeriados, "Cerrar")
         Me.CloseFeriados.UseVisualStyleBackColor = True
         '
@@ -478,8 +486,9 @@ Partial Class InformesPres
         Me.GuardarFeri.Image = CType(resources.GetObject("GuardarFeri.Image"), System.Drawing.Image)
         Me.GuardarFeri.Location = New System.Drawing.Point(225, 195)
         Me.GuardarFeri.Name = "GuardarFeri"
-        Me.GuardarFeri.Size = New System.Drawing.Size(40, 40)
+        Me.GuardarFeri.Size = New System.Drawing.Size(55, 40)
         Me.GuardarFeri.TabIndex = 115
+        Me.GuardarFeri.Text = "Guardar"
         Me.ToolTip1.SetToolTip(Me.GuardarFeri, "Guardar")
         Me.GuardarFeri.UseVisualStyleBackColor = True
         '
@@ -488,8 +497,9 @@ Partial Class InformesPres
         Me.EliminarFeri.Image = CType(resources.GetObject("EliminarFeri.Image"), System.Drawing.Image)
         Me.EliminarFeri.Location = New System.Drawing.Point(284, 147)
         Me.EliminarFeri.Name = "EliminarFeri"
-        Me.EliminarFeri.Size = New System.Drawing.Size(40, 40)
+        Me.EliminarFeri.Size = New System.Drawing.Size(55, 40)
         Me.EliminarFeri.TabIndex = 114
+        Me.EliminarFeri.Text = "Eliminar"
         Me.ToolTip1.SetToolTip(Me.EliminarFeri, "Eliminar")
         Me.EliminarFeri.UseVisualStyleBackColor = True
         '
@@ -498,8 +508,9 @@ Partial Class InformesPres
         Me.AgregarF.Image = CType(resources.GetObject("AgregarF.Image"), System.Drawing.Image)
         Me.AgregarF.Location = New System.Drawing.Point(225, 147)
         Me.AgregarF.Name = "AgregarF"
-        Me.AgregarF.Size = New System.Drawing.Size(40, 40)
+        Me.AgregarF.Size = New System.Drawing.Size(55, 40)
         Me.AgregarF.TabIndex = 113
+        Me.AgregarF.Text = "Agregar"
         Me.ToolTip1.SetToolTip(Me.AgregarF, "Agregar")
         Me.AgregarF.UseVisualStyleBackColor = True
         '
@@ -641,6 +652,7 @@ Partial Class InformesPres
         Me.btDespues.Name = "btDespues"
         Me.btDespues.Size = New System.Drawing.Size(27, 25)
         Me.btDespues.TabIndex = 109
+        Me.btDespues.Text = ">"
         Me.btDespues.UseVisualStyleBackColor = True
         '
         'btAntes
@@ -650,6 +662,7 @@ Partial Class InformesPres
         Me.btAntes.Name = "btAntes"
         Me.btAntes.Size = New System.Drawing.Size(27, 25)
         Me.btAntes.TabIndex = 108
+        Me.btAntes.Text = "<"
         Me.btAntes.UseVisualStyleBackColor = True
         '
         'CBBreack

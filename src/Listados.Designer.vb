@@ -77,6 +77,7 @@ Partial Class Listados
         Me.Cerrar.Name = "Cerrar"
         Me.Cerrar.Size = New System.Drawing.Size(50, 40)
         Me.Cerrar.TabIndex = 79
+        Me.Cerrar.Text = "Cerrar"
         Me.Cerrar.UseVisualStyleBackColor = False
         '
         'btExportar

@@ -968,8 +968,9 @@ Partial Class Personas
         Me.BuscarPer.Image = CType(resources.GetObject("BuscarPer.Image"), System.Drawing.Image)
         Me.BuscarPer.Location = New System.Drawing.Point(226, 465)
         Me.BuscarPer.Name = "BuscarPer"
-        Me.BuscarPer.Size = New System.Drawing.Size(33, 24)
+        Me.BuscarPer.Size = New System.Drawing.Size(40, 24)
         Me.BuscarPer.TabIndex = 38
+        Me.BuscarPer.Text = "Buscar"
         Me.BuscarPer.UseVisualStyleBackColor = True
         '
         'TimerSave
@@ -997,7 +998,7 @@ Partial Class Personas
         '
         'menuAgregar
         '
-        Me.menuAgregar.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.menuAgregar.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.ImageAndText
         Me.menuAgregar.Image = CType(resources.GetObject("menuAgregar.Image"), System.Drawing.Image)
         Me.menuAgregar.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.menuAgregar.Name = "menuAgregar"
@@ -1006,7 +1007,7 @@ Partial Class Personas
         '
         'menuEliminar
         '
-        Me.menuEliminar.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.menuEliminar.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.ImageAndText
         Me.menuEliminar.Image = CType(resources.GetObject("menuEliminar.Image"), System.Drawing.Image)
         Me.menuEliminar.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.menuEliminar.Name = "menuEliminar"
@@ -1016,18 +1017,18 @@ Partial Class Personas
         '
         'menuEditar
         '
-        Me.menuEditar.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.menuEditar.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.ImageAndText
         Me.menuEditar.Image = CType(resources.GetObject("menuEditar.Image"), System.Drawing.Image)
         Me.menuEditar.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.menuEditar.Name = "menuEditar"
         Me.menuEditar.Size = New System.Drawing.Size(28, 28)
-        Me.menuEditar.Text = "ToolStripButton2"
+        Me.menuEditar.Text = "Editar"
         Me.menuEditar.ToolTipText = "Editar"
         Me.menuEditar.Visible = False
         '
         'menuAceptar
         '
-        Me.menuAceptar.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.menuAceptar.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.ImageAndText
         Me.menuAceptar.Image = CType(resources.GetObject("menuAceptar.Image"), System.Drawing.Image)
         Me.menuAceptar.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.menuAceptar.Name = "menuAceptar"
@@ -1037,7 +1038,7 @@ Partial Class Personas
         '
         'menuCancelar
         '
-        Me.menuCancelar.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.menuCancelar.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.ImageAndText
         Me.menuCancelar.Image = CType(resources.GetObject("menuCancelar.Image"), System.Drawing.Image)
         Me.menuCancelar.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.menuCancelar.Name = "menuCancelar"
@@ -1047,7 +1048,7 @@ Partial Class Personas
         '
         'menuRefrescar
         '
-        Me.menuRefrescar.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.menuRefrescar.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.ImageAndText
         Me.menuRefrescar.Image = CType(resources.GetObject("menuRefrescar.Image"), System.Drawing.Image)
         Me.menuRefrescar.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.menuRefrescar.Name = "menuRefrescar"
@@ -1057,7 +1058,7 @@ Partial Class Personas
         '
         'menuSalvar
         '
-        Me.menuSalvar.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.menuSalvar.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.ImageAndText
         Me.menuSalvar.Image = CType(resources.GetObject("menuSalvar.Image"), System.Drawing.Image)
         Me.menuSalvar.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.menuSalvar.Name = "menuSalvar"
@@ -1072,25 +1073,27 @@ Partial Class Personas
         '
         'menuImportar
         '
-        Me.menuImportar.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.menuImportar.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.ImageAndText
         Me.menuImportar.Image = CType(resources.GetObject("menuImportar.Image"), System.Drawing.Image)
         Me.menuImportar.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.menuImportar.Name = "menuImportar"
         Me.menuImportar.Size = New System.Drawing.Size(28, 28)
+        Me.menuImportar.Text = "Importar"
         Me.menuImportar.ToolTipText = "Importar"
         '
         'menuExportar
         '
-        Me.menuExportar.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.menuExportar.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.ImageAndText
         Me.menuExportar.Image = CType(resources.GetObject("menuExportar.Image"), System.Drawing.Image)
         Me.menuExportar.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.menuExportar.Name = "menuExportar"
         Me.menuExportar.Size = New System.Drawing.Size(28, 28)
+        Me.menuExportar.Text = "Exportar"
         Me.menuExportar.ToolTipText = "Exportar"
         '
         'menuSalir
         '
-        Me.menuSalir.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.menuSalir.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.ImageAndText
         Me.menuSalir.Image = CType(resources.GetObject("menuSalir.Image"), System.Drawing.Image)
         Me.menuSalir.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.menuSalir.Name = "menuSalir"
@@ -1100,6 +1103,7 @@ Partial Class Personas
         '
         'UpMenu
         '
+        Me.UpMenu.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.UpMenu.ImageScalingSize = New System.Drawing.Size(24, 24)
         Me.UpMenu.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.menuAgregar, Me.menuEliminar, Me.menuEditar, Me.menuAceptar, Me.menuCancelar, Me.menuRefrescar, Me.menuSalvar, Me.ToolStripSeparator1, Me.menuImportar, Me.menuExportar, Me.menuSalir})
         Me.UpMenu.Location = New System.Drawing.Point(0, 0)

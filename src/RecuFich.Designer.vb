@@ -65,6 +65,7 @@ Partial Class RecuFich
         Me.Cerrar.Name = "Cerrar"
         Me.Cerrar.Size = New System.Drawing.Size(50, 40)
         Me.Cerrar.TabIndex = 21
+        Me.Cerrar.Text = "Cerrar"
         Me.Cerrar.UseVisualStyleBackColor = False
         '
         'chkTodos
