@@ -326,11 +326,12 @@ Partial Public Class InformesPres
                 ' ten rows from the top.
                 PerList.SetItemChecked(FMovJ, False)
                 If FMovJ > 10 Then PerList.TopIndex = FMovJ - 10
-                ' One total row per checked employee. For example, 1005 minutes gives Int(16.75) =
-                ' 16 and 1005 Mod 60 = 45, shown as "16:45". A checked employee outside the
-                ' divisions in Divs gets no day rows but still gets this row, showing 0:00.
-                Listados.Grid1.Rows.Add("")
-                Listados.Grid1(17, Listados.Grid1.Rows.Count - 1).Value = Int(p / 60) & ":" & Strings.Right("00" & (p Mod 60), 2)
+                ' One total row per checked employee in the divisions of Divs. For example, 1005
+                ' minutes gives Int(16.75) = 16 and 1005 Mod 60 = 45, shown as "16:45".
+                If InStr(Divs, "," & Persona(MovPtr1).Divi1 & ",") > 0 Then
+                    Listados.Grid1.Rows.Add("")
+                    Listados.Grid1(17, Listados.Grid1.Rows.Count - 1).Value = Int(p / 60) & ":" & Strings.Right("00" & (p Mod 60), 2)
+                End If
                 j = j + p
                 p = 0
             End If

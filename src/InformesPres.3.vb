@@ -323,7 +323,7 @@ Partial Public Class InformesPres
                     PBFich.Value = PBFich.Value + 1
                     ' Capturo las fichadas del día
 
-                    Cargo_Fichadas_De_Esta_Persona(idPer)
+                    Cargo_Fichadas_De_Esta_Persona(idPer, FColPer)
                     Poner_Fichadas_En_Listado()
                     Sumarizar_Horas_Del_Periodo()
                 End If
@@ -366,7 +366,7 @@ Partial Public Class InformesPres
         Listados.Grid1.Rows.Add()
     End Sub
 
-    Private Sub Cargo_Fichadas_De_Esta_Persona(ByVal idPer As Object)
+    Private Sub Cargo_Fichadas_De_Esta_Persona(ByVal idPer As Object, ByVal FColPer As String)
         Dim Linea As String
         Dim Desde1 As Date
         Dim f As Integer
@@ -394,7 +394,8 @@ Partial Public Class InformesPres
                     Linea = LineInput(f)
                     ' Cargo Fich Str desde el Linea
                     str_Fich(Linea)
-                    If strRegi.F_IdPerso = idPer Then
+                    ' Only punches at the ticked accesses (and the virtual ones) count.
+                    If strRegi.F_IdPerso = idPer And InStr(FColPer, "," & strRegi.F_Acceso & ",") > 0 Then
                         ' Aver aver, me traigo los Desdes y Hastas completos y filtro por las Fechas como caracteres
                         If strRegi.F_Fecha >= Format(Desde, "yyyy-MM-dd") And strRegi.F_Fecha <= Format(Hasta, "yyyy-MM-dd") Then
                             FList.Items.Add(Linea)

@@ -68,10 +68,10 @@ Partial Public Class InformesPres
             hastas = 0
             If ChkFichCal Then
                 For i = 1 To 4
-                    If FxD(i) <> "" Then
-                        str_Fich(FxD(i))
-                        lasfot = Val("&H" & strRegi.F_Calif)
-                    End If
+                    ' An empty slot places nothing; strRegi still holds the previous punch.
+                    If FxD(i) = "" Then Continue For
+                    str_Fich(FxD(i))
+                    lasfot = Val("&H" & strRegi.F_Calif)
                     ' Code 20 fills column 13, or 15 if 13 is taken. Code 21 fills column 14 only
                     ' while 15 and 16 are empty, otherwise 16.
                     If strRegi.F_CodeR = "20" Then

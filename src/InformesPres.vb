@@ -218,6 +218,11 @@ Partial Public Class InformesPres
         PerList.Visible = False
     End Sub
 
+    ' Abre la ventana del archivo de salida que nombra el botón, como el menú del mismo nombre.
+    Private Sub btRecuFich_Click(sender As Object, e As EventArgs) Handles btRecuFich.Click
+        CyvaNex.menuFormatoReg.PerformClick()
+    End Sub
+
 
     ''' <summary>
     ''' Builds the 25 report columns. Personal-data columns follow DatosList order, and the fixed

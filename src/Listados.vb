@@ -211,9 +211,9 @@ Public Class Listados
                                 If Grid1(13, Fila).Value > Grid1(Col, Fila).Value Then FechaOH = DateAdd(DateInterval.Day, 1, FechaOH)
                             End If
                             ' The record starts with yyyyMMdd, then HHMM and "00" for seconds. For
-                            ' example, "07:30" adds "073000". The card and person index are
-                            ' written through Val, so leading zeros are dropped.
-                            TempRecPers = Format(FechaOH, "yyyyMMdd") & Replace(Grid1(Col, Fila).Value, ":", "") & "00;00000;" & TempVal & ";" & TempVal & ";" & Val(Tarjet) & ";" & Val(RecPers) & ";" & Tipo & ";;;2;;"
+                            ' example, "07:30" adds "073000". The card keeps its LenTar digits;
+                            ' the person index is written through Val, so its zeros are dropped.
+                            TempRecPers = Format(FechaOH, "yyyyMMdd") & Replace(Grid1(Col, Fila).Value, ":", "") & "00;00000;" & TempVal & ";" & TempVal & ";" & Tarjet & ";" & Val(RecPers) & ";" & Tipo & ";;;2;;"
                             str_Fich(TempRecPers)
                             strRegi.F_Calif = "2"
                             FechaOH = FechaOriginalOH
@@ -231,7 +231,7 @@ Public Class Listados
                                 ' 3, and an untouched one (0) becomes 1.
                                 strRegi.F_Calif = CStr(Val(strRegi.F_Calif) Or 1)
                                 strRegi.F_Otros = Grid1("Observaciones", Fila).Value
-                                TempRecPers = Format(FechaOH, "yyyyMMdd") & Replace(Grid1(Col, Fila).Value, ":", "") & ";" & strRegi.F_Equipo & ";" & strRegi.F_CodeO & ";" & strRegi.F_CodeR & ";" & (Val(strRegi.F_Tarjeta)) & ";" & (Val(RecPers)) & ";" _
+                                TempRecPers = Format(FechaOH, "yyyyMMdd") & Replace(Grid1(Col, Fila).Value, ":", "") & ";" & strRegi.F_Equipo & ";" & strRegi.F_CodeO & ";" & strRegi.F_CodeR & ";" & Strings.Right(StrDup(10, "0") & strRegi.F_Tarjeta, LenTar) & ";" & (Val(RecPers)) & ";" _
                                 & strRegi.F_Acceso & ";" & strRegi.F_Precio & ";" & strRegi.F_Obser & ";" & strRegi.F_Calif & ";" & strRegi.F_Otros & ";"
                                 FechaOH = FechaOriginalOH
                             End If
@@ -447,8 +447,8 @@ Sigue:
             If HF < HI Then HF = HF + 1440
             TTl = TTl + HF - HI
         End If
-        ' When neither pair is complete the total is zero, and column 17 keeps its previous value.
-        If TTl > 0 Then Grid1(17, Fila).Value = Strings.Right("00" & Int(TTl / 60), 2) & ":" & Strings.Right("00" & (TTl Mod 60), 2)
+        ' When neither pair is complete the total is zero, and column 17 is left empty.
+        Grid1(17, Fila).Value = IIf(TTl > 0, Strings.Right("00" & Int(TTl / 60), 2) & ":" & Strings.Right("00" & (TTl Mod 60), 2), "")
     End Sub
 
     Private Sub Grid1_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles Grid1.KeyDown
@@ -459,6 +459,7 @@ Sigue:
             If (Colu >= 13 And Colu <= 16) Or Colu = 18 Then
                 Grid1(Colu, Fila).Value = ""
                 Grid1(Colu, Fila).Style.BackColor = Color.Aquamarine
+                Recalcular_Tiempo(Fila)
                 btGuardarCambios.Enabled = True
                 btGuardarCambios.BackColor = Color.Yellow
             End If

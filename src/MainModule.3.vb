@@ -191,7 +191,7 @@ Partial Module MainModule
         PrintLine(NumFil, "0;0")
         PrintLine(NumFil, "[Fichadas]")
         ' DirApp is joined directly with "Fichadas\", so it must end with a path separator.
-        PrintLine(NumFil, DirApp & "Fichadas\" & "Fichadas.txt;" & "TTTTTT dd/MM/yyyy HH:mm RRRRR CC")
+        PrintLine(NumFil, DirApp & "Fichadas\" & "Fichadas.txt;" & "TTTTTT dd/MM/yyyy hh:mm RRRRR CC")
         ' Each ticket section gets 10 blank lines, one per ticket line.
         PrintLine(NumFil, "[TicketCom]")
         PrintLine(NumFil, "")

@@ -708,7 +708,8 @@ Partial Module MainModule
                         End Select
                     End If
                 Case "DatosInfAcc", "DatosInfPres"
-                    If InStr(Linea, ";") = 0 Then Continue Do
+                    ' "0;0" cierra la lista en el INI de la primera vez: no es un dato.
+                    If InStr(Linea, ";") = 0 Or Linea = "0;0" Then Continue Do
                     If Seccion = "DatosInfAcc" And Fila <= 18 Then
                         DatosInfAcc(Fila).Descripcion = Left(Linea, InStrRev(Linea, ";") - 1)
                         DatosInfAcc(Fila).Activo = Val(Mid(Linea, InStrRev(Linea, ";") + 1))
@@ -719,12 +720,18 @@ Partial Module MainModule
                     Fila += 1
                 Case "Fichadas"
                     If Linea = "" Or Fila > 9 Then Continue Do
-                    Dim Campos() As String = Split(Linea & ";;;;;", ";")
+                    ' Ruta;formato;accesos;correo;emisor; como los escribe Salvar_ZENBETECWinINI. El
+                    ' formato puede llevar ";": es lo que queda entre la ruta y los tres últimos.
+                    Do While UBound(Split(Linea, ";")) < 5
+                        Linea &= ";"
+                    Loop
+                    Dim Campos() As String = Split(Linea, ";")
+                    Dim U As Integer = UBound(Campos)
                     RegFileMF(Fila) = Campos(0)
-                    FormatoRegFile(Fila) = Campos(1)
-                    AccesosRegFile(Fila) = Campos(2)
-                    CorreoRegFile(Fila) = Campos(3)
-                    EmisorRegFile(Fila) = Campos(4)
+                    FormatoRegFile(Fila) = Join(Campos.Skip(1).Take(U - 4).ToArray(), ";")
+                    AccesosRegFile(Fila) = Campos(U - 3)
+                    CorreoRegFile(Fila) = Campos(U - 2)
+                    EmisorRegFile(Fila) = Campos(U - 1)
                     Fila += 1
                 Case "TicketCom"
                     Fila += 1

@@ -86,9 +86,10 @@ Public Class RecuFich
                     System.Windows.Forms.Application.DoEvents()
                     B = LineInput(FN)
                     If InStr(D1, "," & Mid(B, 14, 5) & ",") > 0 Then
-                        ' Each item is code (2), MMddhhmm (8), the card (LenTar characters) and
-                        ' the serial (5), the layout of a record read from a terminal.
-                        FichList.Items.Add(Mid(B, 20, 2) & Mid(B, 5, 8) & Mid(B, 26, LenTar) & Mid(B, 14, 5))
+                        ' Each item is the punch's year (4), then code (2), MMddhhmm (8), the card
+                        ' (LenTar characters) and the serial (5), the layout of a record read
+                        ' from a terminal.
+                        FichList.Items.Add(Mid(B, 1, 4) & Mid(B, 20, 2) & Mid(B, 5, 8) & Mid(B, 26, LenTar) & Mid(B, 14, 5))
                     End If
                 End While
                 FileClose(FN)
@@ -238,7 +239,7 @@ Public Class RecuFich
                         If RegAnt <> FichAnt Then
                             Reg = FormatoRegFile(IntD)
                             IdEqu = CInt(Get_Id_Del_Equipo_Desde_Serie(Microsoft.VisualBasic.Right(RegAnt, 5)))
-                            EquAnt = Microsoft.VisualBasic.Left(RegAnt, RegAnt.Length - 5)
+                            EquAnt = Mid(RegAnt, 5, RegAnt.Length - 9)
                             IdPersona = Quien_Tiene_Esta_Tarjeta(Mid(EquAnt, 11))
                             ChangeID = Mid(EquAnt, 1, 2)
                             NumCorrel = ChangeID
@@ -265,12 +266,8 @@ Public Class RecuFich
                                         Mid(Reg, ChangeT, ChangeTar) = Microsoft.VisualBasic.Right("0000000000" & Mid(EquAnt, 11), ChangeTar)
                                     End If
 
-                                    'Si el mes de la fecha es menor o igual al actual le pone el año actual
-                                    If Val(Mid(EquAnt, 3, 2)) > Month(Now) Then
-                                        Anio = Year(Now) - 1
-                                    Else
-                                        Anio = Year(Now)
-                                    End If
+                                    ' The punch keeps its own year, which leads the item.
+                                    Anio = Val(Microsoft.VisualBasic.Left(RegAnt, 4))
                                     FechaAnt = Anio & Mid(EquAnt, 3, 2) & Mid(EquAnt, 5, 2) & Mid(EquAnt, 7, 2) & Mid(EquAnt, 9, 2)
                                     If ChangeY > 0 Then
                                         ' The rightmost ChangeY digits of the year are written, so

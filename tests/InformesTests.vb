@@ -101,7 +101,15 @@ Public Class InformesTests
         EnHilo(Sub()
                    Arrancar()
                    Preparar()
+                   ' Una fichada de Gomez en un acceso que se desmarca no cuenta
+                   File.AppendAllLines(FileCodeFich, {"00123;0;22;22;Comedor;1;;"})
+                   File.AppendAllLines(DirAcu & ACU & "261207.txt", {"202612071030;00123;22;22;001111;1;Comedor;;;;;"})
+                   Cargar_Codigos_De_Fichadas()
                    Dim I = AbrirInforme()
+                   For a As Integer = 0 To I.GridAcc.Rows.Count - 1
+                       If I.GridAcc.Item(1, a).Value = "Comedor" Then I.GridAcc.Item(0, a).Value = False
+                   Next
+                   I.CheckBox1.Checked = True
                    I.TabControl1.SelectedTab = I.TabPage2
                    I.chkTMinDesc.Checked = True
                    I.DTMinDescanso.Value = I.DTMinDescanso.Value.Date.AddHours(12)
@@ -133,8 +141,17 @@ Public Class InformesTests
                    Assert.Equal("08:15", L.Grid1.Item(13, r).Value)
                    L.btGuardarCambios.PerformClick()
                    Dim Dia As String() = File.ReadAllLines(DirAcu & ACU & "261208.txt")
-                   Assert.Contains(Dia, Function(x) x.StartsWith("202612080815;00123;20;20;1111;1;Entrada;;;1;"))
+                   Assert.Contains(Dia, Function(x) x.StartsWith("202612080815;00123;20;20;001111;1;Entrada;;;1;"))
                    Assert.DoesNotContain(Dia, Function(x) x.StartsWith("202612080900"))
+
+                   ' Una fichada borrada cambia el total del día
+                   r = Fila("Gomez", "2026-12-07")
+                   Seleccionar(L.Grid1, r, 16)
+                   Tecla(L.Grid1, Keys.Delete)
+                   Assert.Equal("04:00", L.Grid1.Item(17, r).Value)
+                   Seleccionar(L.Grid1, r, 14)
+                   Tecla(L.Grid1, Keys.Delete)
+                   Assert.Equal("", L.Grid1.Item(17, r).Value)
                End Sub)
     End Sub
 
@@ -145,29 +162,33 @@ Public Class InformesTests
                    Preparar()
                    MultiplesFS = True
                    RegFileMF(0) = DirFic & "salida.txt"
-                   FormatoRegFile(0) = "TTTTTT yyyy-MM-dd hh:mm CC LLL"
+                   FormatoRegFile(0) = "TTTTTT;yyyy-MM-dd;hh:mm;CC;LLL"
                    Formas.CyvaNex.menuFormatoReg.PerformClick()
                    Dim F = Formas.FormatoReg_MF
                    F.AccList.SetItemChecked(F.AccList.FindString("Puerta (Entrada)"), True)
                    F.menuSalvar.PerformClick()
+                   ' El formato con ";" vuelve entero del INI
+                   Cargar_ZENBETECWinINI()
+                   MultiplesFS = True
+                   Assert.Equal("TTTTTT;yyyy-MM-dd;hh:mm;CC;LLL", FormatoRegFile(0))
                    Assert.Equal("^Entrada^", AccesosRegFile(0))
                    F.DTDesde.Value = #12/7/2026#
                    F.DTHasta.Value = #12/8/2026 11:59:00 PM#
                    F.chkDeCero.Checked = True
                    F.GeneSalida.PerformClick()
-                   Assert.Equal({"001111 2026-12-07 08:00 20 L1 ", "001111 2026-12-07 13:00 20 L1 ", "002222 2026-12-07 22:00 20 L2 ", "001111 2026-12-08 09:00 20 L1 ", "002222 2026-12-08 22:00 20 L2 "},
+                   Assert.Equal({"001111;2026-12-07;08:00;20;L1 ", "001111;2026-12-07;13:00;20;L1 ", "002222;2026-12-07;22:00;20;L2 ", "001111;2026-12-08;09:00;20;L1 ", "002222;2026-12-08;22:00;20;L2 "},
                                 File.ReadAllLines(DirFic & "salida.txt"))
 
-                   ' Recuperar las fichadas del martes para el mismo archivo
+                   ' Recuperar para el mismo archivo las fichadas de un martes del año anterior
                    File.Delete(DirFic & "salida.txt")
                    AccesosRegFile(0) = ""
+                   Fichar("2512", "09", {"09:00;1;20", "18:00;2;21"})
                    Formas.CyvaNex.menuRecuFich.PerformClick()
                    Dim R = Formas.RecuFich
-                   R.DTDesde.Value = #12/8/2026#
-                   R.DTHasta.Value = #12/8/2026#
+                   R.DTDesde.Value = #12/9/2025#
+                   R.DTHasta.Value = #12/9/2025#
                    R.btRecuperar.PerformClick()
-                   Assert.Equal({"001111 " & Year(Now) & "-12-08 09:00 20 L1 ", "001111 " & Year(Now) & "-12-08 18:00 21 L1 ", "002222 " & Year(Now) & "-12-08 06:00 21 L2 ", "002222 " & Year(Now) & "-12-08 22:00 20 L2 "},
-                                File.ReadAllLines(DirFic & "salida.txt"))
+                   Assert.Equal({"001111;2025-12-09;09:00;20;L1 ", "002222;2025-12-09;18:00;21;L2 "}, File.ReadAllLines(DirFic & "salida.txt"))
                    MultiplesFS = False
                End Sub)
     End Sub
