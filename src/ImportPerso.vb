@@ -276,6 +276,7 @@ Public Class ImportPerso
                 Persona(MaxIdPer).Divi7 = frPersona.Divi7
                 Persona(MaxIdPer).FechaNac = frPersona.FechaNac
                 Persona(MaxIdPer).FIngreso = frPersona.FIngreso
+                Persona(MaxIdPer).FEgreso = #1/1/1900#
                 Persona(MaxIdPer).Sexo = frPersona.Sexo
                 Persona(MaxIdPer).PaswZK = ""
                 Persona(MaxIdPer).Horario = 0
@@ -455,9 +456,9 @@ Public Class ImportPerso
         Persona(MaxIdPer).Divi7 = nDiv7
         Persona(MaxIdPer).Horario = 0
         Persona(MaxIdPer).QtyTmp = 0
-        ' The hire date is set to the moment of import, and the exit date is set to the 1/1/1900
-        ' "no date" value.
-        Persona(MaxIdPer).FIngreso = Now
+        ' The hire date is the file's, or the moment of import when the column is empty, and the
+        ' exit date is set to the 1/1/1900 "no date" value.
+        Persona(MaxIdPer).FIngreso = IIf(FIng = "", Now, Str_2_Datetime(FIng))
         Persona(MaxIdPer).FEgreso = #1/1/1900#
         Persona(MaxIdPer).PaswZK = ""
     End Sub

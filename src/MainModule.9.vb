@@ -119,12 +119,13 @@ Controlar_Nombre_Acceso_Repetido_1:
         Dim Arch As String
 
         If Dir(DirAcu & "MN*.txt") <> "" Then
-            Arch = UCase(Dir(DirAcu & "MN*.txt"))
+            ' Each file is renamed as Dir spells it; the prefix is compared without case.
+            Arch = Dir(DirAcu & "MN*.txt")
             Do While Arch <> ""
                 ' With branch 7, "MN1234.TXT" becomes "S0071234.TXT", so our own leftover punches
                 ' get this branch's prefix before other branches are merged.
-                Rename(DirAcu & Arch, Replace(DirAcu & Arch, DirAcu & "MN", DirAcu & "S" & Right("000" & CStr(NumeroDeSucursal), 3)))
-                Arch = UCase(Dir)
+                Rename(DirAcu & Arch, Replace(DirAcu & Arch, DirAcu & "MN", DirAcu & "S" & Right("000" & CStr(NumeroDeSucursal), 3), 1, -1, CompareMethod.Text))
+                Arch = Dir
             Loop
         End If
 
@@ -133,15 +134,15 @@ Controlar_Nombre_Acceso_Repetido_1:
         Dim arch3 As String
         If Dir(DirAcu & "S*.txt") <> "" Then
             arch3 = ""
-            arch2 = UCase(Dir(DirAcu & "S*.txt"))
+            arch2 = Dir(DirAcu & "S*.txt")
             Do While arch2 <> ""
                 ' Files that already carry this branch's four-character prefix stay as they are;
                 ' otherwise "S012ABC.TXT" becomes "S007ABC.TXT".
-                If Left(arch2, 4) <> "S" & Right("000" & CStr(NumeroDeSucursal), 3) Then
+                If UCase(Left(arch2, 4)) <> "S" & Right("000" & CStr(NumeroDeSucursal), 3) Then
                     arch3 = "S" & Right("000" & CStr(NumeroDeSucursal), 3) & Mid(arch2, 5)
                     Rename(DirAcu & arch2, DirAcu & arch3)
                 End If
-                arch2 = UCase(Dir)
+                arch2 = Dir
             Loop
         End If
     End Sub

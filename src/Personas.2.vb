@@ -261,6 +261,7 @@ Partial Public Class Personas
         CBSexo.SelectedIndex = 3
         ' The default birth date is 1 January of the year thirty years ago.
         DTFecNac.Value = DateSerial(Year(Now) - 30, 1, 1)
+        DTIngreso.Value = Today
         inLegajo.Text = ""
         inTarjeta1.Text = ""
         inTarjeta2.Text = ""

@@ -55,7 +55,8 @@ Partial Public Class Personas
         Persona(IdPer).Divi6 = Val(Microsoft.VisualBasic.Right(CBDivision6.SelectedItem, 5))
         Persona(IdPer).Divi7 = Val(Microsoft.VisualBasic.Right(CBDivision7.SelectedItem, 5))
         Persona(IdPer).FIngreso = DTIngreso.Value
-        Persona(IdPer).FEgreso = DTEgreso.Value
+        ' Saving makes the person active (Status above), and an active person has no exit date.
+        Persona(IdPer).FEgreso = #1/1/1900#
         Persona(IdPer).PaswZK = inPaswZK.Text
 
     End Sub

@@ -258,8 +258,9 @@ Partial Public Class Propiedades
                             ' The template is reloaded for each punch because Mid and Replace
                             ' overwrite it in place.
                             LaLinea = FormatoRegFile(Cual_Archivo)
-                            IdEqu = Get_Id_Del_Equipo_Desde_Serie(Strings.Right(LaLinea_T, 5))
-                            TarjetaFecha = Strings.Left(LaLinea_T, LaLinea_T.Length - 5)
+                            ' Extracted lines end in the serial (5) and "00".
+                            IdEqu = Get_Id_Del_Equipo_Desde_Serie(Mid(LaLinea_T, LaLinea_T.Length - 6, 5))
+                            TarjetaFecha = Strings.Left(LaLinea_T, LaLinea_T.Length - 7)
                             NumerowWN = Quien_Tiene_Esta_Tarjeta(Mid(TarjetaFecha, 11))
 
                             TarjetaEquipo = Mid(TarjetaFecha, 1, 2)

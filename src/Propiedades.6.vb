@@ -11,9 +11,9 @@ Partial Public Class Propiedades
             ' for example ",1," is not found in ",12,".
             Npers$ = ","
             For J = 1 To MaxPersonas
-                ' Only persons with Status 0 go into the list, and their punches are the ones
-                ' dropped from the files.
-                If Persona(J).Status = 0 Then
+                ' Only existing persons with Status 0 go into the list, and their punches are the
+                ' ones dropped from the files. Empty slots (Id 0) are not persons.
+                If Persona(J).Status = 0 And Persona(J).Id > 0 Then
                     Npers$ = Npers$ & CStr(Persona(J).Id) & ","
                 End If
             Next J
@@ -178,7 +178,8 @@ Partial Public Class Propiedades
                 ' (MMddHHmm), giving yyyyMMddHHmm. Because the width is fixed, the string
                 ' comparison below orders these values correctly.
                 FechaMarcada = DateAndTime.Year(Now) & Mid(LineaNueva, 3, 8)
-                If FechaMarcada >= Format(DTDesdeEA.Value, "yyyyMMddHHmm") And FechaMarcada <= Format(DTHastaEA.Value, "yyyyMMddHHmm") Then
+                ' Whole days are compared: the pickers' time of day does not count.
+                If Strings.Left(FechaMarcada, 8) >= Format(DTDesdeEA.Value, "yyyyMMdd") And Strings.Left(FechaMarcada, 8) <= Format(DTHastaEA.Value, "yyyyMMdd") Then
                     Codigo = Mid(LineaNueva, 1, 2)
                     ' The card field is LenTar characters wide and is followed by a 5-character
                     ' series.

@@ -21,7 +21,8 @@ Public Class UnificarDivi
         DiviList.Items.Clear()
         DestinoList.Items.Clear()
         For i As Integer = 1 To MaxDivis
-            If DatoDivis(i).Tipo = TipoDivi Then
+            ' A blanked name is a division already merged away.
+            If DatoDivis(i).Tipo = TipoDivi And DatoDivis(i).Nombre <> "" Then
                 DiviList.Items.Add(DatoDivis(i).Nombre)
                 DestinoList.Items.Add(DatoDivis(i).Nombre)
             End If

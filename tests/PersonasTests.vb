@@ -20,12 +20,14 @@ Public Class PersonasTests
                    File.WriteAllLines(FilePersonas, {"1;1;L1;1111;0;100;0;0;0;0;0;0;0;19800101;1;Gomez;Ana;0;20200101;19000101;"})
                    App_Inicio()
                    Dim P = AbrirPersonas()
+                   ' Una persona nueva empieza con su ingreso hoy y sin egreso, aunque antes se viera otra
+                   Elegir(P, "Gomez")
                    P.menuAgregar.PerformClick()
                    P.inApellido.Text = "Perez" : P.inNombre.Text = "Juan" : P.inTNDoc.Text = "200" : P.inLegajo.Text = "L2"
                    P.inTarjeta1.Text = "2222" : P.CBSexo.SelectedIndex = 1 : P.CBDivision1.SelectedIndex = 1
                    P.menuSalvar.PerformClick()
                    Assert.DoesNotContain(Vistos, Function(v) v.Contains("Conversion"))
-                   Assert.Contains("2;1;L2;2222;0;200;1;0;0;0;0;0;0;" & Format(Now.AddYears(-30), "yyyy") & "0101;1;Perez;Juan;0;", File.ReadAllText(FilePersonas))
+                   Assert.Contains("2;1;L2;2222;0;200;1;0;0;0;0;0;0;" & Format(Now.AddYears(-30), "yyyy") & "0101;1;Perez;Juan;0;" & Format(Today, "yyyyMMdd") & ";19000101;", File.ReadAllText(FilePersonas))
                    Assert.Equal(2, MaxIdPer)
 
                    Elegir(P, "Perez")
@@ -95,6 +97,7 @@ Public Class PersonasTests
                    Assert.Equal(1, File.ReadAllLines(FileDivisiones).Count(Function(L) L.Contains("Ventas")))
                    Assert.Equal(2, File.ReadAllLines(FileDivisiones).Length)
                    Assert.Equal(#6/1/2021#, Persona(1).FIngreso)
+                   Assert.Equal(#1/1/1900#, Persona(1).FEgreso)
                    Assert.Equal("Ventas", DatoDivis(Persona(1).Divi1).Nombre)
                    Assert.Equal(Persona(1).Divi1, Persona(2).Divi1)
                    Assert.Equal(0, Persona(2).Sexo)

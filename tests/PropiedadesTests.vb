@@ -75,6 +75,36 @@ Public Class PropiedadesTests
     End Sub
 
     <Fact>
+    Public Sub Adjuntar_Otra_Sucursal_Renombra_Los_Archivos_Como_Estan_En_El_Disco()
+        EnHilo(Sub()
+                   Arrancar()
+                   File.WriteAllText(DirAcu & "s002261210.txt", "x")
+                   File.WriteAllText(DirAcu & "mn261211.txt", "y")
+                   Dim P = Abrir()
+                   P.TabControlPropiedades.SelectedTab = P.TabPageHerramientas
+                   P.btConvertFichXSuc.PerformClick()
+                   Assert.Equal({"S001261210.txt", "S001261211.txt"}, Directory.GetFiles(DirAcu).Select(Function(A) Path.GetFileName(A)).OrderBy(Function(A) A).ToArray())
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Borrar_Registros_De_Bajas_Deja_Los_De_Tarjetas_Sin_Persona()
+        EnHilo(Sub()
+                   Arrancar()
+                   File.WriteAllLines(FilePersonas, {"1;1;L1;1111;0;100;0;0;0;0;0;0;0;19800101;1;Gomez;Ana;0;20200101;19000101;",
+                                                     "2;0;L2;2222;0;200;0;0;0;0;0;0;0;19800101;1;Lopez;Eva;0;20200101;20260101;"})
+                   Dim Dia As String = DirAcu & ACU & Format(Now, "yyMMdd") & ".txt"
+                   File.WriteAllLines(Dia, {"202612100800;00123;20;20;001111;1;Entrada;;;E;;", "202612100810;00123;20;20;002222;2;Entrada;;;E;;", "202612100820;00123;20;20;009999;0;Entrada;;;E;;"})
+                   App_Inicio()
+                   Dim P = Abrir()
+                   P.TabControlPropiedades.SelectedTab = P.TabPageHerramientas
+                   Responder("Yes")
+                   P.DelRegBajados.PerformClick()
+                   Assert.Equal({"202612100800;00123;20;20;001111;1;Entrada;;;E;;", "202612100820;00123;20;20;009999;0;Entrada;;;E;;"}, File.ReadAllLines(Dia))
+               End Sub)
+    End Sub
+
+    <Fact>
     Public Sub Borrar_Antiguos_Quita_Solo_Los_Archivos_Del_Rango()
         EnHilo(Sub()
                    Arrancar()
