@@ -17,9 +17,9 @@ Public Class HabiXAcceso
     Private Sub HabiXAcceso_Load(sender As Object, e As System.EventArgs) Handles MyBase.Load
         Cargando = False
         ' Overrides the designer maximum of 940 pixels in height, so the window cannot be made
-        ' taller.
-        Me.Size = New Size(720, 540)
-        Me.MaximumSize = New Size(720, 540)
+        ' taller. Where the form's font scaled the controls up (Mono), the form keeps that size.
+        Me.Size = New Size(Math.Max(720, Width), Math.Max(540, Height))
+        Me.MaximumSize = Me.Size
 
         Call Cargar_Filtros_Local()
         Call Cargar_Personas_Local()
