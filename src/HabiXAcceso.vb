@@ -77,6 +77,8 @@ Public Class HabiXAcceso
         Next
         ' Accesses are ordered by device code.
         GridA.Sort(GridA.Columns(0), System.ComponentModel.ListSortDirection.Ascending)
+        ' Mono entra a la primera fila al agregarla, antes de tener sus valores: se vuelve a entrar.
+        GridA.CurrentCell = Nothing
         If GridA.Rows.Count > 0 Then GridA.CurrentCell = GridA.Rows(0).Cells(0)
     End Sub
 
@@ -325,6 +327,8 @@ Vuelve:
             Application.DoEvents()
             Call Espera(0.5)
         Next
+        ' Si la celda actual no cambió no hubo CellEnter, y la grilla vuelve a tomar las marcas.
+        Cargando = False
     End Sub
 
     Private Function Enviar_Excepciones()

@@ -907,8 +907,8 @@ Module ModuleSendHabi
     End Function
 
     ''' <summary>
-    ''' Uploads a file of at most one line, ending in 1 or, for a person off in LDH, in 0 so the
-    ''' helper removes it. When the person is inactive or has no Tarjeta1, the file is empty.
+    ''' Uploads a file of at most one line, ending in 1 or, for a person off at every access of the
+    ''' device, in 0 so the helper removes it. When the person is inactive or has no Tarjeta1, the file is empty.
     ''' </summary>
     Private Function Send_Habilitacion_Personas_ZK(ByVal IdPH As Integer, ByVal Habi As Integer)
         Dim Timeout As Integer
@@ -935,13 +935,18 @@ Module ModuleSendHabi
         Fnum = FreeFile()
         FileOpen(Fnum, DirApp & "HabiFileZK.txt", OpenMode.Output)
 
+        ' El ZK guarda una sola lista: la persona queda mientras algún acceso del equipo la habilite.
+        Dim Habilitada As String = "0"
+        For h = 0 To HabiList.Items.Count - 1
+            If Microsoft.VisualBasic.Left(HabiList.Items(h), 5) = Equipo(IdEqu).Numero And Microsoft.VisualBasic.Mid(HabiList.Items(h), idPer + 7, 1) = "1" Then Habilitada = "1"
+        Next
         If (Persona(idPer).Status And 1) = 1 Then
             If Persona(idPer).Tarjeta1 > 0 Then
                 Cant = Cant + 1
                 Digitos = Microsoft.VisualBasic.Right(Space(10) & Persona(idPer).Id, 10)
                 tardeAv = Microsoft.VisualBasic.Left(Persona(idPer).Apellido & " " & Persona(idPer).Nombre & Space(8), 8)
                 tardes = Microsoft.VisualBasic.Right("          " & Persona(idPer).Tarjeta1, 10)
-                PrintLine(Fnum, Digitos & tardeAv & tardes & IIf(Microsoft.VisualBasic.Mid(LDH, idPer, 1) = "1", "1", "0"))
+                PrintLine(Fnum, Digitos & tardeAv & tardes & Habilitada)
             End If
         End If
 

@@ -84,6 +84,8 @@ Public Class TimbresSirenas
             MsgBox("La cantidad de timbres está completa")
             Exit Sub
         End If
+        ' Lo que se está escribiendo en otra fila queda en ella.
+        GridT.EndEdit()
         ' Rows.Add raises CellLeave before the hour is in the new row.
         Cargando = True
         GridT.Rows.Add()

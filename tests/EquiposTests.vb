@@ -102,8 +102,11 @@ Public Class EquiposTests
                        S.EquList.SelectedIndex = 0
                        S.menuEditar.PerformClick()
                        S.menuAgregar.PerformClick()
-                       Escribir(S.GridT, "Hora", 0, "07:30")
                        Escribir(S.GridT, "Duracion", 0, "5")
+                       ' La hora queda a medio escribir en la celda cuando se agrega otra fila
+                       Seleccionar(S.GridT, 0)
+                       S.GridT.BeginEdit(True)
+                       S.GridT.EditingControl.Text = "0730"
                        S.menuAgregar.PerformClick()
                        Escribir(S.GridT, "Hora", 1, "12:00")
                        Escribir(S.GridT, "Duracion", 1, "3")

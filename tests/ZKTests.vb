@@ -52,11 +52,19 @@ Public Class ZKTests
                    H.SalvarCambios.PerformClick()
                    H.btEnviar.PerformClick()
                    Assert.Equal({"         1Perez Ju      1234"}, Seccion(Estado, "Tarjetas"))
+                   ' Destildada enseguida del envío, sale con el próximo
+                   Escribir(H.GridP, "GPHabi", 0, False)
+                   H.SalvarCambios.PerformClick()
+                   H.btEnviar.PerformClick()
+                   Assert.Empty(Seccion(Estado, "Tarjetas"))
 
-                   ' Deshabilitada en Habilitación individual, sale del equipo
+                   ' En Habilitación individual queda mientras algún acceso del equipo la habilite
                    Formas.CyvaNex.menuHabilitacionIndividual.PerformClick()
                    Dim P = Formas.HabiXPerso
                    P.PerList.SelectedIndex = 0
+                   Escribir(P.GridA, "GAHabi", 0, True)
+                   P.Enviar.PerformClick()
+                   Assert.Equal({"         1Perez Ju      1234"}, Seccion(Estado, "Tarjetas"))
                    Escribir(P.GridA, "GAHabi", 0, False)
                    P.Enviar.PerformClick()
                    Assert.Empty(Seccion(Estado, "Tarjetas"))
