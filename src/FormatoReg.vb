@@ -351,7 +351,7 @@ Public Class FormatoReg
                     strPersona = strRegi.F_IdPerso
                     strPRES = strRegi.F_CodeO
                     strRES = ChangeCode(Mid(linea, 9, 4), Equipo(IdEqu).Numero, strRegi.F_CodeO)
-                    If LenT > 0 Then
+                    If Apos > 0 Then
                         ' The card is left-padded with zeros to the field width: "123" in a
                         ' 6-wide field becomes "000123".
                         Mid(stemp, Apos, LenT) = Microsoft.VisualBasic.Right("0000000000" & strRegi.F_Tarjeta, LenT)
@@ -412,8 +412,9 @@ Public Class FormatoReg
                             Mid(stemp, PosD, LenD) = Microsoft.VisualBasic.Space(LenD)
                         End If
                     End If
-                    ' Records whose card field reads as zero or non-numeric are not written.
-                    If Val(Mid(stemp, Apos, LenT)) > 0 Then
+                    ' Records whose card field reads as zero or non-numeric are not written. Un
+                    ' formato sin tarjeta escribe todos.
+                    If Apos = 0 OrElse Val(Mid(stemp, Apos, LenT)) > 0 Then
                         PrintLine(FF, stemp)
                     End If
                     Lintemp = linea

@@ -459,7 +459,7 @@ Public Class FormatoReg_MF
                     Tarjeta = ChangeCode(Mid(Ff, 9, 4), Equipo(IdEqu).Numero, strRegi.F_CodeO)
                     ' The card is zero-padded on the left to H. For example, H=6 and "1234" give
                     ' "001234".
-                    If H > 0 Then Mid(Lin, H1, H) = Strings.Right("0000000000" & strRegi.F_Tarjeta, H)
+                    If H1 > 0 Then Mid(Lin, H1, H) = Strings.Right("0000000000" & strRegi.F_Tarjeta, H)
                     ' Chars 1-12 are read as yyyyMMddHHmm: 1-4 year, 5-6 month, 7-8 day, 9-10
                     ' hour, 11-12 minute. With Y=2, only the last two digits of the year are
                     ' written.
@@ -500,8 +500,8 @@ Public Class FormatoReg_MF
                         If D > 0 Then Mid(Lin, D1, D) = Space(D)
                     End If
                     ' Only lines whose card field reads as a number above zero are written, so
-                    ' "000000" is dropped.
-                    If Val(Mid(Lin, H1, H)) > 0 Then PrintLine(Np, Lin)
+                    ' "000000" is dropped. Un formato sin tarjeta escribe todas.
+                    If H1 = 0 OrElse Val(Mid(Lin, H1, H)) > 0 Then PrintLine(Np, Lin)
                     UltTiFi = Ff
                 End If
             Next

@@ -435,6 +435,8 @@ Sigue:
     ''' </summary>
     Private Sub Recalcular_Tiempo(Fila)
         Dim HI As Integer = 0, HF As Integer, TTl As Integer = 0
+        ' El informe por día se recalcula con su propia regla (primera y última, corte).
+        If Not ChkMinimo12H Then Grid1(17, Fila).Value = InformesPres.Calcular_Este_Dia(Fila) : Exit Sub
         If Grid1(13, Fila).Value <> "" And Grid1(14, Fila).Value <> "" Then
             HI = Val(Strings.Left(Grid1(13, Fila).Value, 2)) * 60 + Val(Strings.Right(Grid1(13, Fila).Value, 2))
             HF = Val(Strings.Left(Grid1(14, Fila).Value, 2)) * 60 + Val(Strings.Right(Grid1(14, Fila).Value, 2))

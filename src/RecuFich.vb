@@ -259,7 +259,7 @@ Public Class RecuFich
                                 ' When it is empty, every access code is written.
                                 If AccesosRegFile(IntD) = "" Or InStr(AccesosRegFile(IntD), "^" & Issue & "^") > 0 Then 'Si no hay ninguna definida o si coinciden con la habilitada para el archivo a grabar
 
-                                    If ChangeTar > 0 Then
+                                    If ChangeT > 0 Then
                                         ' The card is padded with zeros on the left and cut to the
                                         ' field width, keeping its rightmost digits. For example,
                                         ' card 12345 in 8 T gives "00012345".

@@ -93,6 +93,12 @@ Public Class InformesTests
                    Assert.Equal("17:30", G.Item(16, r).Value)
                    Assert.True(G.Columns(16).Visible)
                    Assert.Equal("9:30", G.Item(17, r).Value)
+                   ' Editada la entrada, el día se recalcula con la misma regla
+                   Seleccionar(G, r, 13)
+                   DobleClic(G)
+                   Formas.Listados.DTChange.Text = "08:10"
+                   Formas.Listados.btGuardarCh.PerformClick()
+                   Assert.Equal("9:20", G.Item(17, r).Value)
                End Sub)
     End Sub
 
@@ -131,6 +137,8 @@ Public Class InformesTests
                    Preparar()
                    Dim I = AbrirInforme()
                    I.CheckBox1.Checked = True
+                   I.chkHayCorte.Checked = True
+                   I.CBBreack.SelectedItem = "0:30"
                    I.btHacerInforme.PerformClick()
                    Dim L = Formas.Listados
                    Dim r As Integer = Fila("Gomez", "2026-12-08")
@@ -144,11 +152,12 @@ Public Class InformesTests
                    Assert.Contains(Dia, Function(x) x.StartsWith("202612080815;00123;20;20;001111;1;Entrada;;;1;"))
                    Assert.DoesNotContain(Dia, Function(x) x.StartsWith("202612080900"))
 
-                   ' Una fichada borrada cambia el total del día
+                   ' Una fichada borrada cambia el total del día, descontado el corte como en el informe
                    r = Fila("Gomez", "2026-12-07")
+                   Assert.Equal("8:00", L.Grid1.Item(17, r).Value)
                    Seleccionar(L.Grid1, r, 16)
                    Tecla(L.Grid1, Keys.Delete)
-                   Assert.Equal("04:00", L.Grid1.Item(17, r).Value)
+                   Assert.Equal("3:30", L.Grid1.Item(17, r).Value)
                    Seleccionar(L.Grid1, r, 14)
                    Tecla(L.Grid1, Keys.Delete)
                    Assert.Equal("", L.Grid1.Item(17, r).Value)
@@ -178,6 +187,12 @@ Public Class InformesTests
                    F.GeneSalida.PerformClick()
                    Assert.Equal({"001111;2026-12-07;08:00;20;L1 ", "001111;2026-12-07;13:00;20;L1 ", "002222;2026-12-07;22:00;20;L2 ", "001111;2026-12-08;09:00;20;L1 ", "002222;2026-12-08;22:00;20;L2 "},
                                 File.ReadAllLines(DirFic & "salida.txt"))
+                   ' El ejemplo de la ventana, sin tarjeta: todas las fichadas del acceso
+                   F.inFormato.Text = "yyyy-MM-dd;hh:mm;CC;NNNNNNNNNNNNNNNN;DDDDDDDDDDDD"
+                   F.GeneSalida.PerformClick()
+                   Dim Lineas As String() = File.ReadAllLines(DirFic & "salida.txt")
+                   Assert.Equal(5, Lineas.Length)
+                   Assert.Equal("2026-12-07;08:00;20;Gomez, Ana      ;100         ", Lineas(0))
 
                    ' Recuperar para el mismo archivo las fichadas de un martes del año anterior
                    File.Delete(DirFic & "salida.txt")
