@@ -103,7 +103,8 @@ Public Class AsigGrupales
                 .Items.Add("Todos")
             Else
                 For W = 1 To MaxDivis
-                    If DatoDivis(W).Tipo = NroDivi Then
+                    ' Un nombre en blanco es una división ya unificada en otra.
+                    If DatoDivis(W).Tipo = NroDivi And DatoDivis(W).Nombre <> "" Then
                         .Items.Add(DatoDivis(W).Nombre & Space(200) & DatoDivis(W).IdD)
                     End If
                 Next

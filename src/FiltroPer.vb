@@ -146,8 +146,9 @@ Public Class FiltroPer
         '//CARGA LAS SUB DIVISIONES
         DiviList.Items.Clear()
         For i = 1 To MaxIdDivi
-            ' Only entries whose Tipo equals the division being shown are listed.
-            If DatoDivis(i).Tipo = IdDivi Then
+            ' Only entries whose Tipo equals the division being shown are listed. Un nombre en
+            ' blanco es una división ya unificada en otra.
+            If DatoDivis(i).Tipo = IdDivi And DatoDivis(i).Nombre <> "" Then
                 DiviList.Items.Add(DatoDivis(i).Nombre & Space(150) & DatoDivis(i).IdD)
             End If
         Next

@@ -124,7 +124,7 @@ Controlar_Nombre_Acceso_Repetido_1:
             Do While Arch <> ""
                 ' With branch 7, "MN1234.TXT" becomes "S0071234.TXT", so our own leftover punches
                 ' get this branch's prefix before other branches are merged.
-                Rename(DirAcu & Arch, Replace(DirAcu & Arch, DirAcu & "MN", DirAcu & "S" & Right("000" & CStr(NumeroDeSucursal), 3), 1, -1, CompareMethod.Text))
+                Renombrar_O_Agregar(DirAcu & Arch, Replace(DirAcu & Arch, DirAcu & "MN", DirAcu & "S" & Right("000" & CStr(NumeroDeSucursal), 3), 1, -1, CompareMethod.Text))
                 Arch = Dir
             Loop
         End If
@@ -140,10 +140,21 @@ Controlar_Nombre_Acceso_Repetido_1:
                 ' otherwise "S012ABC.TXT" becomes "S007ABC.TXT".
                 If UCase(Left(arch2, 4)) <> "S" & Right("000" & CStr(NumeroDeSucursal), 3) Then
                     arch3 = "S" & Right("000" & CStr(NumeroDeSucursal), 3) & Mid(arch2, 5)
-                    Rename(DirAcu & arch2, DirAcu & arch3)
+                    Renombrar_O_Agregar(DirAcu & arch2, DirAcu & arch3)
                 End If
                 arch2 = Dir
             Loop
+        End If
+    End Sub
+
+    ' Si el día ya tiene archivo en esta sucursal, se le agregan las líneas del otro y el otro se borra.
+    ' No usa Dir, para no cortar la recorrida de quien llama.
+    Private Sub Renombrar_O_Agregar(ByVal Origen As String, ByVal Destino As String)
+        If My.Computer.FileSystem.FileExists(Destino) Then
+            My.Computer.FileSystem.WriteAllBytes(Destino, My.Computer.FileSystem.ReadAllBytes(Origen), True)
+            Kill(Origen)
+        Else
+            Rename(Origen, Destino)
         End If
     End Sub
 

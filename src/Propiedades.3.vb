@@ -371,8 +371,8 @@ Partial Public Class Propiedades
             End If
         Next
 
-        ' FileLen raises an error if the file does not exist.
-        If FileLen(DirFic & "fichextr.txt") > 0 Then
+        ' Sin archivos de monitor en el rango no se crea fichextr.txt: tampoco hay registros.
+        If Dir(DirFic & "fichextr.txt") <> "" AndAlso FileLen(DirFic & "fichextr.txt") > 0 Then
             Transformar_A_Archivo_De_Salida()
             MsgBox("Archivo generado")
         Else

@@ -185,6 +185,8 @@ Partial Public Class Propiedades
                     ' series.
                     Tarjeta = Mid(LineaNueva, 11, LenTar)
                     Serie = Mid(LineaNueva, 11 + LenTar, 5)
+                    ' Una tarjeta sin dueño queda con la persona 0, como la escribe el Comunicador.
+                    IdPerso = "0" : Acceso = "" : Propiedades = ""
                     For J = 1 To MaxIdPer
                         If CStr(Val(Tarjeta)) = Persona(J).Tarjeta1 Or (CStr(Val(Tarjeta)) = Persona(J).Tarjeta2 And Persona(J).Tarjeta2 <> 0) Then
                             IdPerso = CStr(J) : Exit For

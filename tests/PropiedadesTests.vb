@@ -80,10 +80,14 @@ Public Class PropiedadesTests
                    Arrancar()
                    File.WriteAllText(DirAcu & "s002261210.txt", "x")
                    File.WriteAllText(DirAcu & "mn261211.txt", "y")
+                   ' Un día que las dos sucursales tienen junta las líneas de ambas
+                   File.WriteAllLines(DirAcu & "S001261212.txt", {"nuestra"})
+                   File.WriteAllLines(DirAcu & "S005261212.txt", {"de la 5"})
                    Dim P = Abrir()
                    P.TabControlPropiedades.SelectedTab = P.TabPageHerramientas
                    P.btConvertFichXSuc.PerformClick()
-                   Assert.Equal({"S001261210.txt", "S001261211.txt"}, Directory.GetFiles(DirAcu).Select(Function(A) Path.GetFileName(A)).OrderBy(Function(A) A).ToArray())
+                   Assert.Equal({"S001261210.txt", "S001261211.txt", "S001261212.txt"}, Directory.GetFiles(DirAcu).Select(Function(A) Path.GetFileName(A)).OrderBy(Function(A) A).ToArray())
+                   Assert.Equal({"nuestra", "de la 5"}, File.ReadAllLines(DirAcu & "S001261212.txt"))
                End Sub)
     End Sub
 
