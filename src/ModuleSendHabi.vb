@@ -908,7 +908,8 @@ Module ModuleSendHabi
 
     ''' <summary>
     ''' Uploads a file of at most one line, ending in 1 or, for a person off at every access of the
-    ''' device, in 0 so the helper removes it. When the person is inactive or has no Tarjeta1, the file is empty.
+    ''' device, in 0 so the helper removes it. When the person is inactive or has no Tarjeta1, the
+    ''' file is empty.
     ''' </summary>
     Private Function Send_Habilitacion_Personas_ZK(ByVal IdPH As Integer, ByVal Habi As Integer)
         Dim Timeout As Integer
