@@ -109,10 +109,10 @@ Partial Public Class InformesPres
             ' Esto no tiene nada que ver con el Breack y el limite del mismo.
             ' Creo que es una porqueria de rutina el calculo de ese Breack, porque 
             ' interfiere en funciones como esta.
-            If (chkHayCorte.Checked And CBBreack.SelectedIndex > 0) Then
+            If CorteDelInforme <> "" Then
                 ' Hay que calcular las horas extras aqui arriba
                 ' El Breack desde el punto de vista de las horas extras 
-                x = x - Val(Strings.Left(CBBreack.Text, 1)) * 60 - Val(Strings.Right(CBBreack.Text, 2))
+                x = x - Val(Strings.Left(CorteDelInforme, 1)) * 60 - Val(Strings.Right(CorteDelInforme, 2))
             End If
             ' A break longer than the time worked gives a signed result: 45 minutes worked less 60
             ' shows "-0:15".

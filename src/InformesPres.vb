@@ -111,6 +111,7 @@ Partial Public Class InformesPres
             If UCase(GridAcc.Item(2, r).Value) = "S" Then SalCodes &= Trim(GridAcc.Item(1, r).Value) & ","
         Next
         Listados.TipoList = "P"
+        CorteDelInforme = IIf(chkHayCorte.Checked And CBBreack.SelectedIndex > 0, CBBreack.Text, "")
         Prepare_Pantalla_Listados(Tipo)
         If chkTMinDesc.Checked Then
             Generar_Informe_Pre_Cor()

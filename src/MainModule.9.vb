@@ -147,11 +147,12 @@ Controlar_Nombre_Acceso_Repetido_1:
         End If
     End Sub
 
-    ' Si el día ya tiene archivo en esta sucursal, se le agregan las líneas del otro y el otro se borra.
-    ' No usa Dir, para no cortar la recorrida de quien llama.
+    ' Si el día ya tiene archivo en esta sucursal (el nombre, sin distinguir mayúsculas), se le agregan
+    ' las líneas del otro y el otro se borra. No usa Dir, para no cortar la recorrida de quien llama.
     Private Sub Renombrar_O_Agregar(ByVal Origen As String, ByVal Destino As String)
-        If My.Computer.FileSystem.FileExists(Destino) Then
-            My.Computer.FileSystem.WriteAllBytes(Destino, My.Computer.FileSystem.ReadAllBytes(Origen), True)
+        Dim Existentes As List(Of String) = Archivos_Que_Coinciden(Destino, FileAttribute.Normal)
+        If Existentes.Count > 0 Then
+            My.Computer.FileSystem.WriteAllBytes(IO.Path.Combine(IO.Path.GetDirectoryName(Destino.Replace("\"c, "/"c)), Existentes(0)), My.Computer.FileSystem.ReadAllBytes(Origen), True)
             Kill(Origen)
         Else
             Rename(Origen, Destino)

@@ -32,6 +32,7 @@ Partial Module MainModule
     Public ChkFichCal As Boolean
     Public ChkPriUlt As Boolean
     Public ChkMinimo12H As Boolean
+    Public CorteDelInforme As String = ""   ' El corte (break) con que se hizo el último informe
     Public MinimoDescanso As Integer
     Public DatoExten() As Int32
 

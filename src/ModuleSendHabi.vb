@@ -625,13 +625,13 @@ Module ModuleSendHabi
 
         For IdPer = 1 To MaxPersonas
             Application.DoEvents()
-            If Microsoft.VisualBasic.Mid(LDH, IdPer, 1) = "1" And (Persona(IdPer).Status And 1) = 1 Then '1770 
+            If Habilitada_En_Equipo_ZK(IdPer) = "1" And (Persona(IdPer).Status And 1) = 1 Then '1770 
                 If Persona(IdPer).Tarjeta1 > 0 Then
                     Cant = Cant + 1
                     Digitos = Microsoft.VisualBasic.Right(Space(10) & Persona(IdPer).Id, 10)
                     tardeAv = Microsoft.VisualBasic.Left(Persona(IdPer).Apellido & " " & Persona(IdPer).Nombre & Space(8), 8)
                     tardes = Microsoft.VisualBasic.Right("          " & Persona(IdPer).Tarjeta1, 10)
-                    PrintLine(Fnum, Digitos & tardeAv & tardes & IIf(Microsoft.VisualBasic.Mid(LDH, IdPer, 1) = "1", "1", "0"))
+                    PrintLine(Fnum, Digitos & tardeAv & tardes & "1")
                 End If
 
             End If
@@ -906,6 +906,14 @@ Module ModuleSendHabi
         Return True
     End Function
 
+    ' El ZK guarda una sola lista: la persona queda mientras algún acceso del equipo la habilite.
+    Private Function Habilitada_En_Equipo_ZK(ByVal idPer As Integer) As String
+        For h = 0 To HabiList.Items.Count - 1
+            If Microsoft.VisualBasic.Left(HabiList.Items(h), 5) = Equipo(IdEqu).Numero And Microsoft.VisualBasic.Mid(HabiList.Items(h), idPer + 7, 1) = "1" Then Return "1"
+        Next
+        Return "0"
+    End Function
+
     ''' <summary>
     ''' Uploads a file of at most one line, ending in 1 or, for a person off at every access of the
     ''' device, in 0 so the helper removes it. When the person is inactive or has no Tarjeta1, the
@@ -936,11 +944,7 @@ Module ModuleSendHabi
         Fnum = FreeFile()
         FileOpen(Fnum, DirApp & "HabiFileZK.txt", OpenMode.Output)
 
-        ' El ZK guarda una sola lista: la persona queda mientras algún acceso del equipo la habilite.
-        Dim Habilitada As String = "0"
-        For h = 0 To HabiList.Items.Count - 1
-            If Microsoft.VisualBasic.Left(HabiList.Items(h), 5) = Equipo(IdEqu).Numero And Microsoft.VisualBasic.Mid(HabiList.Items(h), idPer + 7, 1) = "1" Then Habilitada = "1"
-        Next
+        Dim Habilitada As String = Habilitada_En_Equipo_ZK(idPer)
         If (Persona(idPer).Status And 1) = 1 Then
             If Persona(idPer).Tarjeta1 > 0 Then
                 Cant = Cant + 1

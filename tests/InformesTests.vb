@@ -152,7 +152,9 @@ Public Class InformesTests
                    Assert.Contains(Dia, Function(x) x.StartsWith("202612080815;00123;20;20;001111;1;Entrada;;;1;"))
                    Assert.DoesNotContain(Dia, Function(x) x.StartsWith("202612080900"))
 
-                   ' Una fichada borrada cambia el total del día, descontado el corte como en el informe
+                   ' Una fichada borrada cambia el total del día, descontado el corte como en el informe,
+                   ' también con la ventana del informe cerrada
+                   I.Cerrar.PerformClick()
                    r = Fila("Gomez", "2026-12-07")
                    Assert.Equal("8:00", L.Grid1.Item(17, r).Value)
                    Seleccionar(L.Grid1, r, 16)

@@ -80,9 +80,9 @@ Public Class PropiedadesTests
                    Arrancar()
                    File.WriteAllText(DirAcu & "s002261210.txt", "x")
                    File.WriteAllText(DirAcu & "mn261211.txt", "y")
-                   ' Un día que las dos sucursales tienen junta las líneas de ambas
+                   ' Un día que las dos sucursales tienen, con el nombre en otras mayúsculas, junta las líneas de ambas
                    File.WriteAllLines(DirAcu & "S001261212.txt", {"nuestra"})
-                   File.WriteAllLines(DirAcu & "S005261212.txt", {"de la 5"})
+                   File.WriteAllLines(DirAcu & "S005261212.TXT", {"de la 5"})
                    Dim P = Abrir()
                    P.TabControlPropiedades.SelectedTab = P.TabPageHerramientas
                    P.btConvertFichXSuc.PerformClick()

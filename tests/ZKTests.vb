@@ -68,6 +68,11 @@ Public Class ZKTests
                    Escribir(P.GridA, "GAHabi", 0, False)
                    P.Enviar.PerformClick()
                    Assert.Empty(Seccion(Estado, "Tarjetas"))
+                   ' Habilitada sólo en el acceso 3, sigue cuando Habilitados por acceso envía el 0
+                   Escribir(P.GridA, "GAHabi", 3, True)
+                   P.Enviar.PerformClick()
+                   H.btEnviar.PerformClick()
+                   Assert.Equal({"         1Perez Ju      1234"}, Seccion(Estado, "Tarjetas"))
                End Sub)
     End Sub
 End Class
