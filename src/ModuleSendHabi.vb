@@ -676,7 +676,8 @@ Module ModuleSendHabi
     ''' <summary>
     ''' e is the Equipo index, l the table or reader, and p the person index. The result is the
     ''' empty string when all succeed, otherwise ";" plus the device description. The senders read
-    ''' Equipo(IdEqu), and the ZK one reads LDH, so these must already point to device e.
+    ''' Equipo(IdEqu), and the ZK one every HabiList table of that device, so these must already
+    ''' point to device e.
     ''' </summary>
     Public Function Enviar_Habilitacion_De_Persona(ByVal e As Integer, ByVal l As Integer, ByVal p As Integer)
 
