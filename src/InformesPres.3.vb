@@ -73,7 +73,7 @@ Partial Public Class InformesPres
     ''' Punch columns 13 to 16 hold "HH:mm" text, and ":00" is appended so TimeValue reads a full
     ''' time.
     ''' </summary>
-    Friend Function Calcular_Este_Dia(ByVal QFila) As Object
+    Friend Shared Function Calcular_Este_Dia(ByVal QFila) As Object
         Dim x, y As Long
         x = 0
         y = 0

@@ -945,14 +945,13 @@ Module ModuleSendHabi
         Fnum = FreeFile()
         FileOpen(Fnum, DirApp & "HabiFileZK.txt", OpenMode.Output)
 
-        Dim Habilitada As String = Habilitada_En_Equipo_ZK(idPer)
         If (Persona(idPer).Status And 1) = 1 Then
             If Persona(idPer).Tarjeta1 > 0 Then
                 Cant = Cant + 1
                 Digitos = Microsoft.VisualBasic.Right(Space(10) & Persona(idPer).Id, 10)
                 tardeAv = Microsoft.VisualBasic.Left(Persona(idPer).Apellido & " " & Persona(idPer).Nombre & Space(8), 8)
                 tardes = Microsoft.VisualBasic.Right("          " & Persona(idPer).Tarjeta1, 10)
-                PrintLine(Fnum, Digitos & tardeAv & tardes & Habilitada)
+                PrintLine(Fnum, Digitos & tardeAv & tardes & Habilitada_En_Equipo_ZK(idPer))
             End If
         End If
 
