@@ -3,11 +3,16 @@ Public Class AsigGrupales
     Private IdFiltro As Integer = 0
 
     Private Sub AsigGrupales_Activated(sender As Object, e As System.EventArgs) Handles MyBase.Activated
+        Dim Actual As String = CBFiltros.Text
+        RemoveHandler CBFiltros.SelectedIndexChanged, AddressOf CBFiltros_SelectedIndexChanged
         Cargar_Filtros_Local()
+        CBFiltros.SelectedIndex = CBFiltros.Items.IndexOf(Actual)
+        AddHandler CBFiltros.SelectedIndexChanged, AddressOf CBFiltros_SelectedIndexChanged
+        If CBFiltros.SelectedIndex < 0 Then CBFiltros.SelectedIndex = 0
     End Sub
 
     Private Sub AsigGrupales_Load(sender As Object, e As System.EventArgs) Handles MyBase.Load
-        components = New System.ComponentModel.Container()
+        If components Is Nothing Then components = New System.ComponentModel.Container()
         Cargando = True
         Cargar_Filtros_Local()
         Cargar_Personas_Local()
