@@ -272,9 +272,8 @@ Module ChangeVersion
                 Print(fh_ent_entrada, CodeFich(G).Codigo & ";")
                 Print(fh_ent_entrada, CodeFich(G).Reemplazo & ";")
                 Print(fh_ent_entrada, CodeFich(G).Acceso & ";")
-                ' A Boolean joined to a string is written as "True" or "False", not as the "1"
-                ' that was read.
-                Print(fh_ent_entrada, CodeFich(G).CFValido & ";")
+                ' The Boolean is written back as "1" or "0", the same form that was read.
+                Print(fh_ent_entrada, If(CodeFich(G).CFValido, "1", "0") & ";")
                 Print(fh_ent_entrada, CodeFich(G).Propiedades & ";")
                 Print(fh_ent_entrada, CodeFich(G).TablaHabi & ";")
                 PrintLine(fh_ent_entrada, CodeFich(G).Actualizado)

@@ -56,6 +56,14 @@ Public Class InicioTests
                    Assert.Equal("Legajo interno", DatosInfPre(2).Descripcion)
                    Assert.Equal("pie", TicketCom(16))
                    Assert.Equal("Supervisor", LastUser)
+
+                   ' Los datos de la versión 8.3 se convierten al arrancar y los códigos válidos siguen válidos
+                   File.WriteAllLines(FileEquipos, {"00321;P1;Puerta;;Regis;;;0;127.0.0.1;5000;;;;0;0;Regis;;;;;0;"})
+                   File.WriteAllLines(FileCodeFich, {"00321;0;20;Entrada;1;E;20", "00321;1;21;Salida;0;S;21"})
+                   File.WriteAllText(FileZenbetecWini, Text.RegularExpressions.Regex.Replace(File.ReadAllText(FileZenbetecWini), "VersionActual=[^\r\n]*", "VersionActual=8.3.0.0"))
+                   App_Inicio()
+                   Assert.True(CodeFich(1).CFValido)
+                   Assert.False(CodeFich(2).CFValido)
                End Sub)
     End Sub
 
