@@ -66,6 +66,7 @@ Public Class Comunica2
         If T = 0 Then
             T = 2
         End If
+        LastEspera = T
         ConAVR = True
         ConSensor = False
         Respuesta_Recibida = ""
@@ -89,8 +90,8 @@ Public Class Comunica2
     Private Sub WSock_DataArrival(ByVal sender As System.Object, ByVal e As AxMSWinsockLib.DMSWinsockControlEvents_DataArrivalEvent) Handles WSock.DataArrival
         Dim sin As String = ""
         Try
-            ' Exits once anything has been read, so one event fills DatoRecibido once.
-            Do While (e.bytesTotal > 0 And DatoRecibido = "")
+            ' Reads this event's chunk and appends it to DatoRecibido.
+            Do While (e.bytesTotal > 0 And sin = "")
                 WSock.GetData(sin)
                 DatoRecibido = DatoRecibido & sin
                 ' In sensor and AVR modes the raw bytes are logged through UnoADos.
@@ -103,6 +104,7 @@ Public Class Comunica2
             End If
             Respuesta_Recibida = DatoRecibido
             Analizar_Data_Received()
+            If Not WRTimer.Enabled Then Veces = 0
 
         Catch ex As Exception
             WRTimer.Enabled = False
@@ -129,13 +131,13 @@ Public Class Comunica2
         ElseIf OPEC = "LF" Then
 
 
-            Do While DatoRecibido <> "Timeout"
+            Do While DatoRecibido <> "Timeout" And DatoRecibido <> ""
                 Application.DoEvents()
                 Dim I As Integer = InStr(DatoRecibido, Chr(2))
                 Dim f As Integer = InStr(DatoRecibido, Chr(3))
                 ' Waits until the whole frame is buffered: STX through ETX plus the checksum byte.
                 ' STX at 1 and ETX at 10 needs 11 characters; the payload is characters 2 to 9.
-                If Mid(DatoRecibido, I).Length >= f - I + 2 Then
+                If I > 0 AndAlso f > 0 AndAlso Mid(DatoRecibido, I).Length >= f - I + 2 Then
                     ' XOR over the frame including its checksum is 0 only when the checksum
                     ' matches.
                     If XorDe(Mid(DatoRecibido, I, f - I + 2)) <> Chr(0) Then
@@ -152,12 +154,12 @@ Public Class Comunica2
                 End If
             Loop
         ElseIf OPEC = "LM" Then
-            Do While DatoRecibido <> "Timeout"
+            Do While DatoRecibido <> "Timeout" And DatoRecibido <> ""
                 Application.DoEvents()
                 Dim I As Integer = InStr(DatoRecibido, Chr(2))
                 Dim f As Integer = InStr(DatoRecibido, Chr(3))
 
-                If Mid(DatoRecibido, I).Length >= f - I + 2 Then
+                If I > 0 AndAlso f > 0 AndAlso Mid(DatoRecibido, I).Length >= f - I + 2 Then
                     If XorDe(Mid(DatoRecibido, I, f - I + 2)) <> Chr(0) Then
                         WRTimer.Enabled = False
                         MemoriaLeida = "BADXOR"
@@ -175,12 +177,12 @@ Public Class Comunica2
             Loop
 
         ElseIf OPEC = "RA" Or OPEC = "RB" Then
-            Do While DatoRecibido <> "Timeout"
+            Do While DatoRecibido <> "Timeout" And DatoRecibido <> ""
                 Application.DoEvents()
                 Dim I As Integer = InStr(DatoRecibido, Chr(2))
                 Dim f As Integer = InStr(DatoRecibido, Chr(3))
 
-                If Mid(DatoRecibido, I).Length >= f - I + 2 Then
+                If I > 0 AndAlso f > 0 AndAlso Mid(DatoRecibido, I).Length >= f - I + 2 Then
                     If XorDe(Mid(DatoRecibido, I, f - I + 2)) <> Chr(0) Then
                         WRTimer.Enabled = False
                         Respuesta_Recibida = "BADXOR"
@@ -285,9 +287,13 @@ Public Class Comunica2
         Veces = Veces + 1
         If Veces < 5 Then
             Beep()
-            Send_Comando_ZENBETEC(LastComando, LastEspera)
+            If ConAVR Then
+                Send_Comando_MTR(LastComando, LastEspera)
+            Else
+                Send_Comando_ZENBETEC(LastComando, LastEspera)
+            End If
         Else
-            ' Reset only here, so the retry count carries across resends until a Timeout.
+            ' Reset here and when a reply ends the command, so the retry count carries across resends.
             Veces = 0
             ' These "Timeout" values end the wait loops in Analizar_Data_Received.
             DatoRecibido = "Timeout"
