@@ -5,6 +5,7 @@ Public Class FiltroPer
     ''' </summary>
     Dim FiltroEnUso As String = ""
     Dim IdF As Integer = 0, IdDivi As Integer = 0
+    Dim Cargando As Boolean = False
     Private Sub FiltroPer_Load(sender As Object, e As EventArgs) Handles Me.Load
         '//TITULOS PERSONALIZADOS 
         btDivi1.Text = TituDivision1            '//TABLA DIVISION, TIPO = 1 CATEGORIA 
@@ -132,9 +133,12 @@ Public Class FiltroPer
             Label6.Text = ""
             Label7.Text = ""
             '//DESMARCA LOS CHEKS
+            IdF = 0
+            Cargando = True
             For j = 0 To DiviList.Items.Count - 1
                 DiviList.SetItemChecked(j, False)
             Next
+            Cargando = False
             CBSexo.SelectedIndex = 3
         End If
 
@@ -156,6 +160,7 @@ Public Class FiltroPer
         ' Choose is 1-based, so IdDivi 1 to 7 picks Filtro1 to Filtro7.
         Filtro = Choose(IdDivi, FiltrosPer(IdF).Filtro1, FiltrosPer(IdF).Filtro2, FiltrosPer(IdF).Filtro3, FiltrosPer(IdF).Filtro4, FiltrosPer(IdF).Filtro5, FiltrosPer(IdF).Filtro6, FiltrosPer(IdF).Filtro7)
         Sup = ""
+        Cargando = True
         '//COMPARAR CON CADENA
         For j = 0 To DiviList.Items.Count - 1
             ' Each item ends with its IdD after 150 spaces, so the last 5 characters, trimmed,
@@ -165,6 +170,7 @@ Public Class FiltroPer
             ' is stored as ",12,40,", with a leading comma and every IdD followed by one.
             DiviList.SetItemCheckState(j, IIf(InStr(Filtro, "," & Sup & ",") > 0, CheckState.Checked, CheckState.Unchecked))
         Next
+        Cargando = False
 
     End Sub
     Private Sub Mostrar_Cantidades_X_Division()
@@ -201,6 +207,7 @@ Public Class FiltroPer
         Return F.length - IsText.Length - 1
     End Function
     Private Sub Borrar_Filtros()
+        IdF = 0
         btDivi1.BackColor = BorrarFiltro.BackColor
         btDivi2.BackColor = BorrarFiltro.BackColor
         btDivi3.BackColor = BorrarFiltro.BackColor
@@ -212,9 +219,11 @@ Public Class FiltroPer
         CBFiltros.SelectedIndex = -1
     End Sub
 
-    Private Sub DiviList_SelectedIndexChanged(sender As Object, e As EventArgs) Handles DiviList.SelectedIndexChanged
-        Dim Selecc As String = Trim(Strings.Right(DiviList.SelectedItem, 5))
-        If DiviList.GetItemChecked(DiviList.SelectedIndex) = True Then
+    Private Sub DiviList_SelectedIndexChanged(sender As Object, e As EventArgs) Handles DiviList.ItemCheck
+        Dim Marca As ItemCheckEventArgs = DirectCast(e, ItemCheckEventArgs)
+        If Cargando Then Exit Sub
+        Dim Selecc As String = Trim(Strings.Right(DiviList.Items(Marca.Index), 5))
+        If Marca.NewValue = CheckState.Checked Then
             '//AGREGA AL FILTRO
             If IdDivi = 1 Then FiltrosPer(IdF).Filtro1 = FiltrosPer(IdF).Filtro1 & Selecc & ","
             If IdDivi = 2 Then FiltrosPer(IdF).Filtro2 = FiltrosPer(IdF).Filtro2 & Selecc & ","
@@ -236,7 +245,7 @@ Public Class FiltroPer
         End If
         '//COLOCA EL SEXO 
         FiltrosPer(IdF).Filtro8 = CBSexo.SelectedIndex
-        Calcular_Qty_X_Division()
+        BeginInvoke(New MethodInvoker(AddressOf Calcular_Qty_X_Division))
     End Sub
     Private Sub Calcular_Qty_X_Division()
         Dim TextCantidad As Control, ButtonDivis As Control

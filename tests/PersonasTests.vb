@@ -136,6 +136,11 @@ Public Class PersonasTests
                    Assert.Equal("Planta Norte", FiltrosPer(2).Nombre)
                    Assert.Equal(",1,", FiltrosPer(2).Filtro2)
                    Assert.Equal("0", FiltrosPer(2).Filtro8)
+                   ' Seleccionar toda la planta la pone entera en el filtro
+                   F.chkDivision.Checked = True
+                   F.menuSalvar.PerformClick()
+                   Cargar_Filtros()
+                   Assert.Equal(",1,3,2,", FiltrosPer(2).Filtro2)
 
                    ' Asignación grupal: las dos personas a la planta Centro
                    Formas.CyvaNex.menuAsigGrupales.PerformClick()
