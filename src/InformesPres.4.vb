@@ -70,6 +70,7 @@ Partial Public Class InformesPres
                 For i = 1 To 4
                     ' An empty slot places nothing; strRegi still holds the previous punch.
                     If FxD(i) = "" Then Continue For
+                    dato = 0
                     str_Fich(FxD(i))
                     lasfot = Val("&H" & strRegi.F_Calif)
                     ' Code 20 fills column 13, or 15 if 13 is taken. Code 21 fills column 14 only
@@ -111,7 +112,7 @@ Partial Public Class InformesPres
                             segs(4) = Val(Mid(FxD(i), 9, 2)) * 60 + Val(Mid(FxD(i), 11, 2))
                         End If
                     End If
-                    Listados.Grid1.Item(dato, ubi).Style.ForeColor = Choose(Val(strRegi.F_Calif) + 1, Listados.Grid1.Item(0, ubi).Style.ForeColor, Color.Red, Color.Green, Color.Blue)
+                    If dato > 0 Then Listados.Grid1.Item(dato, ubi).Style.ForeColor = Choose(Val(strRegi.F_Calif) + 1, Listados.Grid1.Item(0, ubi).Style.ForeColor, Color.Red, Color.Green, Color.Blue)
                 Next
             Else
                 For i = 1 To 4
