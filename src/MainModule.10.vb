@@ -391,6 +391,9 @@ Partial Module MainModule
     _SMSMTP.Host = SM_miSMTP
     _SMSMTP.Port = CInt(IIf(SM_miSMTP = "smtp.gmail.com", 587, 25))
     _SMSMTP.EnableSsl = True
+    _SMMessage.To.Clear()
+    _SMMessage.CC.Clear()
+    _SMMessage.Bcc.Clear()
     _SMMessage.To.Add(New Net.Mail.MailAddress(SM_CorreoPara))
     ' An empty or address-less CC or BCC value is skipped rather than passed to MailAddress.
     If InStr(SM_CorreoCC, "@") > 0 Then _SMMessage.CC.Add(New Net.Mail.MailAddress(SM_CorreoCC))
@@ -420,6 +423,9 @@ Partial Module MainModule
       PrintLine(fileNum, Format(Now, "yyyy-MM-dd HH:mm:ss") & ": " & ex.ToString)
       FileClose(fileNum)
       Return False
+    Finally
+      _SMMessage.Attachments.Remove(SourceAdd)
+      SourceAdd.Dispose()
     End Try
   End Function
 
