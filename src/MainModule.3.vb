@@ -75,14 +75,19 @@ Partial Module MainModule
             Cadena = ""
             'Cuando el archivo existe cargo los datos
             fila = 1
-            While Not EOF(FilePre)
-                Cadena = LineInput(FilePre)
-                ' Each line must hold "IdCate;Precio" with a ';'. Rows fill from index 1, so
-                ' PreCate(0) is never set and PreCate must be sized for every line.
-                PreCate(fila).IdCate = Left(Cadena, InStr(Cadena, ";") - 1)
-                PreCate(fila).Precio = Mid(Cadena, InStr(Cadena, ";") + 1)
-                fila = fila + 1
-            End While
+            Try
+                While Not EOF(FilePre)
+                    Cadena = LineInput(FilePre)
+                    ' Each line must hold "IdCate;Precio" with a ';'. Rows fill from index 1, so
+                    ' PreCate(0) is never set and PreCate must be sized for every line.
+                    PreCate(fila).IdCate = Left(Cadena, InStr(Cadena, ";") - 1)
+                    PreCate(fila).Precio = Mid(Cadena, InStr(Cadena, ";") + 1)
+                    fila = fila + 1
+                End While
+            Catch
+                FileClose(FilePre)
+                Throw
+            End Try
         Else
             'Cuando el archivo no existe lo genero
             FileOpen(FilePre, FilePrecioCate, OpenMode.Output)
@@ -236,6 +241,7 @@ Partial Module MainModule
         LegBuscado = Right(Space(12) + Lega, 12)
         ' Desde is a 1-based position, hence Items(Desde - 1). With 100 items the steps are 50,
         ' then ±25, ±12, ±6, ±3, then ±1.
+        If LegaList.Items.Count = 0 Then Return 0
         Desde = Int(LegaList.Items.Count / 2)
         Medio = CInt(Desde / 2)
         PosiDesde = 0
@@ -244,6 +250,8 @@ Partial Module MainModule
         ' The search stops after 16 probes, even if it has not yet reached the item.
         While PosiDesde < VarMax
             PosiDesde = PosiDesde + 1
+            If Desde < 1 Then Desde = 1
+            If Desde > LegaList.Items.Count Then Desde = LegaList.Items.Count
             If Left(LegaList.Items(Desde - 1), 12) > LegBuscado Then
                 Desde = Int(Desde - Medio)
             ElseIf Left(LegaList.Items(Desde - 1), 12) < LegBuscado Then
