@@ -46,11 +46,16 @@ Partial Module MainModule
                 Try
                     If SinPersonas = False Then
                         ' Val gives 0 for a Legajo with no leading digits, so Tarjeta1 becomes 0.
-                        ' A Legajo too large for CInt throws here.
-                        If LegEsTarj = True Then Persona(xP).Tarjeta1 = CInt(Val(Trim(Persona(xP).Legajo)))
+                        ' A Legajo too large for CInt throws here; the message is shown and
+                        ' Tarjeta1 keeps its previous value.
+                        Try
+                            If LegEsTarj = True Then Persona(xP).Tarjeta1 = CInt(Val(Trim(Persona(xP).Legajo)))
+                        Catch exConv As Exception
+                            MsgBox(exConv.Message)
+                        End Try
                     End If
 
-                    ' This write sits inside the Try, so a person whose conversion throws is shown
+                    ' This write sits inside the Try, so a person whose write throws is shown
                     ' in a message box and left out of the file. The remaining people are still
                     ' saved.
                     PrintLine(hndl, Persona(xP).Id & ";" &
@@ -285,7 +290,8 @@ Partial Module MainModule
         Dim hndl As Integer
 
         Hacer_Backups_Files("HisHorarios")
-        ' Every error in the write, delete or rename is caught here and dropped with no message.
+        ' Every error in the write, delete or rename is caught here, the temp file is closed and
+        ' the message is shown.
         Try
             hndl = FreeFile()
 
@@ -304,7 +310,8 @@ Partial Module MainModule
             Rename(TempFile, FileHisHorarios)
 
         Catch ex As Exception
-
+            FileClose(hndl)
+            MsgBox(ex.Message)
         End Try
     End Sub
 End Module
