@@ -57,8 +57,14 @@ Partial Module MainModule
                         Aguarde_Un_Momento()
                         ' Lets the wait form paint before the long rewrite blocks the UI thread.
                         Application.DoEvents()
-                        Call Cambiar_Serie_En_Archivos_De_Fichadas(Temp, OldSerie, NewSerie)
-                        Aguarde.Close()
+                        Try
+                            Call Cambiar_Serie_En_Archivos_De_Fichadas(Temp, OldSerie, NewSerie)
+                        Catch ex As Exception
+                            MsgBox(ex.Message)
+                            Exit Sub
+                        Finally
+                            Aguarde.Close()
+                        End Try
                     Else
                         MsgBox("Fecha inválida")
                         Continue Do
@@ -235,6 +241,7 @@ Partial Module MainModule
         Dim IndAux As Integer
         Dim Temp As String
         Ind = FreeFile()
+        Try
         'Abro archivo de fichadas
         FileOpen(Ind, DirAcu & FichFile, OpenMode.Input, OpenAccess.Default, OpenShare.Shared)
         ' FreeFile is taken only after the first file is open, so the two numbers differ.
@@ -255,8 +262,10 @@ Partial Module MainModule
             End If
             PrintLine(IndAux, Temp)
         End While
-        FileClose(Ind)
-        FileClose(IndAux)
+        Finally
+            FileClose(Ind)
+            If IndAux <> 0 Then FileClose(IndAux)
+        End Try
         'Elimino el viejo archivo
         Kill(DirAcu & FichFile)
         'El archivo temporal pasa a ser el archivo nuevo
