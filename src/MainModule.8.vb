@@ -71,12 +71,12 @@ Partial Friend Module MainModule
     End Function
     Public Function XF4E1(ByVal ValStr) As Object
         Dim P0 As Long
-        P0 = Asc(Mid(ValStr, 1, 1)) + 256L * Asc(Mid(ValStr, 2, 1)) + 65536L * Asc(Mid(ValStr, 3, 1)) + 1048576L * Asc(Mid(ValStr, 4, 1))
+        P0 = Asc(Mid(ValStr, 1, 1)) + 256L * Asc(Mid(ValStr, 2, 1)) + 65536L * Asc(Mid(ValStr, 3, 1)) + 16777216L * Asc(Mid(ValStr, 4, 1))
         XF4E1 = P0
     End Function
     Public Function XF4E1Dir(ByVal ValStr) As Object
         Dim P0 As Long
-        P0 = Asc(Mid(ValStr, 4, 1)) + 256L * Asc(Mid(ValStr, 3, 1)) + 65536L * Asc(Mid(ValStr, 2, 1)) + 1048576L * Asc(Mid(ValStr, 1, 1))
+        P0 = Asc(Mid(ValStr, 4, 1)) + 256L * Asc(Mid(ValStr, 3, 1)) + 65536L * Asc(Mid(ValStr, 2, 1)) + 16777216L * Asc(Mid(ValStr, 1, 1))
         XF4E1Dir = P0
     End Function
     Public Function DosaUno(ByVal N As String)
