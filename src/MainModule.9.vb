@@ -72,9 +72,9 @@ Controlar_Nombre_Acceso_Repetido_1:
                             ' The suggestion is the device code, an underscore and the entry code,
                             ' so "ENT" and "05" give "ENT_05". NomEqu stays empty when no device
                             ' has this serial.
-                            Resp = MsgBox("Nombre de acceso repetido." & vbCrLf & "Sugerido: " & NomEqu & "_" & CodeFich(j).Codigo, vbOKCancel)
+                            Resp = MsgBox("Nombre de acceso repetido." & vbCrLf & "Sugerido: " & NomEqu & "_" & Grilla.Item("Codigo", e).Value, vbOKCancel)
                             If Resp = vbOKCancel Then
-                                Grilla.Item("Acceso", e).Value = NomEqu & "_" & CodeFich(j).Codigo
+                                Grilla.Item("Acceso", e).Value = NomEqu & "_" & Grilla.Item("Codigo", e).Value
                                 ' Restarts both checks from the top, because the suggested name
                                 ' can itself clash with another device or grid row.
                                 GoTo Controlar_Nombre_Acceso_Repetido_1
@@ -218,11 +218,13 @@ Controlar_Nombre_Acceso_Repetido_1:
         CantFichObse = 1
         linea = ""
         Posic = 0
+        Try
         Do While Not EOF(rEnt)
             linea = LineInput(rEnt)
             ' yyyyMMdd strings sort like dates, so plain string comparison selects the range with
             ' both ends included.
             If Left(linea, 8) >= Format(Desde, "yyyyMMdd") And Left(linea, 8) <= Format(hasta, "yyyyMMdd") Then
+                If CantFichObse > UBound(strFObser) Then ReDim Preserve strFObser(CantFichObse)
                 strFObser(CantFichObse).O_FecHora = Left(linea, 8)
                 linea = Mid(linea, 10)
                 Posic = InStr(linea, ";")
@@ -231,9 +233,12 @@ Controlar_Nombre_Acceso_Repetido_1:
                 strFObser(CantFichObse).O_IdPerso = CType(Mid(linea, 10, Posic - 10), Integer)
                 linea = Mid(linea, Posic + 1)
                 strFObser(CantFichObse).O_Observa = linea
+                CantFichObse = CantFichObse + 1
             End If
         Loop
-        FileClose(rEnt)
+        Finally
+            FileClose(rEnt)
+        End Try
 
     End Sub
 
