@@ -184,7 +184,7 @@ Partial Module MainModule
             Do While Not EOF(NumeArch)
                 strTemp = LineInput(NumeArch)
                 '''''''''''''''''''''''
-                If Left(strTemp, 3) <> "Id;" Then
+                If strTemp <> "" And Left(strTemp, 3) <> "Id;" Then
                     ' Padding with semicolons lets a line that stops short of the last fields
                     ' still find a delimiter for each one, so the missing fields load as empty
                     ' text or zero instead of Left failing on a negative length.
@@ -347,7 +347,7 @@ Partial Module MainModule
                 strTemp = LineInput(NumeArch)
                 ' Unlike terminals, bells are numbered by line order from 1. The header line is
                 ' skipped, and Descripcion takes the rest of the line, semicolons included.
-                If Left(strTemp, 6) <> "Serie;" Then
+                If strTemp <> "" And Left(strTemp, 6) <> "Serie;" Then
                     marca = InStr(strTemp, ";")
                     Timbres(I).Serie = Left(strTemp, marca - 1)             'N°  0000/00000
                     strTemp = Mid(strTemp, marca + 1)

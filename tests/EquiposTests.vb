@@ -50,7 +50,10 @@ Public Class EquiposTests
                    Assert.Contains("3;00655;P2;Portón;;Regis;;;0;;0;;;;0;0;Regis;;;;;0;", File.ReadAllLines(FileEquipos))
                    R.Close()
 
+                   ' Una línea en blanco al final del archivo no oculta los equipos
+                   File.AppendAllText(FileEquipos, vbCrLf)
                    Cargar_Equipos()
+                   Assert.Equal(3, MaxIdEqu)
                    Cargar_Codigos_De_Fichadas()
                    D = Editar(0)
                    Assert.True(D.inSerie.ReadOnly)
