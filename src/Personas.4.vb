@@ -266,7 +266,7 @@ Partial Public Class Personas
             ' The check covers every slot, including deactivated people, which the message refers
             ' to.
             For i = 1 To MaxPersonas
-                If Persona(i).TNDocumento = Trim(inTNDoc.Text) Then
+                If Trim(inTNDoc.Text) <> "" AndAlso Persona(i).TNDocumento = Trim(inTNDoc.Text) Then
                     MsgBox("Documento existente. Si no lo ve en la lista de personas, chequee en las personas dadas de baja")
                     Exit Sub
                 End If
@@ -323,7 +323,7 @@ Partial Public Class Personas
                 If inLegajo.Text = Persona(i).Legajo Then
                     Return 2
                 End If
-                If inTNDoc.Text = Persona(i).TNDocumento Then
+                If inTNDoc.Text <> "" And inTNDoc.Text = Persona(i).TNDocumento Then
                     Return 3
                 End If
                 ' A card 2 of "0" is never counted as a repeat.
@@ -338,7 +338,7 @@ Partial Public Class Personas
                 If inLegajo.Text = Persona(i).Legajo And IdPer <> i Then
                     Return 2
                 End If
-                If inTNDoc.Text = Persona(i).TNDocumento And IdPer <> i Then
+                If inTNDoc.Text <> "" And inTNDoc.Text = Persona(i).TNDocumento And IdPer <> i Then
                     Return 3
                 End If
                 If Val(inTarjeta2.Text) = Persona(i).Tarjeta2 And Val(inTarjeta2.Text) <> 0 And IdPer <> i Then

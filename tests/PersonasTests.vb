@@ -29,6 +29,12 @@ Public Class PersonasTests
                    Assert.DoesNotContain(Vistos, Function(v) v.Contains("Conversion"))
                    Assert.Contains("2;1;L2;2222;0;200;1;0;0;0;0;0;0;" & Format(Now.AddYears(-30), "yyyy") & "0101;1;Perez;Juan;0;" & Format(Today, "yyyyMMdd") & ";19000101;", File.ReadAllText(FilePersonas))
                    Assert.Equal(2, MaxIdPer)
+                   ' Sin documento obligatorio, una persona sin documento también se da de alta
+                   ObliTNDoc = False
+                   P.menuAgregar.PerformClick()
+                   P.inApellido.Text = "Sosa" : P.inNombre.Text = "Eva" : P.inLegajo.Text = "L3" : P.inTarjeta1.Text = "3333"
+                   P.menuSalvar.PerformClick()
+                   Assert.Equal(3, MaxIdPer)
 
                    Elegir(P, "Perez")
                    P.inNombre.Text = "Juan Carlos"
@@ -52,6 +58,15 @@ Public Class PersonasTests
                    Assert.Equal(0, Persona(2).Id)
                    Assert.DoesNotContain("Perez", File.ReadAllText(FilePersonas))
                    Assert.Contains("Gomez", File.ReadAllText(FilePersonas))
+
+                   ' Con el legajo como tarjeta, un legajo mayor que una tarjeta no saca a la persona del archivo,
+                   ' y un segundo documento en blanco no cuenta como repetido
+                   LegEsTarj = True
+                   P.menuAgregar.PerformClick()
+                   P.inApellido.Text = "Ruiz" : P.inNombre.Text = "Ana" : P.inLegajo.Text = "3000000000" : P.inTarjeta1.Text = "4444"
+                   P.menuSalvar.PerformClick()
+                   LegEsTarj = False
+                   Assert.Contains(";1;3000000000;4444;", File.ReadAllText(FilePersonas))
                End Sub)
     End Sub
 
