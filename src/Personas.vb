@@ -42,9 +42,9 @@ Partial Public Class Personas
         Cargar_Controles()
         Cargando = False
 
-        ' Formatting to a date string and parsing it back drops the time, so the default start is
+        ' Taking the date part of now drops the time, so the default start is
         ' tomorrow with no time part.
-        Me.DTChHDesde.Value = DateValue(Format(Now.AddDays(1), "dd/MM/yyyy"))
+        Me.DTChHDesde.Value = Now.Date.AddDays(1)
 
         Me.JornadaUD.Visible = ModuloPresentismo
         Me.Label19.Visible = ModuloPresentismo
