@@ -48,8 +48,11 @@ Partial Public Class Propiedades
             If chkParaSCAZenbetec.Checked Then
                 FileOpen(intFileFicha, DirDump & "fichextr.TXT", OpenMode.Output, OpenAccess.Default, OpenShare.Default)
             Else
-                ' The output path is the input path in upper case with ".DMP" replaced by ".TXT".
-                FileOpen(intFileFicha, Replace(UCase(inDUMPFile.Text), ".DMP", ".TXT"), OpenMode.Output, OpenAccess.Default, OpenShare.Default)
+                ' The output path is the input path in upper case with ".DMP" replaced by ".TXT";
+                ' if there is no ".DMP" to replace, ".TXT" is appended.
+                Dim strSalida As String = Replace(UCase(inDUMPFile.Text), ".DMP", ".TXT")
+                If strSalida = UCase(inDUMPFile.Text) Then strSalida = strSalida & ".TXT"
+                FileOpen(intFileFicha, strSalida, OpenMode.Output, OpenAccess.Default, OpenShare.Default)
             End If
 
             IntLargoTar = 6
@@ -290,6 +293,7 @@ Partial Public Class Propiedades
         ' Imported devices are numbered from Id 1 and overwrite the entries already in Equipo.
         MaxIdEqu = 0
         intRegis = MaxIdEqu + 1
+        Try
         Do While Not EOF(fileDAT)
             strTestCFG = LineInput(fileDAT)
             Equipo(intRegis).Id = intRegis
@@ -330,9 +334,11 @@ Partial Public Class Propiedades
             intRegis = intRegis + 1
             intPosAnt = 1
         Loop
+        Finally
         FileClose(fileDAT)
         FileClose(fileTXT)
         FileClose(fileEquACU)
+        End Try
         ' The source file is deleted, so a second click exits at the Dir check.
         Kill(FileEqui)
 
