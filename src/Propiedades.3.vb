@@ -180,6 +180,8 @@ Partial Public Class Propiedades
         Dim Archivo_Salida As Integer
         Dim Registro As String
 
+        If Val(IdSeVa.Text) = 0 Then Exit Sub
+
         Me.Cursor = Cursors.WaitCursor
 
         ' One file number is reused for every input file because each one is closed before the
