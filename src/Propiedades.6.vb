@@ -85,7 +85,7 @@ Partial Public Class Propiedades
         Next J
         Arch$ = Dir(DirHTmp & "X*.HUL")
         Do While Arch$ <> ""
-            Rename(DirHTmp & Arch$, Replace(DirHTmp & Arch$, "X", "P"))
+            Rename(DirHTmp & Arch$, DirHTmp & "P" & Mid(Arch$, 2))
             Arch$ = Dir()
         Loop
         ' Persons are saved before the new scheme is stored, and both are reloaded afterwards.
