@@ -129,7 +129,7 @@ Partial Public Class Propiedades
         DTEliminar.Value = Now.AddYears(-1)
         ' This runs after the SinPersonas block, so it sets the final Enabled state of
         ' chkModuloHorarios.
-        chkModuloHorarios.Enabled = ModuloPresentismo
+        chkModuloHorarios.Enabled = ModuloPresentismo And Not SinPersonas
         GroupBox6.Visible = ModuloPresentismo
         ' This changes the main form's menu as soon as the window loads, before anything is saved.
         My.Forms.CyvaNex.menuControlDeComedor.Visible = ModuloComedor
