@@ -128,7 +128,7 @@ Partial Class RecuFich
         'DTHasta
         '
         Me.DTHasta.CalendarFont = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.DTHasta.CustomFormat = "dd/MM/yyyyy"
+        Me.DTHasta.CustomFormat = "dd/MM/yyyy"
         Me.DTHasta.Format = System.Windows.Forms.DateTimePickerFormat.Custom
         Me.DTHasta.Location = New System.Drawing.Point(583, 34)
         Me.DTHasta.Name = "DTHasta"
@@ -138,7 +138,7 @@ Partial Class RecuFich
         'DTDesde
         '
         Me.DTDesde.CalendarFont = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.DTDesde.CustomFormat = "dd/MM/yyyyy"
+        Me.DTDesde.CustomFormat = "dd/MM/yyyy"
         Me.DTDesde.Format = System.Windows.Forms.DateTimePickerFormat.Custom
         Me.DTDesde.Location = New System.Drawing.Point(455, 34)
         Me.DTDesde.Name = "DTDesde"
