@@ -112,6 +112,14 @@ Public Class UnificarDivi
         btUnificar.Enabled = DiviList.CheckedItems.Count > 1 And DestinoList.SelectedIndex >= 0
     End Sub
 
+    Private Sub DiviList_ItemCheck(sender As Object, e As System.Windows.Forms.ItemCheckEventArgs) Handles DiviList.ItemCheck
+        ' The tick is not applied yet, so the new state is counted in.
+        Dim n As Integer = DiviList.CheckedItems.Count
+        If e.CurrentValue <> System.Windows.Forms.CheckState.Checked And e.NewValue = System.Windows.Forms.CheckState.Checked Then n += 1
+        If e.CurrentValue = System.Windows.Forms.CheckState.Checked And e.NewValue <> System.Windows.Forms.CheckState.Checked Then n -= 1
+        btUnificar.Enabled = n > 1 And DestinoList.SelectedIndex >= 0
+    End Sub
+
     Private Sub DestinoList_SelectedIndexChanged(sender As Object, e As System.EventArgs) Handles DestinoList.SelectedIndexChanged
         btUnificar.Enabled = DiviList.CheckedItems.Count > 1 And DestinoList.SelectedIndex >= 0
     End Sub
