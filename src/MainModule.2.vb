@@ -34,7 +34,7 @@ Partial Module MainModule
                 Rs = LineInput(NumFile)
                 ' The header line starting with "IdV;" is skipped. Unlike Cargar_Personas, nothing
                 ' is cleared first, so entries and MaxIdVis from an earlier load remain.
-                If Left(Rs, 4) <> "IdV;" Then
+                If Rs <> "" And Left(Rs, 4) <> "IdV;" Then
                     pos = InStr(Rs, ";")
                     ' The numeric first field is used as the array index, so it must lie within
                     ' Visita's bounds; a repeated id overwrites the earlier record, and a
