@@ -338,7 +338,7 @@ Partial Class InformesPres
         'DTHasta
         '
         Me.DTHasta.CalendarFont = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.DTHasta.CustomFormat = "dd/MM/yyyyy"
+        Me.DTHasta.CustomFormat = "dd/MM/yyyy"
         Me.DTHasta.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.DTHasta.Format = System.Windows.Forms.DateTimePickerFormat.Custom
         Me.DTHasta.Location = New System.Drawing.Point(169, 71)
@@ -349,7 +349,7 @@ Partial Class InformesPres
         'DTDesde
         '
         Me.DTDesde.CalendarFont = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.DTDesde.CustomFormat = "dd/MM/yyyyy"
+        Me.DTDesde.CustomFormat = "dd/MM/yyyy"
         Me.DTDesde.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.DTDesde.Format = System.Windows.Forms.DateTimePickerFormat.Custom
         Me.DTDesde.Location = New System.Drawing.Point(17, 71)
@@ -554,7 +554,7 @@ Partial Class InformesPres
         'DTFeri
         '
         Me.DTFeri.CalendarFont = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.DTFeri.CustomFormat = "dd/MM/yyyyy"
+        Me.DTFeri.CustomFormat = "dd/MM/yyyy"
         Me.DTFeri.Format = System.Windows.Forms.DateTimePickerFormat.Custom
         Me.DTFeri.Location = New System.Drawing.Point(230, 89)
         Me.DTFeri.Name = "DTFeri"
