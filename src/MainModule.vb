@@ -369,8 +369,8 @@ Partial Module MainModule
     End Sub
 
     ''' <summary>
-    ''' There is no header and no blank-line skip. Every line must hold eight fields, each ended by
-    ''' ';'. Text after the eighth ';' is dropped, and prices stay as text.
+    ''' There is no header, and a blank line is skipped. Every other line must hold eight fields,
+    ''' each ended by ';'. Text after the eighth ';' is dropped, and prices stay as text.
     ''' </summary>
     Private Sub Cargar_Menus()
         Dim NumeArch As Integer
@@ -383,6 +383,7 @@ Partial Module MainModule
             Dim marca As Integer = 1
             Do While Not EOF(NumeArch)
                 strTemp = LineInput(NumeArch)
+                If strTemp = "" Then Continue Do
                 marca = InStr(strTemp, ";")
                 DatoMenu(cursE).Codigo = Left(strTemp, marca - 1)
                 strTemp = Mid(strTemp, marca + 1)
