@@ -219,11 +219,10 @@ Public Class FiltroPer
         CBFiltros.SelectedIndex = -1
     End Sub
 
-    Private Sub DiviList_SelectedIndexChanged(sender As Object, e As EventArgs) Handles DiviList.ItemCheck
-        Dim Marca As ItemCheckEventArgs = DirectCast(e, ItemCheckEventArgs)
+    Private Sub DiviList_ItemCheck(sender As Object, e As ItemCheckEventArgs) Handles DiviList.ItemCheck
         If Cargando Then Exit Sub
-        Dim Selecc As String = Trim(Strings.Right(DiviList.Items(Marca.Index), 5))
-        If Marca.NewValue = CheckState.Checked Then
+        Dim Selecc As String = Trim(Strings.Right(DiviList.Items(e.Index), 5))
+        If e.NewValue = CheckState.Checked Then
             '//AGREGA AL FILTRO
             If IdDivi = 1 Then FiltrosPer(IdF).Filtro1 = FiltrosPer(IdF).Filtro1 & Selecc & ","
             If IdDivi = 2 Then FiltrosPer(IdF).Filtro2 = FiltrosPer(IdF).Filtro2 & Selecc & ","
