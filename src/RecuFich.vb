@@ -113,7 +113,7 @@ Public Class RecuFich
         Dim Reg As String, EquAnt As String, FechaAnt As String
         Dim IdPersona As String
         Dim ChangeSec As Integer 'Se usa para cambiar el numero de secuencia
-        Dim Issue As String
+        Dim AccesoReg As String
         Dim NumCorrel As String
         Dim FichAnt As String
         Dim Secuencia As Integer
@@ -224,7 +224,7 @@ Public Class RecuFich
                     ' writes them twice.
                     FileOpen(IntF, RegFileMFEnUso, OpenMode.Append)
 
-                    Issue = ""
+                    AccesoReg = ""
                     EquAnt = ""
                     ChangeID = ""
                     NumCorrel = ""
@@ -248,16 +248,16 @@ Public Class RecuFich
                             ' two-character code is used as the correlative.
                             For IntT = 1 To 16384
                                 If CodeFich(IntT).Codigo = ChangeID And CodeFich(IntT).Serie = Equipo(IdEqu).Numero Then
-                                    Issue = CodeFich(IntT).Acceso
+                                    AccesoReg = CodeFich(IntT).Acceso
                                     NumCorrel = CodeFich(IntT).Reemplazo
                                     Exit For
                                 End If
                             Next
-                            'Tiene que haber Issue, si no no hay Registro válido
-                            If Issue <> "" Then
+                            'Tiene que haber AccesoReg, si no no hay Registro válido
+                            If AccesoReg <> "" Then
                                 ' AccesosRegFile is a list wrapped in carets, such as "^E^S^".
                                 ' When it is empty, every access code is written.
-                                If AccesosRegFile(IntD) = "" Or InStr(AccesosRegFile(IntD), "^" & Issue & "^") > 0 Then 'Si no hay ninguna definida o si coinciden con la habilitada para el archivo a grabar
+                                If AccesosRegFile(IntD) = "" Or InStr(AccesosRegFile(IntD), "^" & AccesoReg & "^") > 0 Then 'Si no hay ninguna definida o si coinciden con la habilitada para el archivo a grabar
 
                                     If ChangeT > 0 Then
                                         ' The card is padded with zeros on the left and cut to the
@@ -292,7 +292,7 @@ Public Class RecuFich
                                         ' by the access code, padded or cut to the run length. For
                                         ' example, index 3, code "E" and AAAA give "03E ". Replace
                                         ' fills every such run in the template.
-                                        Reg = Microsoft.VisualBasic.Replace(Reg, StrDup(ChangeC, "A"), Microsoft.VisualBasic.Left(Microsoft.VisualBasic.Right("00" & IdEqu, 2) & Issue & StrDup(ChangeC, " "), ChangeC))
+                                        Reg = Microsoft.VisualBasic.Replace(Reg, StrDup(ChangeC, "A"), Microsoft.VisualBasic.Left(Microsoft.VisualBasic.Right("00" & IdEqu, 2) & AccesoReg & StrDup(ChangeC, " "), ChangeC))
                                     End If
                                     If ChangeE > 0 Then
                                         Mid(Reg, IntE, ChangeE) = Microsoft.VisualBasic.Left(Equipo(IdEqu).Numero & StrDup(ChangeE, " "), ChangeE)
