@@ -12,7 +12,6 @@ Public Class AsigGrupales
     End Sub
 
     Private Sub AsigGrupales_Load(sender As Object, e As System.EventArgs) Handles MyBase.Load
-        If components Is Nothing Then components = New System.ComponentModel.Container()
         Cargando = True
         Cargar_Filtros_Local()
         Cargar_Personas_Local()
