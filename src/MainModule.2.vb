@@ -306,7 +306,8 @@ Partial Module MainModule
             FileOpen(nFile, FileHabiList, OpenMode.Input)
             ' A file under 8192 bytes is treated as missing or cut short: it is overwritten with 8
             ' lines for each device that has a Numero, each line holding 8192 zeros, and then
-            ' opened and read again from label 1111.
+            ' opened and read again from label 1111. With no such device it stays empty and
+            ' nothing is read.
             If FileLen(FileHabiList) < 8192 Then
                 FileClose(nFile)
                 FileOpen(nFile, FileHabiList, OpenMode.Output)
@@ -320,6 +321,7 @@ Partial Module MainModule
                     End If
                 Next i
                 FileClose(nFile)
+                If FileLen(FileHabiList) = 0 Then Exit Sub
                 GoTo 1111
             End If
             Do Until EOF(nFile)

@@ -27,6 +27,9 @@ Public Class InicioTests
                        Hijo.Close()
                    Next
                End Sub)
+        ' Un ListasHabi.txt vacío, sin equipos con número, no traba el arranque
+        EnHilo(Sub() File.WriteAllText(FileHabiList, ""))
+        Assert.True(Threading.Tasks.Task.Run(Sub() EnHilo(AddressOf App_Inicio)).Wait(60000))
     End Sub
 
     <Fact>
