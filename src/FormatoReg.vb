@@ -8,6 +8,7 @@ Public Class FormatoReg
     ''' start the save-blink timer for values the form set itself.
     ''' </summary>
     Dim Cargando As Boolean = True
+    Dim Fichero As String = ""
     Private Sub FormatoReg_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         GBGenFile.Visible = Not GenFichComuni
         If SinPersonas Then
@@ -206,7 +207,6 @@ Public Class FormatoReg
     End Sub
     Private Sub GeneSalida_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GeneSalida.Click
         Dim i, l, o, LenT, LenD, LenY, LenR, LenE, LenA, LenL, LenN, Apos, PosD, PosY, PosR, PosE, PosA, PosL, PosN, FF As Integer
-        Dim Fichero As String
         Dim linea, Lintemp, stemp, strRES, strPRES, strFec, strPersona As String
         Dim FecAcu As Double
         Dim Ex As Exception
@@ -359,7 +359,7 @@ Public Class FormatoReg
                     strFec = Mid(linea, 1, 12)
                     If LenY > 0 Then
                         ' Positions 5, 7, 9 and 11 of strFec are month, day, hour and minute,
-                        ' because the record code occupies the first two characters.
+                        ' after the four-digit year.
                         Mid(stemp, PosY, LenY) = Microsoft.VisualBasic.Right(Microsoft.VisualBasic.Left(strFec, 4), LenY)
                     End If
                     ' The position-based fills below use offsets measured on the unedited format.
@@ -430,7 +430,7 @@ Public Class FormatoReg
         VerArchivoGenerado.Enabled = True
     End Sub
     Private Sub VerArchivoGenerado_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles VerArchivoGenerado.Click
-        Process.Start(inRegFile.Text)
+        Process.Start(Fichero)
     End Sub
     Private Sub menuCancelar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles menuCancelar.Click
         Botones(False)

@@ -4,6 +4,7 @@ Public Class FormatoReg_MF
     ''' True, so nothing fires during Load.
     ''' </summary>
     Dim Cargando As Boolean = True
+    Dim NomSalida As String = ""
 
     Private Sub FormatoReg_MF_Activated(sender As Object, e As EventArgs) Handles MyBase.Activated
         GBGenFile.Visible = Not GenFichComuni
@@ -44,13 +45,19 @@ Public Class FormatoReg_MF
     End Sub
 
     ''' <summary>
-    ''' Only non-empty slots 0 to 9 are listed, in slot order.
+    ''' Only non-empty slots 0 to 9 are listed, in slot order. A slot emptied by Eliminar is
+    ''' filled by the next ones, so each combo index is its slot's index.
     ''' </summary>
     Private Sub Cargar_Archivos_De_Fichadas()
         CBRegFile.Items.Clear()
         For X = 0 To 9
             If RegFileMF(X) <> "" Then
-                CBRegFile.Items.Add(RegFileMF(X))
+                Dim N As Integer = CBRegFile.Items.Count
+                If N < X Then
+                    RegFileMF(N) = RegFileMF(X) : FormatoRegFile(N) = FormatoRegFile(X) : AccesosRegFile(N) = AccesosRegFile(X) : CorreoRegFile(N) = CorreoRegFile(X) : EmisorRegFile(N) = EmisorRegFile(X)
+                    RegFileMF(X) = ""
+                End If
+                CBRegFile.Items.Add(RegFileMF(N))
             End If
         Next
         If CBRegFile.Items.Count > 0 Then CBRegFile.SelectedIndex = 0
@@ -275,7 +282,6 @@ Public Class FormatoReg_MF
         Dim Ff As String
         Dim Txt As String = ""
         Dim MesDesde As Double = Val(Format(DTDesde.Value, "yyMMdd"))
-        Dim NomSalida As String
         Dim H1 As Integer
         Dim F1 As Integer
         Dim Y1 As Integer
@@ -531,8 +537,8 @@ Public Class FormatoReg_MF
     End Sub
 
     Private Sub VerArchivoGenerado_Click(sender As Object, e As EventArgs) Handles VerArchivoGenerado.Click
-        If Dir(CBRegFile.Text) <> "" Then
-            Process.Start(CBRegFile.Text)
+        If Dir(NomSalida) <> "" Then
+            Process.Start(NomSalida)
         End If
     End Sub
 
@@ -648,8 +654,7 @@ Public Class FormatoReg_MF
         SFDialog1.InitialDirectory = CBRegFile.Text
         SFDialog1.Filter = "Archivo de texto|*.txt|Planilla de cálculo CSV|*.CSV"
         SFDialog1.FileName = Mid(CBRegFile.Text, InStrRev(CBRegFile.Text, "\") + 1)
-        SFDialog1.ShowDialog()
-        If SFDialog1.FileName = "" Then Exit Sub
+        If SFDialog1.ShowDialog() <> DialogResult.OK Or SFDialog1.FileName = "" Then Exit Sub
 
         Dim Fn As String
         Dim X As Integer

@@ -159,8 +159,10 @@ Public Class Listados
         TempVal = "20"
         For Fila = 0 To Grid1.Rows.Count - 1
             ' A blank legajo cell leaves Reg, Tarjet and RecPers from the row above, so the
-            ' following rows are saved for the same person.
+            ' following rows are saved for the same person. A legajo of no active person leaves
+            ' Reg at 0, so its row is not saved.
             If Grid1(ColLega, Fila).Value <> "" Then
+                Reg = 0
                 For Acc = 1 To MaxPersonas
                     ' Only entries with bit 0 of Status set are matched against the legajo.
                     If (Persona(Acc).Status And 1) = 1 Then

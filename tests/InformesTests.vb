@@ -163,6 +163,16 @@ Public Class InformesTests
                    Seleccionar(L.Grid1, r, 14)
                    Tecla(L.Grid1, Keys.Delete)
                    Assert.Equal("", L.Grid1.Item(17, r).Value)
+
+                   ' Una hora de quien ya no está activo no se guarda a nombre de la persona de arriba
+                   Persona(2).Status = 0
+                   r = Fila("Lopez", "2026-12-08")
+                   Seleccionar(L.Grid1, r, 13)
+                   DobleClic(L.Grid1)
+                   L.DTChange.Text = "21:45"
+                   L.btGuardarCh.PerformClick()
+                   L.btGuardarCambios.PerformClick()
+                   Assert.DoesNotContain(File.ReadAllLines(DirAcu & ACU & "261208.txt"), Function(x) x.StartsWith("202612082145"))
                End Sub)
     End Sub
 
@@ -206,6 +216,17 @@ Public Class InformesTests
                    R.DTHasta.Value = #12/9/2025#
                    R.btRecuperar.PerformClick()
                    Assert.Equal({"001111;2025-12-09;09:00;20;L1 ", "002222;2025-12-09;18:00;21;L2 "}, File.ReadAllLines(DirFic & "salida.txt"))
+
+                   ' Eliminado el primer archivo, uno nuevo no pisa al que seguía
+                   RegFileMF(1) = DirFic & "otra.txt" : FormatoRegFile(1) = "LLL"
+                   Responder("Yes")
+                   F.menuEliminar.PerformClick()
+                   Responder(DirFic & "nueva.txt")
+                   F.menuAgregar.PerformClick()
+                   F.inFormato.Text = "TTTTTT"
+                   F.menuSalvar.PerformClick()
+                   Assert.Equal({DirFic & "otra.txt", DirFic & "nueva.txt"}, RegFileMF.Take(2).ToArray())
+                   Assert.Equal({"LLL", "TTTTTT"}, FormatoRegFile.Take(2).ToArray())
                    MultiplesFS = False
                End Sub)
     End Sub
