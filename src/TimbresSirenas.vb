@@ -79,8 +79,12 @@ Public Class TimbresSirenas
     End Sub
 
     Private Sub MenuAgregar_Click(sender As System.Object, e As System.EventArgs) Handles menuAgregar.Click
-        ' The limit matches the 128 slots of the shared table.
-        If GridT.Rows.Count = 128 Then
+        ' The limit is the slots of the shared 128 that other devices leave free.
+        Dim Libres As Integer = 128
+        For I As Integer = 1 To 128
+            If Timbres(I).Serie <> "" And Timbres(I).Serie <> TSerie Then Libres -= 1
+        Next I
+        If GridT.Rows.Count >= Libres Then
             MsgBox("La cantidad de timbres está completa")
             Exit Sub
         End If
@@ -200,13 +204,17 @@ Public Class TimbresSirenas
         Botones(True)
     End Sub
 
-    Private Sub GridT_CellLeave(sender As Object, e As System.Windows.Forms.DataGridViewCellEventArgs) Handles GridT.CellLeave
+    ''' <summary>
+    ''' The typed time is checked before the grid takes it; an invalid one keeps the user in the
+    ''' cell.
+    ''' </summary>
+    Private Sub GridT_CellValidating(sender As Object, e As System.Windows.Forms.DataGridViewCellValidatingEventArgs) Handles GridT.CellValidating
         If Cargando Then Exit Sub
         If e.ColumnIndex = 0 Then
-            Dim CheckHora As String = Check_Valid_HHMM(GridT.Item(0, e.RowIndex).Value)
+            Dim CheckHora As String = Check_Valid_HHMM(e.FormattedValue)
             If CheckHora = "" Then
                 MsgBox("Hora inválida")
-                GridT.CurrentCell = GridT.Item(e.ColumnIndex, e.RowIndex)
+                e.Cancel = True
             Else
                 GridT.Item(e.ColumnIndex, e.RowIndex).Value = CheckHora
             End If

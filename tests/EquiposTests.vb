@@ -118,6 +118,14 @@ Public Class EquiposTests
                        Next
                        Escribir(S.GridT, "SAB", 1, True)
                        Escribir(S.GridT, "FER", 1, True)
+                       ' Una hora inválida avisa y deja al usuario en la celda
+                       Seleccionar(S.GridT, 1)
+                       S.GridT.BeginEdit(True)
+                       S.GridT.EditingControl.Text = "2599"
+                       S.GridT.CurrentCell = S.GridT.Item("Duracion", 1)
+                       Assert.Contains("Hora inválida", Vistos)
+                       Assert.Equal(0, S.GridT.CurrentCell.ColumnIndex)
+                       S.GridT.CancelEdit()
                        S.menuSalvar.PerformClick()
                        Cargar_Timbres()
                        Assert.Equal("07:30", Timbres(1).Hora)
@@ -126,6 +134,16 @@ Public Class EquiposTests
                        Assert.Equal(3, Timbres(2).Duracion)
                        S.menuProgramar.PerformClick()
                        Assert.Equal({"E0Q", "WFFF02800", "E7A073005", "E6A120003", "E9A120003"}, T.Comandos())
+
+                       ' Con los 128 lugares ocupados entre este equipo y otro no se agrega otro timbre
+                       File.AppendAllLines(FileTimbres, Enumerable.Range(0, 126).Select(Function(n) $"99999;{n \ 60:00}:{n Mod 60:00};01111100;5;"))
+                       Cargar_Timbres()
+                       S.EquList.SelectedIndex = -1
+                       S.EquList.SelectedIndex = 0
+                       S.menuEditar.PerformClick()
+                       S.menuAgregar.PerformClick()
+                       Assert.Contains("La cantidad de timbres está completa", Vistos)
+                       Assert.Equal(2, S.GridT.Rows.Count)
                    End Using
                End Sub)
     End Sub
