@@ -255,7 +255,10 @@ Public Class HabiXAcceso
             MsgBox("Debe digitar algún dato para buscar")
             Exit Sub 'Que no haga nada si el texto está vacío
         Else
+            ' Clearing the filter also clears the search text, so the text is put back.
+            Dim Buscado As String = BusText.Text
             CBFiltros.SelectedIndex = 0
+            BusText.Text = Buscado
             Cargando = True
             GridP.Rows.Clear()
 

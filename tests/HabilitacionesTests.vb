@@ -51,6 +51,12 @@ Public Class HabilitacionesTests
                        Next
                        Assert.Equal({"6", "5001111"}, R.Comandos())
                        Assert.Equal({"X3T0", "X+T00000001111"}, M.Comandos())
+
+                       ' Buscar con un filtro elegido busca el texto escrito
+                       H.CBFiltros.SelectedIndex = 1
+                       H.BusText.Text = "Lopez"
+                       H.BuscarPer.PerformClick()
+                       Assert.Equal(1, H.GridP.Rows.Count)
                    End Using
                End Sub)
     End Sub
