@@ -185,15 +185,16 @@ Partial Public Class Personas
 
             If Dir(DirFoto & inLegajo.Text & ".jpg") <> "" Then
                 Try
-                    Dim fs As New FileStream((DirFoto & inLegajo.Text & ".jpg"), FileMode.Open)
-                    picTama.Image = Image.FromStream(fs)
-                    ' This keeps picFoto's width and scales its height by picTama's proportions.
-                    ' For example, a width of 200 with picTama at 400 by 600 gives a height of
-                    ' 300.
-                    picFoto.Height = (picFoto.Width / picTama.Width) * picTama.Height
-                    fs.Position = 0
-                    picFoto.Image = Image.FromStream(fs)
-                    fs.Close()
+                    ' Using closes the file also when the image cannot be read.
+                    Using fs As New FileStream((DirFoto & inLegajo.Text & ".jpg"), FileMode.Open)
+                        picTama.Image = Image.FromStream(fs)
+                        ' This keeps picFoto's width and scales its height by picTama's
+                        ' proportions. For example, a width of 200 with picTama at 400 by 600
+                        ' gives a height of 300.
+                        picFoto.Height = (picFoto.Width / picTama.Width) * picTama.Height
+                        fs.Position = 0
+                        picFoto.Image = Image.FromStream(fs)
+                    End Using
                     btBorrarFoto.Visible = True
                 Catch ex As Exception
                     picFoto.Image = Nothing

@@ -330,14 +330,15 @@ Partial Public Class Personas
             Kill(OFDialog1.FileName)
             FileCopy(DirFoto & "NewFoto.jpg", DirFoto & inLegajo.Text & ".jpg")
             Try
-                Dim rdr As New System.IO.FileStream(DirFoto & inLegajo.Text & ".jpg", IO.FileMode.Open)
-                picTama.Image = Image.FromStream(rdr)
-                ' picTama's size gives the aspect ratio, and picFoto's height is scaled to its
-                ' width.
-                picFoto.Height = (picFoto.Width / picTama.Width) * picTama.Height
-                rdr.Position = 0
-                picFoto.Image = Image.FromStream(rdr)
-                rdr.Close()
+                ' Using closes the file also when the image cannot be read.
+                Using rdr As New System.IO.FileStream(DirFoto & inLegajo.Text & ".jpg", IO.FileMode.Open)
+                    picTama.Image = Image.FromStream(rdr)
+                    ' picTama's size gives the aspect ratio, and picFoto's height is scaled to its
+                    ' width.
+                    picFoto.Height = (picFoto.Width / picTama.Width) * picTama.Height
+                    rdr.Position = 0
+                    picFoto.Image = Image.FromStream(rdr)
+                End Using
             Catch ex As Exception
                 picFoto.Image = Nothing
             End Try

@@ -92,6 +92,13 @@ Public Class PersonasTests
                    Assert.Null(P.picFoto.Image)
                    Elegir(P, "Gomez")
                    Assert.NotNull(P.picFoto.Image)
+
+                   ' Una foto que no es imagen no se ve y su archivo no queda abierto
+                   File.WriteAllText(DirFoto & "L2.jpg", "no es una imagen")
+                   Elegir(P, "Lopez")
+                   Assert.Null(P.picFoto.Image)
+                   Using New FileStream(DirFoto & "L2.jpg", FileMode.Open, FileAccess.ReadWrite, FileShare.None)
+                   End Using
                End Sub)
     End Sub
 
