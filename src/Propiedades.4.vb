@@ -265,7 +265,7 @@ Partial Public Class Propiedades
 
                             TarjetaEquipo = Mid(TarjetaFecha, 1, 2)
                             HaComoNumEq = ChangeCode(Mid(TarjetaFecha, 7, 4), Equipo(IdEqu).Numero, Mid(TarjetaFecha, 1, 2))
-                            If Cual_Largo_T > 0 Then
+                            If Cual_Pos_T > 0 Then
                                 Mid(LaLinea, Cual_Pos_T, Cual_Largo_T) = Strings.Right("0000000000" & Mid(TarjetaFecha, 11), Cual_Largo_T)
                             End If
 

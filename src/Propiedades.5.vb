@@ -91,7 +91,8 @@ Partial Public Class Propiedades
         Label26.Text = ""
         Try
             For Fecha = AniMesDiaD To AniMesDiaH
-                Kill(DirAcu & "T" & Mid(ACU, 2) & Fecha & ".txt")
+                ' A day with no file is passed over, so the later days' copies are deleted too.
+                If Dir(DirAcu & "T" & Mid(ACU, 2) & Fecha & ".txt") <> "" Then Kill(DirAcu & "T" & Mid(ACU, 2) & Fecha & ".txt")
             Next
         Catch ex As Exception
             Err = ex
@@ -141,6 +142,10 @@ Partial Public Class Propiedades
             FileClose(Fich)
         Catch ex As Exception
             Err = ex
+            ' The day is left as it was: the S file gets back the T copy the caller deletes.
+            FileClose(Fich)
+            If Cont > 0 Then FileClose(Cont)
+            FileCopy(DirAcu & "T" & Mid(MNFile, 2), DirAcu & "S" & Mid(MNFile, 2))
         End Try
     End Sub
     Private Sub chkTipoLogin_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles chkTipoLogin.CheckedChanged

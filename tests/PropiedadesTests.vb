@@ -5,6 +5,15 @@ Public Class PropiedadesTests
         Return Formas.Propiedades
     End Function
 
+    ' La página de uso técnico pide el nivel 9998, que ningún perfil de este programa da.
+    Private Function AbrirUsoTecnico(ByVal Pagina As String) As CyvaNex.Propiedades
+        UserLevel = 9998
+        Dim P = Abrir()
+        P.TabControlPropiedades.SelectedTab = P.TabPageUsoTecnico
+        P.TabControlUsoTecnico.SelectedTab = P.TabControlUsoTecnico.TabPages(Pagina)
+        Return P
+    End Function
+
     <Fact>
     Public Sub Los_Ajustes_Cambiados_Se_Guardan_Al_Cerrar_Y_Vuelven()
         EnHilo(Sub()
@@ -105,6 +114,39 @@ Public Class PropiedadesTests
                    Responder("Yes")
                    P.DelRegBajados.PerformClick()
                    Assert.Equal({"202612100800;00123;20;20;001111;1;Entrada;;;E;;", "202612100820;00123;20;20;009999;0;Entrada;;;E;;"}, File.ReadAllLines(Dia))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Agregar_Acceso_A_Los_Registros_No_Pierde_Ninguno()
+        EnHilo(Sub()
+                   Arrancar()
+                   Cargar_Equipo_Y_Persona("00321", 5000)
+                   ' El 10 no tiene archivo y el 12 tiene una línea que no es un registro
+                   File.WriteAllLines(DirAcu & ACU & "261211.txt", {"202612110800;00321;20;20;1234;1;;;;E;;"})
+                   File.WriteAllLines(DirAcu & ACU & "261212.txt", {"202612120800;00321;20;20;1234;1;;;;E;;", ""})
+                   Dim P = AbrirUsoTecnico("TabPageManejarACUs")
+                   P.DTDesdeAA.Value = #12/10/2026#
+                   P.DTHastaAA.Value = #12/12/2026#
+                   P.btAgregarAccesoEnACUs.PerformClick()
+                   Assert.Equal("202612110800;00321;20;20;1234;1;Entrada;;;E;;", File.ReadAllLines(DirAcu & ACU & "261211.txt")(0))
+                   Assert.Equal({"202612120800;00321;20;20;1234;1;;;;E;;", ""}, File.ReadAllLines(DirAcu & ACU & "261212.txt"))
+                   Assert.Empty(Directory.GetFiles(DirAcu, "T*"))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Extraer_Del_Monitoreo_Escribe_El_Archivo_De_Salida_Sin_Tarjeta()
+        EnHilo(Sub()
+                   Arrancar()
+                   Cargar_Equipo_Y_Persona("00321", 5000)
+                   File.WriteAllLines(DirMon & "MC261215.txt", {"08:00:00.000 00321 I <STX>2012150800001234<ETX><0>"})
+                   RegFileMF(0) = DirFic & "salida.txt" : FormatoRegFile(0) = "LLL yyyyMMddhhmm CC"
+                   Dim P = AbrirUsoTecnico("TabPageExtraerDesdeMC")
+                   P.DTDesdeMN.Value = #12/15/2026#
+                   P.DTHastaMN.Value = #12/15/2026#
+                   P.btGetFromMC.PerformClick()
+                   Assert.Equal({"L1  202612150800 20"}, File.ReadAllLines(DirFic & "salida.txt"))
                End Sub)
     End Sub
 
