@@ -87,7 +87,10 @@ Partial Public Class InformesPres
                     hayNuevo = False
                     fin = False
                     While Not EOF(Accion) And Not hayNuevo
-                        Linea = LineInput(Accion)
+                        ' A section read to its end leaves the next header in Linea, which is
+                        ' looked at before reading on.
+                        If Not fin Then Linea = LineInput(Accion)
+                        fin = False
                         If Microsoft.VisualBasic.Left(Linea, 1) = "[" Then
                             n = 1
                             ' Every matching section stamped before the day starts is read; a
