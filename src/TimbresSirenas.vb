@@ -90,7 +90,7 @@ Public Class TimbresSirenas
         End If
         ' Lo que se está escribiendo en otra fila queda en ella.
         GridT.EndEdit()
-        ' Rows.Add raises CellLeave before the hour is in the new row.
+        ' Rows.Add raises the time check before the hour is in the new row.
         Cargando = True
         GridT.Rows.Add()
         GridT.Item("Hora", GridT.Rows.Count - 1).Value = Format(Now, "HH:mm")
@@ -113,6 +113,8 @@ Public Class TimbresSirenas
     Private Sub MenuEliminar_Click(sender As System.Object, e As System.EventArgs) Handles menuEliminar.Click
         If GridT.Rows.Count = 0 Then Exit Sub
         If GridT.CurrentCell.RowIndex >= 0 Then
+            ' La fila que se borra es la que se está escribiendo: su hora no se controla.
+            GridT.CancelEdit()
             GridT.Rows.RemoveAt(GridT.CurrentCell.RowIndex)
         End If
     End Sub
@@ -197,6 +199,8 @@ Public Class TimbresSirenas
     End Sub
 
     Private Sub menuCancelar_Click(sender As System.Object, e As System.EventArgs) Handles menuCancelar.Click
+        ' Lo que se está escribiendo se descarta con el resto, sin pasar por el control de la hora.
+        GridT.CancelEdit()
         TimerSave.Enabled = False
         menuSalvar.BackColor = SystemColors.ButtonFace
         Cargar_Timbres_Local()
