@@ -318,15 +318,15 @@ ParoComu:
     Private Sub Obtener_Cambios_De_Codigos_De_Fichadas()
         Dim C As Integer
 
-        ' Collects this terminal's replacement codes for entries whose Codigo differs from
-        ' Reemplazo, each followed by a comma, for example ",07,12,".
+        ' Collects this terminal's entries whose Codigo differs from Reemplazo, each as the code
+        ' followed by its replacement and a comma, for example ",0712," for 07 read as 12.
         ChangesCodes = ","
 
         ' Busca los reemplazos
         For C = 1 To 16384
             If CodeFich(C).Serie = Equipo(IdEqu).Numero Then
                 If CodeFich(C).Codigo <> CodeFich(C).Reemplazo Then
-                    ChangesCodes += CodeFich(C).Reemplazo & ","
+                    ChangesCodes += CodeFich(C).Codigo & CodeFich(C).Reemplazo & ","
                 End If
             End If
         Next C
@@ -896,7 +896,7 @@ ParoComu:
 
             X = InStr(ChangesCodes, "," & CodLectora, CompareMethod.Binary)
             If X > 0 Then
-                CodConvertido = Mid(ChangesCodes, X + 3, InStr(X + 1, ChangesCodes, ",", CompareMethod.Binary) - X - 1)
+                CodConvertido = Mid(ChangesCodes, X + 3, InStr(X + 1, ChangesCodes, ",", CompareMethod.Binary) - X - 3)
             Else
                 CodConvertido = CodLectora
             End If
@@ -1192,7 +1192,7 @@ ParoComu:
                                 ' punches whose code has no Acceso are never exported.
                                 If AccesosRegFile(n) = "" Or InStr(AccesosRegFile(n), "^" & Autorizacion & "^") > 0 Then
 
-                                    If LargoT > 0 Then
+                                    If LargoT > 0 And PosT > 0 Then
                                         ' The card is right-aligned, zero-padded and cut to the
                                         ' field width, so width 6 and card "1234" give "001234".
                                         Mid(Registro, PosT, LargoT) = Strings.Right("0000000000" & Mid(FichaNum, 11), LargoT)
@@ -1518,6 +1518,7 @@ ParoComu:
         Dim DiaProc As Double
         Dim DiaMin As Double
         Dim DiaMax As Double
+        Dim Momento As Double
 
         FichTemp.Items.Clear()
         FilFICs = FreeFile()
@@ -1536,8 +1537,13 @@ ParoComu:
                 FileOpen(FilFICs, DirFCr & "FC" & CStr(DiaProc) & ".txt", OpenMode.Input, OpenAccess.Default, OpenShare.Shared)
                 While Not EOF(FilFICs)
                     Renglon = LineInput(FilFICs)
-                    If Val(Mid(Renglon, 1, 10)) >= Desde And Val(Mid(Renglon, 3, 8)) <= Hasta Then
-                        FichTemp.Items.Add(Renglon)
+                    ' The record has no year: it takes the file's, or the one before when its month
+                    ' is later than the file's, as Resguardar_Fichadas does with today's date.
+                    Momento = Val(Format(Val(Strings.Left(CStr(DiaProc), 2)) - IIf(Val(Mid(Renglon, 3, 2)) > Val(Mid(CStr(DiaProc), 3, 2)), 1, 0), "00") & Mid(Renglon, 3, 8))
+                    If Momento >= Desde And Momento <= Hasta Then
+                        ' Each line ends in the serial and "00"; the record read from the terminal
+                        ' ends in the serial.
+                        FichTemp.Items.Add(Strings.Left(Renglon, Len(Renglon) - 2))
                     End If
                 End While
                 FileClose(FilFICs)

@@ -422,9 +422,10 @@ Public Class FormatoReg
             Next i
             FileClose(FF)
         Catch Ex
-            ' Any open or write error ends the export here and is only logged; the cursor and
+            ' Any open or write error ends the export here, is logged and shown; the cursor and
             ' button are restored below either way.
             Loguear_ZENBETECWin("No pudo grabar el archivo de registros")
+            MsgBox("No pudo grabar el archivo de registros")
         End Try
         Cursor = Cursors.Default
         VerArchivoGenerado.Enabled = True

@@ -32,9 +32,12 @@ Public Class FormatoReg_MF
         Cargar_Accesos_Local()
         Cargar_Archivos_De_Fichadas()
         If CBRegFile.Items.Count > 0 Then CBRegFile.SelectedIndex = 0
-        inFormato.Text = FormatoRegFile(CBRegFile.SelectedIndex)
-        Mostrar_Accesos_Seleccionados()
-        Mostrar_Correo_Seleccionados()
+        ' With no record file yet there is nothing to show until one is added.
+        If CBRegFile.SelectedIndex >= 0 Then
+            inFormato.Text = FormatoRegFile(CBRegFile.SelectedIndex)
+            Mostrar_Accesos_Seleccionados()
+            Mostrar_Correo_Seleccionados()
+        End If
         ' This is the first day of the current month at midnight. On day 15, AddDays(-15 + 1) goes
         ' back 14 days.
         DTDesde.Value = Today.Date.AddDays(-DateAndTime.Day(Now()) + 1)
@@ -528,9 +531,10 @@ Public Class FormatoReg_MF
                 FileClose(LFile)
             End If
         Catch ex As Exception
-            ' Any failure while writing or sending is only logged; the cursor and the view button
-            ' are still restored below.
+            ' Any failure while writing or sending is logged and shown; the cursor and the view
+            ' button are still restored below.
             Loguear_ZENBETECWin("No pudo grabar el archivo de registros")
+            MsgBox("No pudo grabar el archivo de registros")
         End Try
         Me.Cursor = Cursors.Default
         VerArchivoGenerado.Enabled = True
@@ -650,6 +654,8 @@ Public Class FormatoReg_MF
     ''' The browsed path replaces the slot at the selected index.
     ''' </summary>
     Private Sub BuscaFile_Click(sender As Object, e As EventArgs) Handles BuscaFile.Click
+        ' With no record file listed there is no slot to replace; Agregar adds the first one.
+        If CBRegFile.SelectedIndex < 0 Then Exit Sub
         Botones(True)
         SFDialog1.InitialDirectory = CBRegFile.Text
         SFDialog1.Filter = "Archivo de texto|*.txt|Planilla de cálculo CSV|*.CSV"
@@ -660,7 +666,6 @@ Public Class FormatoReg_MF
         Dim X As Integer
         Fn = SFDialog1.FileName
         RegFileMF(CBRegFile.SelectedIndex) = Fn
-        Cargar_Archivos_De_Fichadas()
         Cargando = True
         If CBRegFile.Text <> "" Then
             For X = 0 To CBRegFile.Items.Count - 1
@@ -669,6 +674,8 @@ Public Class FormatoReg_MF
                 End If
             Next
         End If
+        ' Reloaded once the old path is replaced, so the item matched is still the selected one.
+        Cargar_Archivos_De_Fichadas()
         CBRegFile.Text = Fn
         Cargando = False
     End Sub

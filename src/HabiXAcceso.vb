@@ -294,6 +294,8 @@ Public Class HabiXAcceso
         ' Clears a stop left by an earlier Parar or close, otherwise nothing would be sent.
         PararComunicaciones = False
         Dim iniDeAcceso, finDeAcceso, i As Integer
+        ' With no access in the grid there is none to send.
+        If GridA.CurrentCell Is Nothing And Not chkDeTodos.Checked Then Exit Sub
         iniDeAcceso = 0 : finDeAcceso = 0
         Cargando = True
         If chkDeTodos.Checked Then

@@ -71,10 +71,10 @@ Public Class HabiXTarjeta
 
 
     Private Sub AgregarTarjetas_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles AgregarTarjetas.Click
-        Dim NumeroTar As Integer = 0
+        Dim NumeroTar As Long = 0
         Dim ValorIngresado As String
-        Dim Desdito, HastiTo As Integer
-        Dim AuxiTo As Integer = 0
+        Dim Desdito, HastiTo As Long
+        Dim AuxiTo As Long = 0
         ValorIngresado = InputBox("Ingrese número o lote de tarjetas que desea agregar", "Agregar tarjetas a la lista")
         ' A dash after the first character means a range. A leading dash, as in "-5", goes to the
         ' single-number branch.

@@ -17,6 +17,11 @@ Public Class ImportPerso
     ''' Division slots resolved for the current fixed-width line, where 0 means no division.
     ''' </summary>
     Private nDiv1, nDiv2, nDiv3, nDiv4, nDiv5, nDiv6, nDiv7 As Integer
+    ''' <summary>
+    ''' The fields in the order Cargar_Campos lists them, which is the order of the CSV import
+    ''' branches.
+    ''' </summary>
+    Private CamposOrden As List(Of String)
 
 
     Private Sub ImportPerso_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
@@ -50,6 +55,7 @@ Public Class ImportPerso
         CampoList.Items.Add("Fecha de nacimiento")
         CampoList.Items.Add("Fecha de ingreso")
         CampoList.Items.Add("Sexo")
+        CamposOrden = CampoList.Items.Cast(Of String).ToList()
 
         GridD.Rows.Clear()
         ' Row k takes the three digits at position 3k+1 of LenCamposExp. For example,
@@ -126,7 +132,7 @@ Public Class ImportPerso
         Const Separador As String = ";"
         Dim DivisRet As Integer
         Dim Divi As String
-        Dim Col As Integer
+        Dim Col, Pos As Integer
         Dim DatoApel, DatoDivi As String
 
         I = FreeFile()
@@ -143,7 +149,7 @@ Public Class ImportPerso
         FileOpen(ChS, DirApp & "Salida.txt", OpenMode.Output)
         Dim DivisAux(3200) As strDivision
         Do Until EOF(I) = True
-            Col = 0
+            Pos = 0
             Linea = LineInput(I)
             ' The header is recognised only when both words appear, in any case. The CSV export
             ' header contains both, so its own file re-imports cleanly.
@@ -178,6 +184,8 @@ Public Class ImportPerso
             Linea = Linea & StrDup(20, Separador)
             Z = InStr(Linea, Separador)
             Do While (Z > 0)
+                ' Columns come in the order of the field list, which the user may have changed.
+                Col = If(Pos < CampoList.Items.Count, CamposOrden.IndexOf(CampoList.Items.Item(Pos)), Pos)
                 If Col = 0 Then
                     frPersona.Apellido = Strings.Left(Linea, Z - 1).Trim()
                 ElseIf Col = 1 Then
@@ -203,7 +211,7 @@ Public Class ImportPerso
                 ElseIf Col = 13 Then
                     ' The text is read as YYYYMMDD. For example, "19850317" gives DateSerial(1985,
                     ' 3, 17).
-                    frPersona.FechaNac = DateSerial(Val(Mid(Strings.Left(Linea, Z - 1).Trim(), 1, 4)), Val(Mid(Strings.Left(Linea, Z - 1).Trim(), 5, 2)), Val(Mid(Strings.Left(Linea, Z - 1).Trim(), 7, 2)))
+                    If Strings.Left(Linea, Z - 1).Trim() <> "" Then frPersona.FechaNac = DateSerial(Val(Mid(Strings.Left(Linea, Z - 1).Trim(), 1, 4)), Val(Mid(Strings.Left(Linea, Z - 1).Trim(), 5, 2)), Val(Mid(Strings.Left(Linea, Z - 1).Trim(), 7, 2)))
                 ElseIf Col = 14 Then
                     If Strings.Left(Linea, Z - 1).Trim() <> "" Then frPersona.FIngreso = DateSerial(Val(Mid(Strings.Left(Linea, Z - 1).Trim(), 1, 4)), Val(Mid(Strings.Left(Linea, Z - 1).Trim(), 5, 2)), Val(Mid(Strings.Left(Linea, Z - 1).Trim(), 7, 2)))
                 ElseIf Col = 15 Then
@@ -225,7 +233,7 @@ Public Class ImportPerso
                 ' current column.
                 Linea = Mid(Linea, Z + 1)
                 Z = InStr(Linea, Separador)
-                Col += 1
+                Pos += 1
             Loop
             Salir = False
             J = 0
@@ -307,48 +315,35 @@ Public Class ImportPerso
             ' Any line containing "Apellidos" or "Documento" in that exact case is treated as a
             ' header and skipped.
             If InStr(Linea, "Apellidos") = 0 And InStr(Linea, "Documento") = 0 Then
-                ' Each field is cut from the front of the line, and the line is then advanced by
-                ' that width. With widths 15 and 30, characters 1-15 are the surname and 16-45 the
-                ' first names. A width of 0 yields an empty field without advancing. Row k of
-                ' GridD is read as field k in the order Cargar_Campos loads.
-                Apel = Strings.Left(Linea, Val(GridD.Item(1, 0).Value)).Trim()
-                Linea = Mid(Linea, Val(GridD.Item(1, 0).Value) + 1)
-                Nomb = Strings.Left(Linea, Val(GridD.Item(1, 1).Value)).Trim()
-                Linea = Mid(Linea, Val(GridD.Item(1, 1).Value) + 1)
-                Docu = Strings.Left(Linea, Val(GridD.Item(1, 2).Value)).Trim()
-                Linea = Mid(Linea, Val(GridD.Item(1, 2).Value) + 1)
-                Lega = Strings.Left(Linea, Val(GridD.Item(1, 3).Value)).Trim()
-                Linea = Mid(Linea, Val(GridD.Item(1, 3).Value) + 1)
-                Tar1 = Strings.Left(Linea, Val(GridD.Item(1, 4).Value)).Trim()
-                Linea = Mid(Linea, Val(GridD.Item(1, 4).Value) + 1)
-                Tar2 = Strings.Left(Linea, Val(GridD.Item(1, 5).Value)).Trim()
-                Linea = Mid(Linea, Val(GridD.Item(1, 5).Value) + 1)
-                Div1 = Strings.Left(Linea, Val(GridD.Item(1, 6).Value)).Trim()
+                ' Each field is found by its label in GridD and starts after the widths of the rows
+                ' above it, so the columns follow the grid's order, as the TXT export writes them.
+                ' With widths 15 and 30, characters 1-15 are the surname and 16-45 the first
+                ' names. A width of 0 yields an empty field.
+                Apel = Campo_De_Linea(Linea, "Apellidos")
+                Nomb = Campo_De_Linea(Linea, "Nombres")
+                Docu = Campo_De_Linea(Linea, "Documento")
+                Lega = Campo_De_Linea(Linea, "Legajo")
+                Tar1 = Campo_De_Linea(Linea, "Tarjeta1")
+                Tar2 = Campo_De_Linea(Linea, "Tarjeta2")
+                Div1 = Campo_De_Linea(Linea, TituDivision1)
                 nDiv1 = Check_Existe_Division(Div1, 1)
-                Linea = Mid(Linea, Val(GridD.Item(1, 6).Value) + 1)
-                Div2 = Strings.Left(Linea, Val(GridD.Item(1, 7).Value)).Trim()
+                Div2 = Campo_De_Linea(Linea, TituDivision2)
                 nDiv2 = Check_Existe_Division(Div2, 2)
-                Linea = Mid(Linea, Val(GridD.Item(1, 7).Value) + 1)
-                Div3 = Strings.Left(Linea, Val(GridD.Item(1, 8).Value)).Trim()
+                Div3 = Campo_De_Linea(Linea, TituDivision3)
                 nDiv3 = Check_Existe_Division(Div3, 3)
-                Linea = Mid(Linea, Val(GridD.Item(1, 8).Value) + 1)
-                Div4 = Strings.Left(Linea, Val(GridD.Item(1, 9).Value)).Trim()
+                Div4 = Campo_De_Linea(Linea, TituDivision4)
                 nDiv4 = Check_Existe_Division(Div4, 4)
-                Linea = Mid(Linea, Val(GridD.Item(1, 9).Value) + 1)
-                Div5 = Strings.Left(Linea, Val(GridD.Item(1, 10).Value)).Trim()
+                Div5 = Campo_De_Linea(Linea, TituDivision5)
                 nDiv5 = Check_Existe_Division(Div5, 5)
-                Linea = Mid(Linea, Val(GridD.Item(1, 10).Value) + 1)
-                Div6 = Strings.Left(Linea, Val(GridD.Item(1, 11).Value)).Trim()
+                Div6 = Campo_De_Linea(Linea, TituDivision6)
                 nDiv6 = Check_Existe_Division(Div6, 6)
-                Linea = Mid(Linea, Val(GridD.Item(1, 11).Value) + 1)
-                Div7 = Strings.Left(Linea, Val(GridD.Item(1, 12).Value)).Trim()
+                Div7 = Campo_De_Linea(Linea, TituDivision7)
                 nDiv7 = Check_Existe_Division(Div7, 7)
-                Linea = Mid(Linea, Val(GridD.Item(1, 12).Value) + 1)
-                FNac = Strings.Left(Linea, Val(GridD.Item(1, 13).Value)).Trim()
-                Linea = Mid(Linea, Val(GridD.Item(1, 13).Value) + 1)
-                FIng = Strings.Left(Linea, Val(GridD.Item(1, 14).Value)).Trim()
-                Linea = Mid(Linea, Val(GridD.Item(1, 14).Value) + 1)
-                Sexo = Strings.Left(Linea, Val(GridD.Item(1, 15).Value)).Trim()
+                FNac = Campo_De_Linea(Linea, "Fecha de nacimiento")
+                FIng = Campo_De_Linea(Linea, "Fecha de ingreso")
+                Sexo = Campo_De_Linea(Linea, "Sexo")
+                ' A letter counts as its digit: F is 0, M is 1 and X is 2.
+                Sexo = Replace(Replace(Replace(UCase(Sexo), "F", "0"), "M", "1"), "X", "2")
                 Z = Check_Por_TND_Duplicado(Docu)
                 If Z > 0 Then
                     Update_Persona(Z)
@@ -365,6 +360,18 @@ Public Class ImportPerso
         MsgBox("Archivo importado", vbOKOnly)
 
     End Sub
+    ''' <summary>
+    ''' The field of the GridD row labelled Nombre in a fixed-width line, trimmed.
+    ''' </summary>
+    Private Function Campo_De_Linea(ByVal Linea As String, ByVal Nombre As String) As String
+        Dim F As Integer
+        Dim Ini As Integer = 1
+        For F = 0 To GridD.Rows.Count - 1
+            If GridD.Item(0, F).Value = Nombre Then Return Mid(Linea, Ini, Val(GridD.Item(1, F).Value)).Trim()
+            Ini += Val(GridD.Item(1, F).Value)
+        Next
+        Return ""
+    End Function
     ''' <summary>
     ''' Returns the DatoDivis slot for this type and name, or 0 for a blank name, which means no
     ''' division. Matching is exact and case-sensitive. An unknown name is appended with IdD equal
@@ -768,7 +775,7 @@ Public Class ImportPerso
         Dim OCampo, NCampo As String
         Dim dCampo, dLar, OdLar, OdCampo As String
         If CampoList.Visible Then
-            If CampoList.SelectedIndex >= CampoList.Items.Count - 2 Then
+            If CampoList.SelectedIndex < 0 Or CampoList.SelectedIndex >= CampoList.Items.Count - 1 Then
                 Exit Sub
             End If
             NCampo = CampoList.SelectedItem

@@ -35,6 +35,9 @@ Partial Module MainModule
                 ' The header line starting with "IdV;" is skipped. Unlike Cargar_Personas, nothing
                 ' is cleared first, so entries and MaxIdVis from an earlier load remain.
                 If Rs <> "" And Left(Rs, 4) <> "IdV;" Then
+                    ' As in Cargar_Visitas_Adentro, the extra separators leave the fields missing
+                    ' from a short line empty.
+                    Rs &= ";;;;;;"
                     pos = InStr(Rs, ";")
                     ' The numeric first field is used as the array index, so it must lie within
                     ' Visita's bounds; a repeated id overwrites the earlier record, and a
@@ -55,10 +58,10 @@ Partial Module MainModule
                     Visita(id).Empresa = Mid(Rs, 1, pos - 1)
                     Rs = Mid(Rs, pos + 1)
                     pos = InStr(Rs, ";")
-                    Visita(id).Tarjeta = Mid(Rs, 1, pos - 1)
+                    Visita(id).Tarjeta = Val(Mid(Rs, 1, pos - 1))
                     Rs = Mid(Rs, pos + 1)
-                    ' The last field has no separator after it, so the whole remainder is read
-                    ' with Val.
+                    ' The last field has no separator of its own; Val reads it and stops at the
+                    ' added ones.
                     Visita(id).Donde = Val(Rs)
                     If id > MaxIdVis Then MaxIdVis = id
                 End If

@@ -62,7 +62,7 @@ Module ModuleSendHabi
 
     ' acepta solo 1 lector
     Private Function Enviar_Tarjetas_Equipo_Regis(ByVal Tarlist As ListBox, ByVal Tabla As Integer, ByVal Bar1 As ProgressBar, ByVal lbOcupado As Label)
-        Dim TardeRep As Integer
+        Dim TardeRep As Long
         Dim TardeRecib As Integer
 
         lbOcupado.BackColor = Color.Yellow
@@ -121,7 +121,7 @@ Module ModuleSendHabi
 
     ' acepta solo 1 lector
     Private Function Enviar_Tarjetas_Equipo_LT8(ByVal Tarlist As ListBox, ByVal Bar1 As ProgressBar, ByVal lbOcupado As Label)
-        Dim TardeRep As Integer
+        Dim TardeRep As Long
         Dim TardeRecib As Integer
 
         lbOcupado.BackColor = Color.Yellow
@@ -600,6 +600,7 @@ Module ModuleSendHabi
             Fnum1 = FreeFile()
             FileOpen(Fnum1, FileRespZK, OpenMode.Input, OpenAccess.Default, OpenShare.Shared)
             If LineInput(Fnum1) = "BAD" Then
+                FileClose(Fnum1)
                 lbOcupado.BackColor = Color.Red
                 Espera(0.2)
                 Return False
@@ -657,6 +658,7 @@ Module ModuleSendHabi
             Fnum1 = FreeFile()
             FileOpen(Fnum1, FileRespZK, OpenMode.Input, OpenAccess.Default, OpenShare.Shared)
             If LineInput(Fnum1) = "BAD" Then
+                FileClose(Fnum1)
                 lbOcupado.BackColor = Color.Red
                 Espera(0.2)
                 Return False
@@ -979,6 +981,7 @@ Module ModuleSendHabi
             FileOpen(Fnum1, FileRespZK, OpenMode.Input, OpenAccess.Default, OpenShare.Shared)
 
             If LineInput(Fnum1) = "BAD" Then
+                FileClose(Fnum1)
                 lbOcupado.BackColor = Color.Red
                 Espera(0.2)
                 HabiXPerso.DondeNoPudo = HabiXPerso.DondeNoPudo & vbCrLf & Equipo(IdEqu).Descripcion

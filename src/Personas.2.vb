@@ -73,7 +73,9 @@ Partial Public Class Personas
 
                     chkT2ConHuella.Checked = Persona(z).Status And 2
 
-                    If Format(Persona(z).FechaNac, "dd/MM") = Format(Now, "dd/MM") Then
+                    ' Only active persons of this list; an unused slot has no date and would match
+                    ' 1 January.
+                    If (Persona(z).Status And 1) = 1 And Persona(z).Id <> 0 And Format(Persona(z).FechaNac, "dd/MM") = Format(Now, "dd/MM") Then
                         MsgG = MsgG & "  " & Persona(z).Apellido & IIf(Persona(z).Nombre = "", "", ", " & Persona(z).Nombre) & vbNewLine
                     End If
 
@@ -92,7 +94,7 @@ Partial Public Class Personas
                     PerList.Items.Add(Persona(z).Apellido & IIf(Persona(z).Nombre = "", "", ", " & Persona(z).Nombre) & Space(100) & z)
                 End If
 
-                If Format(Persona(z).FechaNac, "dd/MM") = Format(Now, "dd/MM") Then
+                If Persona(z).Id <> 0 And Format(Persona(z).FechaNac, "dd/MM") = Format(Now, "dd/MM") Then
                     MsgG = MsgG & "  " & Persona(z).Apellido & IIf(Persona(z).Nombre = "", "", ", " & Persona(z).Nombre) & vbNewLine
                 End If
 

@@ -15,7 +15,7 @@ Partial Public Class Personas
 
         If QueIdentificaHuella = 0 Then
             tarVieja = Persona(IdPer).Tarjeta1
-            If Dir(DirHTmp & "P" & Microsoft.VisualBasic.Right("0000000000" & tarVieja, 10) & ".HUL") <> "" Then
+            If Dir(DirHTmp & "P" & Microsoft.VisualBasic.Right("0000000000" & tarVieja, 10) & ".HUL") <> "" And tarVieja <> Val(inTarjeta1.Text) Then
                 Rename(DirHTmp & "P" & Microsoft.VisualBasic.Right("0000000000" & tarVieja, 10) & ".HUL", DirHTmp & "P" & Microsoft.VisualBasic.Right("0000000000" & Val(inTarjeta1.Text), 10) & ".HUL")
             End If
         End If
@@ -149,6 +149,7 @@ Partial Public Class Personas
     End Sub
 
     Private Sub btReactivar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btReactivar.Click
+        If PerList.SelectedIndex < 0 Then Exit Sub
         ' The person id is the last 5 characters of the list item. Status 1 marks the person
         ' active and clears the fingerprint bit.
         Persona(Val(Microsoft.VisualBasic.Right(PerList.Items(PerList.SelectedIndex), 5))).Status = 1
@@ -234,7 +235,8 @@ Partial Public Class Personas
     Private Sub video_NewFrame(ByVal sender As Object, ByVal eventArgs As AForge.Video.NewFrameEventArgs)
         ' The frame is cloned because AForge reuses the frame bitmap after the handler returns.
         Dim bm As Bitmap = DirectCast(eventArgs.Frame.Clone(), Bitmap)
-        picFoto.Image = bm
+        ' Frames come on the capture thread, so the picture is set on the form's thread.
+        picFoto.BeginInvoke(New MethodInvoker(Sub() picFoto.Image = bm))
     End Sub
     Private Sub MostrarVideo()
 

@@ -24,6 +24,11 @@ Public Class ComunicacionTests
                    Dim Hoy As String = Format(Now, "MMdd")
                    Using T As New TerminalDePrueba("00123", "20 " & Hoy & "0800 001234", "21 " & Hoy & "1700 001234", "20 " & Hoy & "1800 009999")
                        Cargar_Equipo_Y_Persona("00123", T.Puerto)
+                       ' El código 21 se guarda como 31, y el archivo de salida no lleva tarjeta
+                       File.WriteAllLines(FileCodeFich, {"00123;0;20;20;Entrada;1;E;", "00123;0;21;31;Salida;1;S;"})
+                       Cargar_Codigos_De_Fichadas()
+                       GenFichComuni = True
+                       RegFileMF(0) = DirApp & "salida.txt" : FormatoRegFile(0) = "yyyyMMddhhmm CC"
                        ' Cerrado una vez, la cuenta regresiva de la próxima apertura igual comunica
                        Formas.CyvaNex.menuComunicador.PerformClick()
                        Formas.Comunicador.Close()
@@ -31,13 +36,26 @@ Public Class ComunicacionTests
                        Dim Dia As String() = File.ReadAllLines(DirAcu & ACU & Format(Now, "yyMMdd") & ".txt")
                        Assert.Equal(3, Dia.Length)
                        Assert.Equal(Format(Now, "yyyyMMdd") & "0800;00123;20;20;001234;1;Entrada;;;E;;", Dia(0))
-                       Assert.Equal(Format(Now, "yyyyMMdd") & "1700;00123;21;21;001234;1;Salida;;;S;;", Dia(1))
+                       Assert.Equal(Format(Now, "yyyyMMdd") & "1700;00123;21;31;001234;1;Salida;;;S;;", Dia(1))
                        Assert.StartsWith(Format(Now, "yyyyMMdd") & "1800;00123;20;20;009999;0;", Dia(2))
                        Assert.Contains("2", T.Comandos())
                        Assert.Equal("", File.ReadAllText(T.Fichadas))
                        Assert.True(File.Exists(DirFCr & "FC" & Format(Now, "yyMMdd") & ".TXT"))
                        Assert.NotEqual("", Equipo(1).LastComu)
                        Assert.Contains("Comunicado con equipo Puerta", File.ReadAllText(DirApp & "ZENBETECWin.log"))
+                       Assert.Equal({Format(Now, "yyyyMMdd") & "0800 20", Format(Now, "yyyyMMdd") & "1700 31", Format(Now, "yyyyMMdd") & "1800 20"}, File.ReadAllLines(DirApp & "salida.txt"))
+
+                       ' Recuperadas de los archivos FC, vuelven las del período con su equipo. El
+                       ' programa no muestra ese botón; la prueba lo muestra.
+                       File.Delete(DirAcu & ACU & Format(Now, "yyMMdd") & ".txt")
+                       Formas.CyvaNex.menuComunicador.PerformClick()
+                       Dim C = Formas.Comunicador
+                       C.btFromFichExtr.Visible = True
+                       C.btFromFichExtr.PerformClick()
+                       C.DesdeRF.Value = Today.AddHours(7) : C.HastaRF.Value = Today.AddHours(17.5)
+                       C.RecuperarRF.PerformClick()
+                       Assert.Equal(Dia.Take(2), File.ReadAllLines(DirAcu & ACU & Format(Now, "yyMMdd") & ".txt"))
+                       C.Close()
                    End Using
                End Sub)
     End Sub

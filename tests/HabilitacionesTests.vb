@@ -27,6 +27,11 @@ Public Class HabilitacionesTests
     Public Sub Las_Marcas_Por_Acceso_Se_Guardan_Vuelven_Y_Llegan_A_Cada_Modelo()
         EnHilo(Sub()
                    Arrancar()
+                   ' Sin accesos en la grilla, Enviar sólo a uno no hace nada
+                   Formas.CyvaNex.menuHabilitadosXAcceso.PerformClick()
+                   Formas.HabiXAcceso.chkDeTodos.Checked = False
+                   Formas.HabiXAcceso.btEnviar.PerformClick()
+                   Formas.HabiXAcceso.Close()
                    Using R As New TerminalDePrueba("00123"), M As New TerminalDePrueba("00321")
                        ' El M33 todavía no tiene tabla de habilitados
                        File.WriteAllLines(FileHabiList, {"00123 0" & StrDup(8192, "0")})
@@ -82,6 +87,14 @@ Public Class HabilitacionesTests
                        T.Enviar.PerformClick()
                        Assert.Equal({"6", "5001000", "5001001", "5001002"}, R.Comandos())
                        Assert.Equal({"X3T0", "X+T0001000", "X+T0001001", "X+T0001002"}, M.Comandos())
+                       ' Un rango de tarjetas de diez cifras, más allá de un Integer, se agrega y se manda
+                       LenTar = 10
+                       Responder("2999999999-3000000000")
+                       T.AgregarTarjetas.PerformClick()
+                       T.chkTodos.Checked = False : T.chkTodos.Checked = True
+                       T.Enviar.PerformClick()
+                       Assert.Equal({"6", "50000001000", "50000001001", "50000001002", "52999999999", "53000000000"}, R.Comandos().Skip(4).ToArray())
+                       LenTar = 6
                        SinPersonas = False
                    End Using
                End Sub)

@@ -182,6 +182,11 @@ Public Class InformesTests
                    Arrancar()
                    Preparar()
                    MultiplesFS = True
+                   ' Sin archivos de salida (quitado el que trae el INI) la ventana abre vacía
+                   RegFileMF(0) = ""
+                   Formas.CyvaNex.menuFormatoReg.PerformClick()
+                   Assert.Equal(0, Formas.FormatoReg_MF.CBRegFile.Items.Count)
+                   Formas.FormatoReg_MF.Close()
                    RegFileMF(0) = DirFic & "salida.txt"
                    FormatoRegFile(0) = "TTTTTT;yyyy-MM-dd;hh:mm;CC;LLL"
                    Formas.CyvaNex.menuFormatoReg.PerformClick()
@@ -205,6 +210,11 @@ Public Class InformesTests
                    Dim Lineas As String() = File.ReadAllLines(DirFic & "salida.txt")
                    Assert.Equal(5, Lineas.Length)
                    Assert.Equal("2026-12-07;08:00;20;Gomez, Ana      ;100         ", Lineas(0))
+                   ' Un archivo que no se puede abrir se avisa
+                   F.CBRegFile.Items(0) = DirFic & "falta" & Path.DirectorySeparatorChar & "salida.txt"
+                   F.GeneSalida.PerformClick()
+                   Assert.Contains("No pudo grabar el archivo de registros", Vistos)
+                   F.CBRegFile.Items(0) = DirFic & "salida.txt"
 
                    ' Recuperar para el mismo archivo las fichadas de un martes del año anterior
                    File.Delete(DirFic & "salida.txt")
@@ -227,6 +237,13 @@ Public Class InformesTests
                    F.menuSalvar.PerformClick()
                    Assert.Equal({DirFic & "otra.txt", DirFic & "nueva.txt"}, RegFileMF.Take(2).ToArray())
                    Assert.Equal({"LLL", "TTTTTT"}, FormatoRegFile.Take(2).ToArray())
+                   ' Otra ruta para el segundo archivo deja al primero como estaba
+                   F.CBRegFile.SelectedIndex = 1
+                   Responder(DirFic & "cambiada.txt")
+                   F.BuscaFile.PerformClick()
+                   F.menuSalvar.PerformClick()
+                   Assert.Equal({DirFic & "otra.txt", DirFic & "cambiada.txt"}, RegFileMF.Take(2).ToArray())
+                   Assert.Equal({DirFic & "otra.txt", DirFic & "cambiada.txt"}, F.CBRegFile.Items.Cast(Of String).ToArray())
                    MultiplesFS = False
                End Sub)
     End Sub

@@ -26,6 +26,10 @@ Public Class InicioTests
                    For Each Hijo As Form In Principal.MdiChildren
                        Hijo.Close()
                    Next
+                   ' Una visita con menos campos no corta el arranque
+                   File.WriteAllLines(FileVisitas, {"5;Gomez"})
+                   App_Inicio()
+                   Assert.Equal("Gomez", Visita(5).Apellido)
                End Sub)
         ' Un ListasHabi.txt vacío, sin equipos con número, no traba el arranque
         EnHilo(Sub() File.WriteAllText(FileHabiList, ""))

@@ -36,11 +36,14 @@ Public Class PersonasTests
                    P.menuSalvar.PerformClick()
                    Assert.Equal(3, MaxIdPer)
 
+                   ' Guardar sin cambiar la tarjeta deja la huella con su nombre
+                   File.WriteAllText(DirHTmp & "P0000002222.HUL", "huella")
                    Elegir(P, "Perez")
                    P.inNombre.Text = "Juan Carlos"
                    P.menuSalvar.PerformClick()
                    Cargar_Personas()
                    Assert.Equal("Juan Carlos", Persona(2).Nombre)
+                   Assert.True(File.Exists(DirHTmp & "P0000002222.HUL"))
 
                    Elegir(P, "Perez")
                    Responder("Yes")
@@ -49,8 +52,27 @@ Public Class PersonasTests
                    Assert.Equal(0, Persona(2).Status)
                    Assert.Equal(2, Persona(2).Id)
 
+                   ' Sin filtros, el cumpleaños de quien está de baja se anuncia en su lista y no
+                   ' en la de activos
+                   P.Close()
+                   FiltrosPer(1).Nombre = ""
+                   P = AbrirPersonas()
+                   Persona(2).FechaNac = Today
+                   VerCumples = True
+                   P.btBajados.PerformClick()
+                   Assert.Contains(Vistos, Function(v) v.Contains("cumplen") And v.Contains("Perez"))
+                   Vistos.Clear()
+                   P.btBajados.PerformClick()
+                   VerCumples = False
+                   Assert.DoesNotContain(Vistos, Function(v) v.Contains("cumplen"))
+
                    P.btBajados.PerformClick()
                    Assert.True(P.Label14.Visible)
+                   ' Con la pantalla limpia, Reactivar no toca a nadie
+                   Elegir(P, "Perez")
+                   P.menuAgregar.PerformClick()
+                   P.btReactivar.PerformClick()
+                   Assert.Equal(0, Persona(2).Status)
                    Elegir(P, "Perez")
                    Responder("Yes")
                    P.menuEliminar.PerformClick()
@@ -131,6 +153,36 @@ Public Class PersonasTests
                    Dim Lineas As String() = File.ReadAllLines(Salida)
                    Assert.Equal("Perez;Juan;300;L3;3333;0;Ventas;;;;;;;19900315;20210601;1;", Lineas(1))
                    Assert.Equal("Diaz;Rosa;400;L4;4444;0;Ventas;;;;;;;19920101;20220102;0;", Lineas(2))
+
+                   ' Con la lista en otro orden (Nombres primero, Fecha de ingreso última) las columnas
+                   ' se toman en ese orden, y sin fecha de nacimiento queda la de "sin fecha". El
+                   ' programa no muestra los botones de orden; la prueba los muestra.
+                   P.menuImportar.PerformClick()
+                   I.RBFileCSV.Checked = True
+                   I.btBajaDato.Visible = True
+                   I.CampoList.SelectedIndex = 0
+                   I.btBajaDato.PerformClick()
+                   I.CampoList.SelectedIndex = 14
+                   I.btBajaDato.PerformClick()
+                   File.WriteAllLines(Entrada, {"Ana;Sosa;500;L5;5555;" & StrDup(9, ";") & "F;20230301;"})
+                   I.ImpExpFile.Text = Entrada
+                   I.btImportar.PerformClick()
+                   Assert.Equal({"Sosa", "Ana"}, {Persona(3).Apellido, Persona(3).Nombre})
+                   Assert.Equal(#1/1/1900#, Persona(3).FechaNac)
+                   Assert.Equal(#3/1/2023#, Persona(3).FIngreso)
+                   Assert.Equal(0, Persona(3).Sexo)
+
+                   ' En TXT, con Nombres antes que Apellidos en la grilla, cada campo sale de su
+                   ' columna, y el sexo en letra vale su número
+                   I.RBFileTXT.Checked = True
+                   Seleccionar(I.GridD, 0)
+                   I.btBajaDato.PerformClick()
+                   Entrada = DirApp & "entrada.txt"
+                   File.WriteAllLines(Entrada, {"Luis".PadRight(30) & "Vera".PadRight(15) & "600".PadRight(20) & "L6".PadRight(12) & "6666".PadRight(20) & Space(210) & "1970010120240101M"})
+                   I.ImpExpFile.Text = Entrada
+                   I.btImportar.PerformClick()
+                   Assert.Equal({"Vera", "Luis", "600", "L6"}, {Persona(4).Apellido, Persona(4).Nombre, Persona(4).TNDocumento, Persona(4).Legajo})
+                   Assert.Equal(1, Persona(4).Sexo)
                End Sub)
     End Sub
 
