@@ -125,8 +125,8 @@ Public Class Comunicador
 
     Private Sub Grid1_CellContentClick(sender As System.Object, e As System.Windows.Forms.DataGridViewCellEventArgs) Handles Grid1.CellContentClick
         ' Column 0 is colActivar. Changing a selection stops the countdown and clears that row's
-        ' count.
-        If e.ColumnIndex = 0 Then
+        ' count. A click on the header (row -1) changes nothing.
+        If e.ColumnIndex = 0 And e.RowIndex >= 0 Then
             TimerComu.Enabled = False
             Grid1.Item("Acumuladas", e.RowIndex).Value = ""
         End If
@@ -713,12 +713,12 @@ ParoComu:
                     Fich = 0
                     FichLeida += 1
                     Barra1.Value = FichLeida
-                    ' Every downloaded record gets the terminal's serial appended, and later code
-                    ' treats the last 5 characters as that serial (Resguardar_Fichadas,
-                    ' Transformar_A_Archivo_De_Salida). A record therefore reads: chars 1-2 reader
-                    ' code, 3-4 month, 5-6 day, 7-8 hour, 9-10 minute, then the card, then the
-                    ' serial.
-                    FichTemp.Items.Add(Fichada_Recibida & Equipo(IdEqu).Numero)
+                    ' Every downloaded record gets the terminal's serial appended, zero-padded to 5
+                    ' characters, and later code treats the last 5 characters as that serial
+                    ' (Resguardar_Fichadas, Transformar_A_Archivo_De_Salida). A record therefore
+                    ' reads: chars 1-2 reader code, 3-4 month, 5-6 day, 7-8 hour, 9-10 minute, then
+                    ' the card, then the serial.
+                    FichTemp.Items.Add(Fichada_Recibida & Strings.Right("00000" & Equipo(IdEqu).Numero, 5))
                     Fichada_Recibida = ""
                     If FichLeida = QtyAcum Then
                         OPEC = ""
@@ -818,7 +818,7 @@ ParoComu:
                 Renglon = LineInput(FilFichZK)
                 Cont += 1
                 Tarjeta = Persona(Val(Mid(Renglon, 11))).Tarjeta1
-                FichTemp.Items.Add(Strings.Left(Renglon, 10) & Strings.Right(StrDup(LenTar, "0") & Tarjeta, LenTar) & Equipo(IdEqu).Numero)
+                FichTemp.Items.Add(Strings.Left(Renglon, 10) & Strings.Right(StrDup(LenTar, "0") & Tarjeta, LenTar) & Strings.Right("00000" & Equipo(IdEqu).Numero, 5))
             End While
             FileClose(FilFichZK)
             Kill(DirApp & "FichadasZK.txt")
@@ -909,6 +909,7 @@ ParoComu:
             End If
 
             FichAux = ""
+            Autorizacion = ""
             ' IdEqu is shared state. It is reset here and looked up again from the record's
             ' serial, so after the loop it holds the terminal of the last punch, and callers use
             ' that value afterwards. A punch whose serial matches no terminal leaves it at 0 and
@@ -916,7 +917,7 @@ ParoComu:
             IdEqu = 0
             ' Set IdEqu of actual computer o equipment 
             For X = 1 To MaxIdEqu
-                If Equipo(X).Numero = Strings.Right(FichOriginal, 5) Then
+                If Strings.Right("00000" & Equipo(X).Numero, 5) = Strings.Right(FichOriginal, 5) Then
                     IdEqu = X
                     Exit For
                 End If
@@ -1034,6 +1035,7 @@ ParoComu:
         Dim FilSAX As Integer
         Dim FilCom As Integer
         Dim C As Integer
+        Dim ExtrLeidas As Boolean
 
         For n = 0 To 9
             If FormatoRegFile(n) <> "" And RegFileMF(n) <> "" Then
@@ -1043,13 +1045,17 @@ ParoComu:
                 UserPass = EmisorRegFile(n)
                 ' Trasforma el archivo con las Fichadas consolidadas al archivo de salida
 
-                If Dir(DirFic & "fichextr.txt") <> "" Then
+                ' The extracted punches join the list once, for every layout.
+                If Not ExtrLeidas And Dir(DirFic & "fichextr.txt") <> "" Then
                     FilFichR = FreeFile()
                     FileOpen(FilFichR, DirFic & "fichextr.txt", OpenMode.Input)
                     While Not EOF(FilFichR)
-                        FichTemp.Items.Add(LineInput(FilFichR))
+                        ' Extracted lines end with the serial and "00", as the FC files do.
+                        Fich = LineInput(FilFichR)
+                        FichTemp.Items.Add(Strings.Left(Fich, Len(Fich) - 2))
                     End While
                     FileClose(FilFichR)
+                    ExtrLeidas = True
                 End If
 
                 ' Identifica posición de los campos en el formato del archivo de salida
@@ -1179,6 +1185,7 @@ ParoComu:
                             ' Verifica que el usuario este autorizado a leer ese código
                             A = Mid(FichaNum, 1, 2)
                             CodLectora = A
+                            Autorizacion = ""
                             For C = 1 To 16384
                                 If CodeFich(C).Codigo = A And CodeFich(C).Serie = Equipo(IdEqu).Numero Then
                                     Autorizacion = CodeFich(C).Acceso

@@ -279,7 +279,7 @@ Public Class FormatoReg
         For i = 1 To 10
             If InStr(UCase(stemp), Microsoft.VisualBasic.StrDup(i, "R")) > 0 Then
                 LenR = i
-                PosR = InStr(stemp, Microsoft.VisualBasic.StrDup(i, "R"))
+                PosR = InStr(UCase(stemp), Microsoft.VisualBasic.StrDup(i, "R"))
             Else
                 Exit For
             End If
@@ -289,7 +289,7 @@ Public Class FormatoReg
         For i = 1 To 10
             If InStr(UCase(stemp), Microsoft.VisualBasic.StrDup(i, "E")) > 0 Then
                 LenE = i
-                PosE = InStr(stemp, Microsoft.VisualBasic.StrDup(i, "E"))
+                PosE = InStr(UCase(stemp), Microsoft.VisualBasic.StrDup(i, "E"))
             Else
                 Exit For
             End If

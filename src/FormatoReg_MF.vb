@@ -383,7 +383,7 @@ Public Class FormatoReg_MF
         For L = 1 To 10
             If InStr(UCase(Lin), StrDup(L, "R")) > 0 Then
                 A = L
-                A1 = InStr(Lin, StrDup(L, "R"))
+                A1 = InStr(UCase(Lin), StrDup(L, "R"))
             Else
                 Exit For
             End If
@@ -393,7 +393,7 @@ Public Class FormatoReg_MF
         For L = 1 To 10
             If InStr(UCase(Lin), StrDup(L, "E")) > 0 Then
                 F = L
-                F1 = InStr(Lin, StrDup(L, "E"))
+                F1 = InStr(UCase(Lin), StrDup(L, "E"))
             Else
                 Exit For
             End If

@@ -29,7 +29,7 @@ Partial Module MainModule
         For i = 1 To MaxEquipos
             ' Serials are compared as their last five characters, left-padded with zeros, so 123
             ' matches "00123". A match is also stored in IdEqu; 0 means none matched.
-            If Right("00000" & Equipo(i).Numero, 5) = Serie Then
+            If Right("00000" & Equipo(i).Numero, 5) = Right("00000" & Serie, 5) Then
                 IdEqu = i
                 Return i
             End If

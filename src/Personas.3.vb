@@ -269,8 +269,8 @@ Partial Public Class Personas
 
     Private Sub btCapturar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btCapturar.Click
         Try
-            ' The photo is named after the file number, or failing that after the digits of the
-            ' document number. If neither is required, nothing is saved.
+            ' The photo is named after the file number, the name that is shown and deleted, when
+            ' the file number or the document number is required. If neither is, nothing is saved.
             If ObliLegajo Then
                 picFoto.Image.Save(DirFoto & inLegajo.Text & ".jpg", ImageFormat.Jpeg)
             ElseIf ObliTNDoc Then

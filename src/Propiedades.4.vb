@@ -188,7 +188,7 @@ Partial Public Class Propiedades
                 For Cual_UnSR = 1 To 10
                     If InStr(UCase(LaLinea), StrDup(Cual_UnSR, "R")) > 0 Then
                         La_Posi_R = Cual_UnSR
-                        Cual_Pos_R = InStr(LaLinea, StrDup(Cual_UnSR, "R"))
+                        Cual_Pos_R = InStr(UCase(LaLinea), StrDup(Cual_UnSR, "R"))
                     Else
                         Exit For
                     End If
@@ -199,7 +199,7 @@ Partial Public Class Propiedades
                 For Cual_UnSR = 1 To 10
                     If InStr(UCase(LaLinea), StrDup(Cual_UnSR, "E")) > 0 Then
                         La_Posi_E = Cual_UnSR
-                        Cual_Pos_E = InStr(LaLinea, StrDup(Cual_UnSR, "E"))
+                        Cual_Pos_E = InStr(UCase(LaLinea), StrDup(Cual_UnSR, "E"))
                     Else
                         Exit For
                     End If

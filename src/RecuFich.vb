@@ -243,6 +243,7 @@ Public Class RecuFich
                             IdPersona = Quien_Tiene_Esta_Tarjeta(Mid(EquAnt, 11))
                             ChangeID = Mid(EquAnt, 1, 2)
                             NumCorrel = ChangeID
+                            AccesoReg = ""
                             ' The first CodeFich entry matching both code and terminal serial
                             ' gives the access code and the correlative. If none matches, the raw
                             ' two-character code is used as the correlative.

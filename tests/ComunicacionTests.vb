@@ -22,28 +22,35 @@ Public Class ComunicacionTests
         EnHilo(Sub()
                    Arrancar()
                    Dim Hoy As String = Format(Now, "MMdd")
-                   Using T As New TerminalDePrueba("00123", "20 " & Hoy & "0800 001234", "21 " & Hoy & "1700 001234", "20 " & Hoy & "1800 009999")
-                       Cargar_Equipo_Y_Persona("00123", T.Puerto)
+                   ' El equipo 123 contesta como 00123; el código 22 no tiene acceso
+                   Using T As New TerminalDePrueba("00123", "20 " & Hoy & "0800 001234", "21 " & Hoy & "1700 001234", "22 " & Hoy & "1750 001234", "20 " & Hoy & "1800 009999")
+                       Cargar_Equipo_Y_Persona("123", T.Puerto)
                        ' El código 21 se guarda como 31, y el archivo de salida no lleva tarjeta
-                       File.WriteAllLines(FileCodeFich, {"00123;0;20;20;Entrada;1;E;", "00123;0;21;31;Salida;1;S;"})
+                       File.WriteAllLines(FileCodeFich, {"123;0;20;20;Entrada;1;E;", "123;0;21;31;Salida;1;S;"})
                        Cargar_Codigos_De_Fichadas()
                        GenFichComuni = True
                        RegFileMF(0) = DirApp & "salida.txt" : FormatoRegFile(0) = "yyyyMMddhhmm CC"
+                       ' Dos archivos de salida reciben una vez cada fichada extraída del monitoreo
+                       RegFileMF(1) = DirApp & "salida2.txt" : FormatoRegFile(1) = "yyyyMMddhhmm CC"
+                       File.WriteAllLines(DirFic & "fichextr.txt", {"20" & Hoy & "1200001234" & "00123" & "00"})
                        ' Cerrado una vez, la cuenta regresiva de la próxima apertura igual comunica
                        Formas.CyvaNex.menuComunicador.PerformClick()
                        Formas.Comunicador.Close()
                        Comunicar(PorCuenta:=True)
                        Dim Dia As String() = File.ReadAllLines(DirAcu & ACU & Format(Now, "yyMMdd") & ".txt")
-                       Assert.Equal(3, Dia.Length)
-                       Assert.Equal(Format(Now, "yyyyMMdd") & "0800;00123;20;20;001234;1;Entrada;;;E;;", Dia(0))
-                       Assert.Equal(Format(Now, "yyyyMMdd") & "1700;00123;21;31;001234;1;Salida;;;S;;", Dia(1))
-                       Assert.StartsWith(Format(Now, "yyyyMMdd") & "1800;00123;20;20;009999;0;", Dia(2))
+                       Assert.Equal(4, Dia.Length)
+                       Assert.Equal(Format(Now, "yyyyMMdd") & "0800;123;20;20;001234;1;Entrada;;;E;;", Dia(0))
+                       Assert.Equal(Format(Now, "yyyyMMdd") & "1700;123;21;31;001234;1;Salida;;;S;;", Dia(1))
+                       Assert.Equal(Format(Now, "yyyyMMdd") & "1750;123;22;22;001234;1;;;;;;", Dia(2))
+                       Assert.StartsWith(Format(Now, "yyyyMMdd") & "1800;123;20;20;009999;0;", Dia(3))
                        Assert.Contains("2", T.Comandos())
                        Assert.Equal("", File.ReadAllText(T.Fichadas))
                        Assert.True(File.Exists(DirFCr & "FC" & Format(Now, "yyMMdd") & ".TXT"))
                        Assert.NotEqual("", Equipo(1).LastComu)
                        Assert.Contains("Comunicado con equipo Puerta", File.ReadAllText(DirApp & "ZENBETECWin.log"))
-                       Assert.Equal({Format(Now, "yyyyMMdd") & "0800 20", Format(Now, "yyyyMMdd") & "1700 31", Format(Now, "yyyyMMdd") & "1800 20"}, File.ReadAllLines(DirApp & "salida.txt"))
+                       Dim Salida As String() = {Format(Now, "yyyyMMdd") & "0800 20", Format(Now, "yyyyMMdd") & "1700 31", Format(Now, "yyyyMMdd") & "1800 20", Format(Now, "yyyyMMdd") & "1200 20"}
+                       Assert.Equal(Salida, File.ReadAllLines(DirApp & "salida.txt"))
+                       Assert.Equal(Salida, File.ReadAllLines(DirApp & "salida2.txt"))
 
                        ' Recuperadas de los archivos FC, vuelven las del período con su equipo. El
                        ' programa no muestra ese botón; la prueba lo muestra.
@@ -100,6 +107,9 @@ Public Class ComunicacionTests
                    Do While Now.Second > 50 : Esperar(1) : Loop
                    Formas.CyvaNex.menuComunicador.PerformClick()
                    Dim C = Formas.Comunicador
+                   ' Un clic en el título de la primera columna no hace nada. Mono no lo avisa; Windows
+                   ' sí, con la fila -1.
+                   C.GetType().GetMethod("Grid1_CellContentClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(C, {C.Grid1, New DataGridViewCellEventArgs(0, -1)})
                    C.CBComuProg.SelectedItem = "Cada 8 horas"
                    Assert.True(C.CBDesde.Enabled)
                    C.CBDesde.SelectedItem = "06:15"

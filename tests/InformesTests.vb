@@ -210,6 +210,10 @@ Public Class InformesTests
                    Dim Lineas As String() = File.ReadAllLines(DirFic & "salida.txt")
                    Assert.Equal(5, Lineas.Length)
                    Assert.Equal("2026-12-07;08:00;20;Gomez, Ana      ;100         ", Lineas(0))
+                   ' Serie y código del equipo en minúsculas
+                   F.inFormato.Text = "yyyy-MM-dd;hh:mm;eeeee;rr"
+                   F.GeneSalida.PerformClick()
+                   Assert.Equal("2026-12-07;08:00;00123;P1", File.ReadAllLines(DirFic & "salida.txt")(0))
                    ' Un archivo que no se puede abrir se avisa
                    F.CBRegFile.Items(0) = DirFic & "falta" & Path.DirectorySeparatorChar & "salida.txt"
                    F.GeneSalida.PerformClick()
@@ -219,7 +223,8 @@ Public Class InformesTests
                    ' Recuperar para el mismo archivo las fichadas de un martes del año anterior
                    File.Delete(DirFic & "salida.txt")
                    AccesosRegFile(0) = ""
-                   Fichar("2512", "09", {"09:00;1;20", "18:00;2;21"})
+                   ' El código 22, sin acceso, no sale
+                   Fichar("2512", "09", {"09:00;1;20", "12:00;1;22", "18:00;2;21"})
                    Formas.CyvaNex.menuRecuFich.PerformClick()
                    Dim R = Formas.RecuFich
                    R.DTDesde.Value = #12/9/2025#
@@ -245,6 +250,17 @@ Public Class InformesTests
                    Assert.Equal({DirFic & "otra.txt", DirFic & "cambiada.txt"}, RegFileMF.Take(2).ToArray())
                    Assert.Equal({DirFic & "otra.txt", DirFic & "cambiada.txt"}, F.CBRegFile.Items.Cast(Of String).ToArray())
                    MultiplesFS = False
+
+                   ' Con un solo archivo de salida, lo mismo, y con un equipo de serie corta
+                   Equipo(1).Numero = "123"
+                   File.WriteAllLines(DirAcu & ACU & "261210.txt", {"202612100800;123;20;20;001111;1;Entrada;;;E;;"})
+                   RegFileMF(0) = DirFic & "unico.txt" : FormatoRegFile(0) = "yyyy-MM-dd;hh:mm;eeeee;rr"
+                   Formas.CyvaNex.menuFormatoReg.PerformClick()
+                   Dim U = Formas.FormatoReg
+                   U.DTDesde.Value = #12/10/2026#
+                   U.DTHasta.Value = #12/11/2026#
+                   U.GeneSalida.PerformClick()
+                   Assert.Equal({"2026-12-10;08:00;123  ;P1"}, File.ReadAllLines(DirFic & "unico.txt"))
                End Sub)
     End Sub
 End Class

@@ -141,12 +141,12 @@ Public Class PropiedadesTests
                    Arrancar()
                    Cargar_Equipo_Y_Persona("00321", 5000)
                    File.WriteAllLines(DirMon & "MC261215.txt", {"08:00:00.000 00321 I <STX>2012150800001234<ETX><0>"})
-                   RegFileMF(0) = DirFic & "salida.txt" : FormatoRegFile(0) = "LLL yyyyMMddhhmm CC"
+                   RegFileMF(0) = DirFic & "salida.txt" : FormatoRegFile(0) = "LLL yyyyMMddhhmm CC eeeee"
                    Dim P = AbrirUsoTecnico("TabPageExtraerDesdeMC")
                    P.DTDesdeMN.Value = #12/15/2026#
                    P.DTHastaMN.Value = #12/15/2026#
                    P.btGetFromMC.PerformClick()
-                   Assert.Equal({"L1  202612150800 20"}, File.ReadAllLines(DirFic & "salida.txt"))
+                   Assert.Equal({"L1  202612150800 20 00321"}, File.ReadAllLines(DirFic & "salida.txt"))
                End Sub)
     End Sub
 
